@@ -1,0 +1,53 @@
+Partial Class VSMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripOpen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSave As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSaveAs As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripPrint As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSetting As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripScale As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripDXFIn As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripDFXOut As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripReport As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStrip3 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripMaterial As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStrip4 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripSelect As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripZoomIn As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripZoomOut As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripMove As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripFlip As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripUndo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripGroupDelete As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripLine As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripWater As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSurcharge As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripConcentratedLoad As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripGeogrid As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripUnbondedNail As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripBondedNail As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripMSE As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripPileBeam As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripLimit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripBoundary As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripRainfall As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStrip5 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripGridGenerator As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripNailGenerator As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripMSEGenerator As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripStagedExcavation As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripFreezingConstructionSetup As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripTunnelGenerator As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStrip6 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripHelp As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripManual As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSlopeStabilityVideo As System.Windows.Forms.ToolStripButton
+End Class
