@@ -15,6 +15,16 @@ Module Embankment
 
     Public Emb_X() As Single
     Public Emb_Y() As Single
+    ''' <summary>
+    ''' The quantity Emb_ReinforceDraw plots (its IDraw argument).
+    ''' </summary>
+    Public Enum AxisType
+        SoilArch = 0
+        Rp = 1
+        StrainR = 2
+        Sb = 3
+        BendM = 4
+    End Enum
 
     Dim LayoutType, EffectArea As Integer 'LayoutType=0: triangle; otherwise 1=rectangle.
     Dim Deflect_Cal(7, 4) As Single

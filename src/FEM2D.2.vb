@@ -5,9 +5,6 @@ Imports System.IO
 Imports System
 Imports Microsoft.VisualBasic
 Partial Module FEM2D
-    Public GeoReinf(,) As Integer
-    Public TunnelNode() As Integer
-    Public PileOn As Boolean
     Public Sub FEMInitial2(ByVal IInedx As Integer, ByVal line1 As Integer, ByVal line2 As Integer)
         On Error Resume Next
         Dim i, j As Integer

@@ -2,7 +2,6 @@ Imports System.Math
 
 Partial Module FEM2D
 
-    Public GPCOD() As Double
 
     Sub PointLoad()
         Dim KeyLoad As Integer

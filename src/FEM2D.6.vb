@@ -3,7 +3,6 @@ Partial Module FEM2D
     'Variables related to Distributed Forces
     'Variables related to Element Information
     'Variables for Force Calc
-    Public DrainOn As Boolean
     ''' <summary>
     ''' Builds each element stiffness with a 3-point triangle rule and packs its upper triangle row
     ''' by row into SESTI. The packed order must match READESTIF. For example, NEVAB = 12 gives 78

@@ -251,7 +251,7 @@ Module KeyModule
             DirectoryTime = System.IO.Directory.GetCreationTime(KeyLocation)
             INYear = Year(DirectoryTime)
             INMonth = Month(DirectoryTime)
-            INDay = Day(DirectoryTime)
+            INDay = DateAndTime.Day(DirectoryTime)
             INHour = Hour(DirectoryTime)
             INMinute = Minute(DirectoryTime)
             INSecond = Second(DirectoryTime)

@@ -4,11 +4,6 @@ Imports Region = Microsoft.VisualBasic.PowerPacks.RectangleShape
 Partial Module Module1
     'This portion of the module contains most of the declaration of variables and arrays
     'Basic Information
-    ''' <summary>
-    ''' When this is False, opening a file first asks whether to save.
-    ''' </summary>
-    Public Saved As Boolean
-    Public ImageTraceOn As Boolean
 
     Public Sub Initialization()
         ' Any statement that raises an error is skipped and execution resumes at the next

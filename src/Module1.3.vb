@@ -1,8 +1,5 @@
 Partial Module Module1
     '******************************************************************************************
-    Public CString() As String
-    Public X1 As Integer
-    Public Y1 As Integer
 
     ''' <summary>
     ''' Sections are read in a fixed order, and counts taken from Control and Control2 decide how

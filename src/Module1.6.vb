@@ -1,5 +1,4 @@
 Partial Module Module1
-    Public NeverSaved As Boolean
 
     Sub LineOrderPro2()
         ' Ensures the slopes of all the lines go from bottom left to top right

@@ -3,7 +3,6 @@ Imports System.IO
 Imports System.Math
 Partial Module Module1
 
-    Public dbName As String
 
     ''' <summary>
     ''' Sections are written in a fixed order, and the counts of later sections come from the

@@ -5,6 +5,21 @@ Partial Module SlopeStability
     '*** RANDOM SEARCH PROCEDURE
 
     Public Sub RANSUF1()
+        RandomSurface(True)
+    End Sub
+
+    ''' <summary>
+    ''' The random search for circular (MB = 1) and irregular surfaces: limiting lines are barriers.
+    ''' </summary>
+    Public Sub RANSUF()
+        RandomSurface(False)
+    End Sub
+
+    ''' <summary>
+    ''' Composite: the surface must cross the limiting lines twice and follows them between the
+    ''' crossings. Otherwise a crossing rejects the trial surface.
+    ''' </summary>
+    Private Sub RandomSurface(ByVal Composite As Boolean)
         Dim J As Integer, M As Integer, NLIMYX(2) As Integer
         Dim I As Integer, ITD As Integer, IP As Integer, IL As Integer
         Dim NP1 As Integer, NP2 As Integer, NP3 As Integer
@@ -74,6 +89,7 @@ Partial Module SlopeStability
             INTSCT(LIMIT(I, 1), LIMIT(I, 2), LIMIT(I, 3), LIMIT(I, 4), SURF(1, 1), SURF(1, 2), SURF(2, 1), SURF(2, 2), XINT, YINT, IL)
             If (IL = 0) Then Continue For
             If (IP <= 0) Then Continue For
+            If Not Composite Then GoTo 2
             L = L + 1
             If (L <= 2) Then NLIMYX(L) = IP
         Next I
@@ -212,6 +228,7 @@ Partial Module SlopeStability
                 For J = 1 To NLIMIT
                     INTSCT(LIMIT(J, 1), LIMIT(J, 2), LIMIT(J, 3), LIMIT(J, 4), SURF(IP - 1, 1), SURF(IP - 1, 2), SURF(IP, 1), SURF(IP, 2), XINT, YINT, IL)
                     If (IL = 1) Then
+                        If Not Composite Then GoTo 2
                         L = L + 1
                         If (L <= 2) Then NLIMYX(L) = IP
                         GoTo 40
@@ -229,6 +246,7 @@ Partial Module SlopeStability
             For J = 1 To NLIMIT
                 INTSCT(LIMIT(J, 1), LIMIT(J, 2), LIMIT(J, 3), LIMIT(J, 4), SURF(IP - 1, 1), SURF(IP - 1, 2), SURF(IP, 1), SURF(IP, 2), XINT, YINT, IL)
                 If (IL = 1) Then
+                    If Not Composite Then GoTo 2
                     L = L + 1
                     If (L <= 2) Then NLIMYX(L) = IP
                     Exit For
@@ -275,6 +293,7 @@ Partial Module SlopeStability
             For J = 1 To NLIMIT
                 INTSCT(LIMIT(J, 1), LIMIT(J, 2), LIMIT(J, 3), LIMIT(J, 4), SURF(IP - 1, 1), SURF(IP - 1, 2), SURF(IP, 1), SURF(IP, 2), XINT, YINT, IL)
                 If (IL <> 0) Then
+                    If Not Composite Then GoTo 2
                     L = L + 1
                     If (L <= 2) Then NLIMYX(L) = IP
                     Exit For
@@ -329,7 +348,9 @@ Partial Module SlopeStability
         TSURF = 1.1 * TSURF
         GoTo 1
 
-40:     If (L = 2) Then
+40:     If Not Composite Then
+            NSURF = IP
+        ElseIf (L = 2) Then
             NSURF = IP
             ' The first crossing segment has its end point moved onto the limiting line. The
             ' second has its start point moved onto it.

@@ -7,25 +7,6 @@ Imports System.Drawing.Drawing2D
 Partial Public Class VSMain
     Inherits System.Windows.Forms.Form
 
-    Dim LastX As Single
-    Dim LastY As Single      ' last mouse position 
-
-    Public canvas As ShapeContainer
-    Dim ButtonColorCode() As Integer
-    Dim XStart As Single
-    Dim YStart As Single
-    Dim Orth As Boolean
-    Dim IMouseDown As Boolean
-    Dim IMove As Boolean
-
-    Friend WithEvents CoordinateT As System.Windows.Forms.TextBox
-    Friend WithEvents CoordinateL As System.Windows.Forms.Label
-    Friend WithEvents PanelP As System.Windows.Forms.PictureBox
-    Friend WithEvents Picture3 As System.Windows.Forms.PictureBox
-    Friend WithEvents Picture4 As System.Windows.Forms.PictureBox
-    Friend WithEvents Label5 As System.Windows.Forms.Label
-    Friend WithEvents Label11 As System.Windows.Forms.Label
-    Friend WithEvents Material_Label4 As System.Windows.Forms.Label
 
     Public Sub RulerDraw()
         ' Draw the ruler and grids 

@@ -27,6 +27,8 @@ Partial Class frmFEMCal
         Me.TextBox1 = New System.Windows.Forms.TextBox()
         Me.TextBox2 = New System.Windows.Forms.TextBox()
         Me.TextBox3 = New System.Windows.Forms.TextBox()
+        Me.TextBox4 = New System.Windows.Forms.TextBox()
+        Me.Label19 = New System.Windows.Forms.Label()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.Button1 = New System.Windows.Forms.Button()
         Me.Label1 = New System.Windows.Forms.Label()
@@ -203,6 +205,25 @@ Partial Class frmFEMCal
         Me.Label18.Size = New System.Drawing.Size(0, 13)
         Me.Label18.TabIndex = 26
         '
+        'TextBox4
+        '
+        Me.TextBox4.Location = New System.Drawing.Point(70, 111)
+        Me.TextBox4.Name = "TextBox4"
+        Me.TextBox4.Size = New System.Drawing.Size(90, 20)
+        Me.TextBox4.TabIndex = 5
+        Me.TextBox4.Text = "200"
+        Me.ToolTip1.SetToolTip(Me.TextBox4, "NITER")
+        '
+        'Label19
+        '
+        Me.Label19.AutoSize = True
+        Me.Label19.Location = New System.Drawing.Point(120, 388)
+        Me.Label19.Name = "Label19"
+        Me.Label19.Size = New System.Drawing.Size(19, 13)
+        Me.Label19.TabIndex = 27
+        Me.Label19.Text = "FS"
+        Me.Label19.Visible = False
+        '
         'Label20
         '
         Me.Label20.AutoSize = True
@@ -232,6 +253,8 @@ Partial Class frmFEMCal
         Me.Controls.Add(Me.Label9)
         Me.Controls.Add(Me.Label20)
         Me.Controls.Add(Me.Label18)
+        Me.Controls.Add(Me.Label19)
+        Me.Controls.Add(Me.TextBox4)
         Me.Controls.Add(Me.Label15)
         Me.Controls.Add(Me.Label16)
         Me.Controls.Add(Me.Label14)
@@ -261,6 +284,8 @@ Partial Class frmFEMCal
     Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
     Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
     Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox4 As System.Windows.Forms.TextBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents Label1 As System.Windows.Forms.Label

@@ -1,0 +1,4 @@
+' Dialog that lays out a vertical array of soil nails / anchors (read by NailArrayPro).
+Public Class NailArray
+
+End Class

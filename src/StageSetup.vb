@@ -1,0 +1,4 @@
+' Dialog that defines the staged excavation (soil layers, supports, stages).
+Public Class StageSetup
+
+End Class

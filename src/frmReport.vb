@@ -1,0 +1,4 @@
+' Report viewer for the report named by Reports.strReport.
+Public Class frmReport
+
+End Class

@@ -1,0 +1,4 @@
+' Tunnel cross-section (lining) generator.
+Public Class frmTunnel
+
+End Class

@@ -1,0 +1,4 @@
+' Transient / free-surface seepage run dialog; TimeStep() writes Label1 and enables Button2.
+Public Class frmUnsaturated
+
+End Class
