@@ -412,7 +412,7 @@ Partial Public Class VSMain
 
         Control2(16) += 1
     End Sub
-    Private Sub CoordinateT_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub CoordinateT_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CoordinateT.KeyDown
         ' Any error, including input with no space, ends at L0 with no message.
         On Error GoTo L0
 

@@ -173,18 +173,18 @@ Partial Public Class VSMain
         frmAnalysis.Show()
 
     End Sub
-    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         MSE1()
     End Sub
-    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         frmGravityWall.ShowDialog()
     End Sub
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         MSE1_1()
     End Sub
 
 
-    Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
         ' ReDim without Preserve zeroes all seepage grids, so every run starts empty. The bounds
         ' are upper indices, e.g. FlowCell is 204 x 204 x 7.
         ReDim FlowCell(203, 203, 6), FlowCell2(53, 53), Flowcell4(1616, 1616, 1), ContourLine(10000, 1)
@@ -192,7 +192,7 @@ Partial Public Class VSMain
         ISeep = 3
         frmUnsaturated.Show()
     End Sub
-    Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button15.Click
         ReDim FlowCell(203, 203, 6), FlowCell2(53, 53), Flowcell4(1616, 1616, 1), ContourLine(10000, 1)
         Control(20) = 13
         IFlow = 3
@@ -201,7 +201,7 @@ Partial Public Class VSMain
         ' This mode runs the solver at once instead of opening the unsaturated form.
         Flow_Main6()
     End Sub
-    Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click
         ReDim FlowCell(203, 203, 6), FlowCell2(53, 53), Flowcell4(1616, 1616, 1), ContourLine(10000, 1)
         Control(20) = 12
         IFlow = 1
@@ -209,7 +209,7 @@ Partial Public Class VSMain
         frmUnsaturated.Show()
     End Sub
 
-    Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
         RulerDraw()
         If Control(20) = 3 Then SingleF()
         If Control2(2) > 0 Then WallDraw()
@@ -293,7 +293,7 @@ Partial Public Class VSMain
         End If
         STABLFileExport()
     End Sub
-    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
 
         ' Opens the chosen recent file. If OpenFilePro2 sets Flag2, the flag is cleared and
         ' OpenFilePro1 runs with the same FileType.
@@ -428,7 +428,7 @@ Partial Public Class VSMain
         Shore1.ShowDialog()
     End Sub
 
-    Private Sub Button70_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button70_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button70.Click
         ' Any error, including a missing table or row, leaves the handler silently.
         On Error GoTo L0
         Dim MyCommandBuilder As New OleDb.OleDbCommandBuilder(daLicense)
@@ -438,6 +438,9 @@ Partial Public Class VSMain
         MsgBox("Please re-start Visual Slope")
         Stop
 L0:     Exit Sub
+    End Sub
+    Private Sub TextBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyDown
+        If e.KeyCode = Keys.Enter Then Button70_Click(sender, e)
     End Sub
     Private Sub UsersManualToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Errors such as a missing file or no PDF viewer are swallowed.
@@ -513,7 +516,7 @@ L0:     Exit Sub
         frmTunnel.Show()
     End Sub
 
-    Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
         Dim ICheck As Integer
         ' The prompt appears only when Control(20) is not 10. MsgBox returns 6 for Yes, so any
         ' other answer cancels.

@@ -246,7 +246,7 @@ Partial Public Class VSMain
         PanelP.Cursor = System.Windows.Forms.Cursors.Cross : ButtonCol() : Label5.Visible = False
         LineType = 26
     End Sub
-    Private Sub FileAndSettingToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FileAndSettingToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FileAndSettingToolStripMenuItem.Click
         ' Each of the six menu handlers shows and enables exactly one strip and highlights its own
         ' menu item. A new strip has to be added to all six.
         ToolStrip2.Visible = True
@@ -269,7 +269,7 @@ Partial Public Class VSMain
         FEMToolStripMenuItem.BackColor = System.Drawing.SystemColors.Control
     End Sub
 
-    Private Sub MaterialToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MaterialToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MaterialToolStripMenuItem.Click
         ToolStrip2.Visible = False
         ToolStrip3.Visible = True
         ToolStrip4.Visible = False
@@ -290,7 +290,7 @@ Partial Public Class VSMain
         FEMToolStripMenuItem.BackColor = System.Drawing.SystemColors.Control
     End Sub
 
-    Private Sub ModelToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ModelToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ModelToolStripMenuItem.Click
         ToolStrip2.Visible = False
         ToolStrip3.Visible = False
         ToolStrip4.Visible = True
@@ -311,7 +311,7 @@ Partial Public Class VSMain
         FEMToolStripMenuItem.BackColor = System.Drawing.SystemColors.Control
     End Sub
 
-    Private Sub GeneratorsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GeneratorsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GeneratorsToolStripMenuItem.Click
         ToolStrip2.Visible = False
         ToolStrip3.Visible = False
         ToolStrip4.Visible = False
@@ -332,7 +332,7 @@ Partial Public Class VSMain
         FEMToolStripMenuItem.BackColor = System.Drawing.SystemColors.Control
     End Sub
 
-    Private Sub HelpToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HelpToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpToolStripMenuItem1.Click
         ToolStrip2.Visible = False
         ToolStrip3.Visible = False
         ToolStrip4.Visible = False
@@ -353,7 +353,7 @@ Partial Public Class VSMain
         FEMToolStripMenuItem.BackColor = System.Drawing.SystemColors.Control
     End Sub
 
-    Private Sub FEMToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FEMToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FEMToolStripMenuItem.Click
         ToolStrip2.Visible = False
         ToolStrip3.Visible = False
         ToolStrip4.Visible = False
@@ -374,11 +374,11 @@ Partial Public Class VSMain
         FEMToolStripMenuItem.BackColor = System.Drawing.SystemColors.ActiveCaption
     End Sub
 
-    Private Sub ToolStripExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripExit.Click
         Me.Close()
     End Sub
 
-    Private Sub ToolStripNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripNew.Click
         ButtonColorCode(0) = 1
         OpenNewPro()
         PanelP.Cursor = System.Windows.Forms.Cursors.Arrow : ButtonCol() : LineType = 0
@@ -646,7 +646,7 @@ line:
 
     End Sub
 
-    Private Sub Button10_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Button10_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button10.Click
         ' Control(20) and IFlow are set before Freezing_Main is called.
         Control(20) = 8
         IFlow = 0

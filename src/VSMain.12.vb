@@ -8,7 +8,7 @@ Partial Public Class VSMain
     ''' FEM. Any other type asks for confirmation, and only Yes (6 from a Yes/No box, style 4)
     ''' continues.
     ''' </summary>
-    Private Sub Button11_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button11_Click(sender As System.Object, e As System.EventArgs) Handles Button11.Click
 
 
         If Control(20) <> 9 Then
@@ -192,7 +192,7 @@ L0:
     End Sub
 
 
-    Private Sub Button19_Click_1(sender As System.Object, e As System.EventArgs)
+    Private Sub Button19_Click_1(sender As System.Object, e As System.EventArgs) Handles Button19.Click
         ' A zero in Control(3) means no elevation-view dewatering problem is set up, which is what
         ' the message says.
         If Control(3) = 0 Then
@@ -228,7 +228,7 @@ L0:
 
     End Sub
 
-    Private Sub Timer1_Tick(sender As System.Object, e As System.EventArgs)
+    Private Sub Timer1_Tick(sender As System.Object, e As System.EventArgs) Handles Timer1.Tick
         Key1()
     End Sub
 
@@ -238,7 +238,7 @@ L0:
     ''' Out then in does not return exactly: 0..1000 goes to -50..1050 (w=50), then to 5..995
     ''' (w=55).
     ''' </summary>
-    Private Sub VSMain_MouseWheel(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub VSMain_MouseWheel(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel
         Dim w As Single
         Dim h As Single
         w = CSng((X1 - X0) * 0.05)
@@ -271,11 +271,15 @@ L0:
         Y11 = Y1
     End Sub
 
-    Private Sub ToolStripButton1_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripButton15_WaterPressure(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton15.Click
+        ' FEM2D applies the water pressures only while the caption reads "Water Press. On".
+        If ToolStripButton15.Text = "Water Press. On" Then ToolStripButton15.Text = "Water Press. Off" Else ToolStripButton15.Text = "Water Press. On"
+    End Sub
+    Private Sub ToolStripButton1_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton1.Click
         frmImageTrace.Show()
     End Sub
 
-    Private Sub ToolStripButton3_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripButton3_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton3.Click
         If Control(11) = 0 Then
             MsgBox("No line to output")
             Exit Sub
@@ -283,7 +287,7 @@ L0:
         STABLFileExport()
     End Sub
 
-    Private Sub OpenStablFile_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub OpenStablFile_Click(sender As System.Object, e As System.EventArgs) Handles OpenStablFile.Click
         ButtonColorCode(1) = 1
         PanelP.Cursor = Cursors.Arrow
         ButtonCol()
@@ -293,15 +297,15 @@ L0:
 
     End Sub
 
-    Private Sub ToolStripButton2_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripButton2_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton2.Click
         Call PileArray.ShowDialog()
     End Sub
 
-    Private Sub ToolStripButton4_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripButton4_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton4.Click
         Boundary_Lines()
     End Sub
 
-    Private Sub ToolStripButton5_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripButton5_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton5.Click
         ButtonColorCode(10) = 1
         PanelP.Cursor = Cursors.Cross
         ButtonCol()
@@ -309,7 +313,7 @@ L0:
         LineType = 29
     End Sub
 
-    Private Sub ToolStripButton6_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripButton6_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton6.Click
         LineType = 30
 
         PanelP.Cursor = Cursors.Arrow
@@ -349,7 +353,7 @@ L0:
         DEFORMDRAW(0)
     End Sub
 
-    Private Sub ToolStripButton9_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripButton9_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton9.Click
         Me.Cursor = Cursors.WaitCursor
 
         FEM2DReport()
@@ -394,7 +398,7 @@ L0:
 
     End Sub
 
-    Private Sub ToolStripButton10_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripButton10_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton10.Click
         ' Starts a discharge-line pick. The line and its end markers stay hidden and this button
         ' stays disabled until the pick finishes.
         LineType = 21
@@ -425,7 +429,7 @@ L0:
 
     End Sub
 
-    Private Sub ToolStripButton12_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripButton12_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton12.Click
         ' The button text is the state. ResetOn is True while it reads 位移归零 and False while it
         ' reads 累计位移, so changing either string breaks the toggle.
         If ToolStripButton12.Text = "累计位移" Then
@@ -437,7 +441,7 @@ L0:
         End If
     End Sub
 
-    Private Sub ToolStripButton14_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripButton14_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton14.Click
 
         PanelP.Cursor = Cursors.Cross
         ButtonCol()
@@ -448,7 +452,7 @@ L0:
         ActiveOn = 2
     End Sub
 
-    Private Sub ToolStripButton13_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripButton13_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton13.Click
         PanelP.Cursor = Cursors.Cross
         ButtonCol()
 
@@ -458,7 +462,7 @@ L0:
         ActiveOn = 1
     End Sub
 
-    Private Sub ToolStripButton8_Click_1(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripButton8_Click_1(sender As System.Object, e As System.EventArgs) Handles ToolStripButton8.Click
 
 
         Control(20) = 29
@@ -477,7 +481,7 @@ L0:
         FILLCELL3(2)
     End Sub
 
-    Private Sub ToolStripComboBox2_SelectedIndexChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripComboBox2_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles ToolStripComboBox2.SelectedIndexChanged
         Dim AnswerI As Integer
 
         ' Control(10) greater than 0 means piles exist. Including them uses the arguments 9, 10,
@@ -498,7 +502,7 @@ L0:
         End If
     End Sub
 
-    Private Sub ToolStripComboBox1_SelectedIndexChanged1(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripComboBox1_SelectedIndexChanged1(sender As System.Object, e As System.EventArgs) Handles ToolStripComboBox1.SelectedIndexChanged
         frmAnalysis.Close()
         Clear()
         ReLabel()
@@ -557,13 +561,13 @@ L0:
 
 
 
-    Private Sub CurveLine_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub CurveLine_Click(sender As System.Object, e As System.EventArgs) Handles CurveLine.Click
 
         frmLineGenerator.ShowDialog()
 
     End Sub
 
-    Private Sub ToolStripButton7_Click_4(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripButton7_Click_4(sender As System.Object, e As System.EventArgs) Handles ToolStripButton7.Click
         Dim ICommand As System.Data.OleDb.OleDbCommandBuilder
         Dim NPicture As Integer
         Dim NScale2 As Integer
@@ -596,7 +600,7 @@ L0:
     End Sub
 
 
-    Private Sub ToolStripButton11_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripButton11_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton11.Click
         PanelP.Cursor = Cursors.Cross
         ButtonCol()
 
@@ -606,55 +610,55 @@ L0:
         ActiveOn = 6
     End Sub
 
-    Private Sub CircularFailureToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub CircularFailureToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles CircularFailureToolStripMenuItem.Click
         frmAnalysis.Show()
     End Sub
 
-    Private Sub TranslationalFailureToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub TranslationalFailureToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles TranslationalFailureToolStripMenuItem.Click
         frmAnalysis.Show()
     End Sub
 
-    Private Sub SlopeUnderSeepageToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub SlopeUnderSeepageToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles SlopeUnderSeepageToolStripMenuItem.Click
         frmAnalysis.CheckBox5.Checked = True
         frmAnalysis.Show()
     End Sub
 
-    Private Sub SoilNailingToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub SoilNailingToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles SoilNailingToolStripMenuItem.Click
         frmAnalysis.Show()
     End Sub
 
-    Private Sub ReinforcedSlopeToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ReinforcedSlopeToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ReinforcedSlopeToolStripMenuItem.Click
         frmAnalysis.Show()
     End Sub
 
-    Private Sub RetainingPileToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub RetainingPileToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles RetainingPileToolStripMenuItem.Click
         frmAnalysis.CheckBox3.Checked = True
         frmAnalysis.CheckBox4.Checked = True
         frmAnalysis.Show()
     End Sub
 
-    Private Sub UnreinforcedWallToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub UnreinforcedWallToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles UnreinforcedWallToolStripMenuItem.Click
 
         MSE1_1()
 
     End Sub
 
-    Private Sub MSEWallToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub MSEWallToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles MSEWallToolStripMenuItem.Click
         MSE1()
     End Sub
 
-    Private Sub GravityWallToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub GravityWallToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles GravityWallToolStripMenuItem.Click
         frmGravityWall.ShowDialog()
     End Sub
 
-    Private Sub FreezingConstructionToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub FreezingConstructionToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles FreezingConstructionToolStripMenuItem.Click
 
         Control(20) = 8
         IFlow = 0
         Freezing_Main()
     End Sub
 
-    Private Sub ShoringDesignToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ShoringDesignToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ShoringDesignToolStripMenuItem.Click
 
         If Control(20) <> 9 Then
             Dim Answer2 As Integer
@@ -681,7 +685,7 @@ L0:
         Shore.Show()
     End Sub
 
-    Private Sub TunnelLiningDesignToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub TunnelLiningDesignToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles TunnelLiningDesignToolStripMenuItem.Click
 
         If Control(20) <> 10 Then
             Dim Answer3 As Integer
@@ -700,7 +704,7 @@ L0:
         End If
     End Sub
 
-    Private Sub PhreaticLineAnalysisToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub PhreaticLineAnalysisToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles PhreaticLineAnalysisToolStripMenuItem.Click
         ' ReDim without Preserve discards any earlier grid, so each seepage run starts from empty
         ' arrays.
         ReDim FlowCell(203, 203, 6)
@@ -937,7 +941,7 @@ L0:
         End Select
     End Sub
 
-    Private Sub Button3_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button3_Click(sender As System.Object, e As System.EventArgs) Handles Button3.Click
 
         frmRainfall.Show()
 

@@ -5,7 +5,7 @@ Partial Public Class VSMain
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub VSMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub VSMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         Dim path As String
 
@@ -35,7 +35,7 @@ Partial Public Class VSMain
     End Sub
 
 
-    Private Sub VSMaiwn_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub VSMaiwn_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         TempName = "NewFile.szz"

@@ -146,7 +146,7 @@ BadHandel:
     End Sub
 
 
-    Private Sub PanelP_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub PanelP_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles PanelP.MouseDown
         Dim Index As Integer
         Dim I As Integer
         Dim J As Integer
@@ -296,7 +296,7 @@ BadHandel:
     End Sub
 
 
-    Private Sub PanelP_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub PanelP_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles PanelP.MouseMove
         Dim X As Single
         Dim Y As Single
         Dim LineAngle As Single

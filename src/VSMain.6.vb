@@ -6,7 +6,7 @@ Imports System.Math
 Partial Public Class VSMain
     Inherits System.Windows.Forms.Form
 
-    Private Sub PanelP_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub PanelP_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PanelP.MouseUp
         Dim PXX As Single, PYY As Single, PolyInside As Integer, ipoly As Integer, IFound As Boolean, i As Integer, j As Integer
         ' SelectPoint and SelectPoint2 pick within Tol + 5 pixels, so end points are caught within
         ' about 5 pixels.

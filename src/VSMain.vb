@@ -205,41 +205,33 @@ Partial Public Class VSMain
     Dim LastX As Single
     Dim LastY As Single
 
-    ''' <summary>
-    ''' This array, like the other arrays declared below, is Nothing until it is assigned or
-    ''' ReDim'd. Indexing it before then throws NullReferenceException.
-    ''' </summary>
-    Dim TempLine() As Object
+    Dim TempLine(6) As Object
     ''' <summary>
     ''' PowerPacks shapes draw only inside a ShapeContainer. A LineShape appears only after its
     ''' Parent is set to a container such as this one. This field is Public, so code outside the
     ''' form can read and replace it.
     ''' </summary>
-    Public canvas As ShapeContainer
-    ''' <summary>
-    ''' This field stays Nothing until a container is created and assigned. Adding shapes to it
-    ''' before then throws.
-    ''' </summary>
-    Dim canvas3 As ShapeContainer
-    Dim canvas4 As ShapeContainer
+    Public canvas As New ShapeContainer
+    Dim canvas3 As New ShapeContainer
+    Dim canvas4 As New ShapeContainer
     ''' <summary>
     ''' ReDim without Preserve throws away the label references held here. Labels already added to a
     ''' Controls collection stay on screen until they are removed from it.
     ''' </summary>
-    Public SoilLabel() As Label
-    Public RemarkLabel() As Label
+    Public SoilLabel(100) As Label
+    Public RemarkLabel(30) As Label
     Dim sSave As Boolean
     Dim TempName As String
-    Dim ToolButtons() As ToolStripButton
-    Dim ButtonColorCode() As Integer
-    Dim ButtonColor() As System.Drawing.Color
+    Dim ToolButtons(40) As ToolStripButton
+    Dim ButtonColorCode(24) As Integer
+    Dim ButtonColor(1) As System.Drawing.Color
 
 
     Dim XStart As Single
     Dim YStart As Single
     Dim XEnd As Single
     Dim YEnd As Single
-    Dim StableButton() As Button
+    Dim StableButton(5) As Button
     Dim Orth As Boolean
     ''' <summary>
     ''' Boolean fields start at False, so the first mouse event sees both of these flags cleared

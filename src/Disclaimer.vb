@@ -1,0 +1,3 @@
+' First-run disclaimer shown at start-up.
+Public Class Disclaimer
+End Class

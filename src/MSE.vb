@@ -1,0 +1,4 @@
+' MSE: edit one segmental wall block (WallName/WallProp row Jselected).
+Public Class MSE
+
+End Class

@@ -1,0 +1,4 @@
+' Nail: edit one soil nail / anchor / strut (NailName/NailProp row Jselected).
+Public Class Nail
+
+End Class

@@ -1,0 +1,3 @@
+' About box: program name, version and licence number.
+Public Class frmAbout
+End Class

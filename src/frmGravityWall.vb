@@ -1,0 +1,4 @@
+' frmGravityWall: gravity retaining wall design dialog.
+Public Class frmGravityWall
+
+End Class
