@@ -190,7 +190,7 @@ Partial Module Module1
         Next
         W.WriteLine(One_Line_String(8))
         For J = 0 To 8
-            CString(J) = Str(WFs(0, J))
+            CString(J) = Str(WFs(1, J))
         Next
         W.WriteLine(One_Line_String(8))
         ' Addition is written as 20 lines of 10 values (indices 0 to 199), and AdditionName as 10

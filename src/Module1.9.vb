@@ -620,7 +620,7 @@ L0:
                         MsgBox("Parameters are not assigned to a geogrid line.", MsgBoxStyle.OkOnly, "Error Infomation") : ErInfo = 1
                     End If
                 Case 4
-                    ILL = LineInfo(IT, 5)
+                    ILL = LineInfo(IT, 5) - 1
                     If (LoadInfo(ILL, 1) = 1) Then
                         MsgBox("Load intensity is not assigned.", MsgBoxStyle.OkOnly, "Error Infomation") : ErInfo = 1
                     End If

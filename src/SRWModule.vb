@@ -247,7 +247,7 @@ Module SRWModule
                         ErInfo = 1
                     End If
                 Case 4
-                    K = LineInfo(I, 5)
+                    K = LineInfo(I, 5) - 1
 
                     If LoadInfo(K, 1) = 1 Then
                         MsgBox("荷载强度没设置", , "Error Infomation")

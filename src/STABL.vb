@@ -92,13 +92,13 @@ Module STABL
                         Control(4) = Control(4) + 1
                     Next
                 Case "WATER"
-                    J = Control(11)
                     InputString2 = objReader.ReadLine() : Get_Text0(InputString2, 2)
                     K = Val(CString(0))
 
                     For I = 1 To K
                         InputString = objReader.ReadLine()
                         num = Val(InputString)
+                        J = Control(11)
                         ' Each water surface lists num points but makes only num - 1 rows. The
                         ' first num - 1 points are read here as row start points, and the last
                         ' point is read separately below.
@@ -125,8 +125,8 @@ Module STABL
                     Next I
                 Case "EQUAKE"
                     InputString = objReader.ReadLine() : Get_Text0(InputString, 3)
-                    SeismicInfo(0) = Val(CString(0))
-                    SeismicInfo(1) = Val(CString(1))
+                    SeismicInfo(1) = Val(CString(0))
+                    SeismicInfo(0) = Val(CString(1))
                     SeismicInfo(2) = Val(CString(2))
                 Case "CIRCL2"
                     InputString = objReader.ReadLine() : Get_Text0(InputString, 2)
@@ -240,7 +240,7 @@ eHandler:
         On Error GoTo eHandler
 
         Dim objReader As New StreamReader(TempFilename), I As Integer, InputString As String
-        Units(0) = "ft" : Units(1) = "bl"
+        Units(0) = "ft" : Units(1) = "lb"
         Setting.Units_Setting()
         X0 = 0 : Y0 = 0
 
@@ -428,19 +428,19 @@ eHandler:
         TempString2 = TempString2 & JobID(1)
         TempString2 = TextLength(TempString2, 84)
 
-        TempString3 = "SOIL"
+        TempString3 = "SOIL  "
 
         For J = 0 To Control(18) - 1
             SoilName(J) = Trim(SoilName(J))
             Temp(J) = SoilName(J)
             Temp(J) = TextLength(Temp(J), 8)
-            TempString3 = TempString3 & "     " & Temp(J)
+            TempString3 = TempString3 & Temp(J)
         Next
 
         OutputFile.WriteLine(TempString)
         OutputFile.WriteLine(TempString2)
 
-        CString(0) = NL1 : CString(1) = NTL1
+        CString(0) = NL1 : CString(1) = Control(0)
         OutputFile.WriteLine(One_Line_String2(1))
 
         For I = 0 To NL1 - 1
@@ -510,8 +510,8 @@ eHandler:
                         OutputFile.WriteLine(One_Line_String2(1))
                         SI = SI + 1
                     Next
-                    CString(0) = Format(LineInfo(SI, 3) - X0, "0.#0")
-                    CString(1) = Format(LineInfo(SI, 4) - Y0, "0.#0")
+                    CString(0) = Format(LineInfo(SI - 1, 3) - X0, "0.#0")
+                    CString(1) = Format(LineInfo(SI - 1, 4) - Y0, "0.#0")
                     OutputFile.WriteLine(One_Line_String2(1))
                 End If
             Next I
@@ -571,12 +571,10 @@ eHandler:
             OutputFile.WriteLine(One_Line_String2(1))
 
             For I = SI To SI + Control(5) - 1
-                OutputFile.WriteLine(Str(NWaterPoints(I) + 1))
-
-                CString(0) = Format(LineInfo(SK, 1) - X0, "0.#0")
-                CString(1) = Format(LineInfo(SK, 2) - Y0, "0.#0")
-                CString(2) = Format(LineInfo(SK, 3) - X0, "0.#0")
-                CString(3) = Format(LineInfo(SK, 4) - Y0, "0.#0")
+                CString(0) = Format(LineInfo(I, 1) - X0, "0.#0")
+                CString(1) = Format(LineInfo(I, 2) - Y0, "0.#0")
+                CString(2) = Format(LineInfo(I, 3) - X0, "0.#0")
+                CString(3) = Format(LineInfo(I, 4) - Y0, "0.#0")
                 OutputFile.WriteLine(One_Line_String2(3))
             Next
 
@@ -874,7 +872,7 @@ eHandler:
                 C = C & " "
             Next
         Else
-            C = Microsoft.VisualBasic.Left(C, 40)
+            C = Microsoft.VisualBasic.Left(C, I)
         End If
 
         Return C
