@@ -232,7 +232,7 @@ Partial Module Module1
         Next
 
         For i = 0 To 15
-            PartialF(0) = 1
+            PartialF(i) = 1
         Next
 
 

@@ -176,6 +176,7 @@ Partial Module SlopeStability
         ' point and the left extension can append beyond it; the block below reverses the order to
         ' left to right.
         For N = 1 To NGRID
+            X = Random()
             SURF(L, 1) = XL(N) + (XR(N) - XL(N)) * X
             ' The vertical offset is uniform within plus or minus WIDTH/2 around the segment line,
             ' the same band Block checks against the ground.

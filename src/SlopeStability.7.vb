@@ -279,6 +279,7 @@ Partial Module SlopeStability
                 FS = PM / SUMB
             End If
         ElseIf (AnalysisMethod = "Transfer Coefficiet Method") Then
+            FS = PM / SUMB
             If NSLPILE > 0 Then
                 SUMTH = PM - PM0
             End If

@@ -77,6 +77,40 @@ Partial Class frmAnalysis
         Me.Column7 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Column8 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Column9 = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.Button9 = New System.Windows.Forms.Button()
+        Me.Button10 = New System.Windows.Forms.Button()
+        Me.Button11 = New System.Windows.Forms.Button()
+        Me.Button12 = New System.Windows.Forms.Button()
+        Me.Button14 = New System.Windows.Forms.Button()
+        Me.Button15 = New System.Windows.Forms.Button()
+        Me.GroupBox5 = New System.Windows.Forms.GroupBox()
+        Me.Label28 = New System.Windows.Forms.Label()
+        Me.ComboBox1 = New System.Windows.Forms.ComboBox()
+        Me.Label29 = New System.Windows.Forms.Label()
+        Me.ComboBox2 = New System.Windows.Forms.ComboBox()
+        Me.Label30 = New System.Windows.Forms.Label()
+        Me.TextBox1 = New System.Windows.Forms.TextBox()
+        Me.CheckBox1 = New System.Windows.Forms.CheckBox()
+        Me.CheckBox7 = New System.Windows.Forms.CheckBox()
+        Me.CheckBox8 = New System.Windows.Forms.CheckBox()
+        Me.Label31 = New System.Windows.Forms.Label()
+        Me.TextBox2 = New System.Windows.Forms.TextBox()
+        Me.Label32 = New System.Windows.Forms.Label()
+        Me.TextBox3 = New System.Windows.Forms.TextBox()
+        Me.Label33 = New System.Windows.Forms.Label()
+        Me.TextBox4 = New System.Windows.Forms.TextBox()
+        Me.Button1 = New System.Windows.Forms.Button()
+        Me.Button2 = New System.Windows.Forms.Button()
+        Me.Button3 = New System.Windows.Forms.Button()
+        Me.GroupBox6 = New System.Windows.Forms.GroupBox()
+        Me.Label34 = New System.Windows.Forms.Label()
+        Me.TextBox8 = New System.Windows.Forms.TextBox()
+        Me.DataGridView1 = New System.Windows.Forms.DataGridView()
+        Me.Column10 = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.Column11 = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.Column12 = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.Column13 = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.Column14 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.GroupBox1.SuspendLayout()
         Me.GroupBox2.SuspendLayout()
         Me.GroupBox3.SuspendLayout()
@@ -85,6 +119,9 @@ Partial Class frmAnalysis
         Me.TabControl1.SuspendLayout()
         Me.TabPage1.SuspendLayout()
         Me.TabPage2.SuspendLayout()
+        Me.GroupBox5.SuspendLayout()
+        Me.GroupBox6.SuspendLayout()
+        CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.DataGridView2, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.DataGridView3, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.DataGridView4, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -147,6 +184,11 @@ Partial Class frmAnalysis
         Me.GroupBox2.Controls.Add(Me.TextBox12)
         Me.GroupBox2.Controls.Add(Me.Label6)
         Me.GroupBox2.Controls.Add(Me.TextBox5)
+        Me.GroupBox2.Controls.Add(Me.Button9)
+        Me.GroupBox2.Controls.Add(Me.Button10)
+        Me.GroupBox2.Controls.Add(Me.Button11)
+        Me.GroupBox2.Controls.Add(Me.Button12)
+        Me.GroupBox2.Controls.Add(Me.Button14)
         Me.GroupBox2.Location = New System.Drawing.Point(12, 130)
         Me.GroupBox2.Name = "GroupBox2"
         Me.GroupBox2.Size = New System.Drawing.Size(360, 115)
@@ -159,19 +201,19 @@ Partial Class frmAnalysis
         Me.Label1.Size = New System.Drawing.Size(55, 13)
         Me.Label1.TabIndex = 0
         Me.Label1.Text = "起始段 X:"
-        Me.Xcoord_0.Location = New System.Drawing.Point(110, 24)
+        Me.Xcoord_0.Location = New System.Drawing.Point(80, 24)
         Me.Xcoord_0.Name = "Xcoord_0"
-        Me.Xcoord_0.Size = New System.Drawing.Size(80, 20)
+        Me.Xcoord_0.Size = New System.Drawing.Size(70, 20)
         Me.Xcoord_0.TabIndex = 1
         Me.Label2.AutoSize = True
-        Me.Label2.Location = New System.Drawing.Point(201, 27)
+        Me.Label2.Location = New System.Drawing.Point(198, 27)
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(13, 13)
         Me.Label2.TabIndex = 2
         Me.Label2.Text = "至"
-        Me.Xcoord_1.Location = New System.Drawing.Point(225, 24)
+        Me.Xcoord_1.Location = New System.Drawing.Point(218, 24)
         Me.Xcoord_1.Name = "Xcoord_1"
-        Me.Xcoord_1.Size = New System.Drawing.Size(80, 20)
+        Me.Xcoord_1.Size = New System.Drawing.Size(70, 20)
         Me.Xcoord_1.TabIndex = 3
         Me.Label3.AutoSize = True
         Me.Label3.Location = New System.Drawing.Point(15, 54)
@@ -179,19 +221,19 @@ Partial Class frmAnalysis
         Me.Label3.Size = New System.Drawing.Size(55, 13)
         Me.Label3.TabIndex = 4
         Me.Label3.Text = "终止段 X:"
-        Me.Xcoord_2.Location = New System.Drawing.Point(110, 51)
+        Me.Xcoord_2.Location = New System.Drawing.Point(80, 51)
         Me.Xcoord_2.Name = "Xcoord_2"
-        Me.Xcoord_2.Size = New System.Drawing.Size(80, 20)
+        Me.Xcoord_2.Size = New System.Drawing.Size(70, 20)
         Me.Xcoord_2.TabIndex = 5
         Me.Label4.AutoSize = True
-        Me.Label4.Location = New System.Drawing.Point(201, 54)
+        Me.Label4.Location = New System.Drawing.Point(198, 54)
         Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(13, 13)
         Me.Label4.TabIndex = 6
         Me.Label4.Text = "至"
-        Me.Xcoord_3.Location = New System.Drawing.Point(225, 51)
+        Me.Xcoord_3.Location = New System.Drawing.Point(218, 51)
         Me.Xcoord_3.Name = "Xcoord_3"
-        Me.Xcoord_3.Size = New System.Drawing.Size(80, 20)
+        Me.Xcoord_3.Size = New System.Drawing.Size(70, 20)
         Me.Xcoord_3.TabIndex = 7
         Me.Label5.AutoSize = True
         Me.Label5.Location = New System.Drawing.Point(15, 81)
@@ -199,22 +241,53 @@ Partial Class frmAnalysis
         Me.Label5.Size = New System.Drawing.Size(55, 13)
         Me.Label5.TabIndex = 8
         Me.Label5.Text = "固定点 X:"
-        Me.TextBox12.Location = New System.Drawing.Point(110, 78)
+        Me.TextBox12.Location = New System.Drawing.Point(80, 78)
         Me.TextBox12.Name = "TextBox12"
-        Me.TextBox12.Size = New System.Drawing.Size(80, 20)
+        Me.TextBox12.Size = New System.Drawing.Size(70, 20)
         Me.TextBox12.TabIndex = 9
         Me.Label6.AutoSize = True
-        Me.Label6.Location = New System.Drawing.Point(201, 81)
+        Me.Label6.Location = New System.Drawing.Point(198, 81)
         Me.Label6.Name = "Label6"
         Me.Label6.Size = New System.Drawing.Size(13, 13)
         Me.Label6.TabIndex = 10
         Me.Label6.Text = "Y:"
-        Me.TextBox5.Location = New System.Drawing.Point(225, 78)
+        Me.TextBox5.Location = New System.Drawing.Point(218, 78)
         Me.TextBox5.Name = "TextBox5"
-        Me.TextBox5.Size = New System.Drawing.Size(80, 20)
+        Me.TextBox5.Size = New System.Drawing.Size(70, 20)
         Me.TextBox5.TabIndex = 11
+        Me.Button9.Location = New System.Drawing.Point(152, 23)
+        Me.Button9.Name = "Button9"
+        Me.Button9.Size = New System.Drawing.Size(40, 21)
+        Me.Button9.TabIndex = 12
+        Me.Button9.Text = "拾取"
+        Me.Button9.UseVisualStyleBackColor = True
+        Me.Button10.Location = New System.Drawing.Point(290, 23)
+        Me.Button10.Name = "Button10"
+        Me.Button10.Size = New System.Drawing.Size(40, 21)
+        Me.Button10.TabIndex = 13
+        Me.Button10.Text = "拾取"
+        Me.Button10.UseVisualStyleBackColor = True
+        Me.Button11.Location = New System.Drawing.Point(152, 50)
+        Me.Button11.Name = "Button11"
+        Me.Button11.Size = New System.Drawing.Size(40, 21)
+        Me.Button11.TabIndex = 14
+        Me.Button11.Text = "拾取"
+        Me.Button11.UseVisualStyleBackColor = True
+        Me.Button12.Location = New System.Drawing.Point(290, 50)
+        Me.Button12.Name = "Button12"
+        Me.Button12.Size = New System.Drawing.Size(40, 21)
+        Me.Button12.TabIndex = 15
+        Me.Button12.Text = "拾取"
+        Me.Button12.UseVisualStyleBackColor = True
+        Me.Button14.Location = New System.Drawing.Point(290, 77)
+        Me.Button14.Name = "Button14"
+        Me.Button14.Size = New System.Drawing.Size(40, 21)
+        Me.Button14.TabIndex = 16
+        Me.Button14.Text = "拾取"
+        Me.Button14.UseVisualStyleBackColor = True
         Me.GroupBox3.Controls.Add(Me.DataGridView2)
         Me.GroupBox3.Controls.Add(Me.Button13)
+        Me.GroupBox3.Controls.Add(Me.Button15)
         Me.GroupBox3.Location = New System.Drawing.Point(12, 253)
         Me.GroupBox3.Name = "GroupBox3"
         Me.GroupBox3.Size = New System.Drawing.Size(360, 190)
@@ -241,6 +314,12 @@ Partial Class frmAnalysis
         Me.Button13.Text = "取消拾取"
         Me.Button13.UseVisualStyleBackColor = True
         Me.Button13.Visible = False
+        Me.Button15.Location = New System.Drawing.Point(275, 52)
+        Me.Button15.Name = "Button15"
+        Me.Button15.Size = New System.Drawing.Size(75, 23)
+        Me.Button15.TabIndex = 2
+        Me.Button15.Text = "拾取点"
+        Me.Button15.UseVisualStyleBackColor = True
         Me.GroupBox4.Controls.Add(Me.Label7)
         Me.GroupBox4.Controls.Add(Me.TextBox6)
         Me.GroupBox4.Controls.Add(Me.Label8)
@@ -457,9 +536,164 @@ Partial Class frmAnalysis
         Me.Column8.Name = "Column8"
         Me.Column9.HeaderText = "Control"
         Me.Column9.Name = "Column9"
+        Me.GroupBox5.Controls.Add(Me.Label28)
+        Me.GroupBox5.Controls.Add(Me.ComboBox1)
+        Me.GroupBox5.Controls.Add(Me.Label29)
+        Me.GroupBox5.Controls.Add(Me.ComboBox2)
+        Me.GroupBox5.Controls.Add(Me.Label30)
+        Me.GroupBox5.Controls.Add(Me.TextBox1)
+        Me.GroupBox5.Controls.Add(Me.CheckBox1)
+        Me.GroupBox5.Controls.Add(Me.CheckBox7)
+        Me.GroupBox5.Controls.Add(Me.CheckBox8)
+        Me.GroupBox5.Controls.Add(Me.Label31)
+        Me.GroupBox5.Controls.Add(Me.TextBox2)
+        Me.GroupBox5.Controls.Add(Me.Label32)
+        Me.GroupBox5.Controls.Add(Me.TextBox3)
+        Me.GroupBox5.Controls.Add(Me.Label33)
+        Me.GroupBox5.Controls.Add(Me.TextBox4)
+        Me.GroupBox5.Controls.Add(Me.Button1)
+        Me.GroupBox5.Controls.Add(Me.Button2)
+        Me.GroupBox5.Controls.Add(Me.Button3)
+        Me.GroupBox5.Location = New System.Drawing.Point(766, 12)
+        Me.GroupBox5.Name = "GroupBox5"
+        Me.GroupBox5.Size = New System.Drawing.Size(360, 280)
+        Me.GroupBox5.TabIndex = 6
+        Me.GroupBox5.TabStop = False
+        Me.GroupBox5.Text = "计算设置"
+        Me.Label28.AutoSize = True
+        Me.Label28.Location = New System.Drawing.Point(15, 25)
+        Me.Label28.Name = "Label28"
+        Me.Label28.TabIndex = 0
+        Me.Label28.Text = "计算方法"
+        Me.ComboBox1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBox1.Items.AddRange(New Object() {"Bishop 法", "Janbu 法", "Spencer 法", "Morgenstern-Price 法", "有限元应力法 (FEM)", "传递系数法"})
+        Me.ComboBox1.Location = New System.Drawing.Point(110, 22)
+        Me.ComboBox1.Name = "ComboBox1"
+        Me.ComboBox1.Size = New System.Drawing.Size(235, 21)
+        Me.ComboBox1.TabIndex = 1
+        Me.Label29.AutoSize = True
+        Me.Label29.Location = New System.Drawing.Point(15, 55)
+        Me.Label29.Name = "Label29"
+        Me.Label29.TabIndex = 2
+        Me.Label29.Text = "滑面类型"
+        Me.ComboBox2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBox2.Items.AddRange(New Object() {"圆弧滑面 (网格)", "随机/不规则滑面", "块体滑面", "指定滑面", "沿加筋层直线滑动", "复合滑面 1", "复合滑面 2", "对数螺旋滑面"})
+        Me.ComboBox2.Location = New System.Drawing.Point(110, 52)
+        Me.ComboBox2.Name = "ComboBox2"
+        Me.ComboBox2.Size = New System.Drawing.Size(235, 21)
+        Me.ComboBox2.TabIndex = 3
+        Me.Label30.AutoSize = True
+        Me.Label30.Location = New System.Drawing.Point(15, 85)
+        Me.Label30.Name = "Label30"
+        Me.Label30.TabIndex = 4
+        Me.Label30.Text = "试算滑面数"
+        Me.TextBox1.Location = New System.Drawing.Point(110, 82)
+        Me.TextBox1.Name = "TextBox1"
+        Me.TextBox1.Size = New System.Drawing.Size(70, 20)
+        Me.TextBox1.TabIndex = 5
+        Me.CheckBox1.AutoSize = True
+        Me.CheckBox1.Location = New System.Drawing.Point(15, 112)
+        Me.CheckBox1.Name = "CheckBox1"
+        Me.CheckBox1.TabIndex = 6
+        Me.CheckBox1.Text = "滑面通过固定点"
+        Me.CheckBox1.UseVisualStyleBackColor = True
+        Me.CheckBox7.AutoSize = True
+        Me.CheckBox7.Location = New System.Drawing.Point(185, 112)
+        Me.CheckBox7.Name = "CheckBox7"
+        Me.CheckBox7.TabIndex = 7
+        Me.CheckBox7.Text = "向右滑动"
+        Me.CheckBox7.UseVisualStyleBackColor = True
+        Me.CheckBox8.AutoSize = True
+        Me.CheckBox8.Location = New System.Drawing.Point(15, 140)
+        Me.CheckBox8.Name = "CheckBox8"
+        Me.CheckBox8.TabIndex = 8
+        Me.CheckBox8.Text = "LRFD 极限状态"
+        Me.CheckBox8.UseVisualStyleBackColor = True
+        Me.Label31.AutoSize = True
+        Me.Label31.Location = New System.Drawing.Point(15, 170)
+        Me.Label31.Name = "Label31"
+        Me.Label31.TabIndex = 9
+        Me.Label31.Text = "水平地震系数"
+        Me.TextBox2.Location = New System.Drawing.Point(110, 167)
+        Me.TextBox2.Name = "TextBox2"
+        Me.TextBox2.Size = New System.Drawing.Size(60, 20)
+        Me.TextBox2.TabIndex = 10
+        Me.Label32.AutoSize = True
+        Me.Label32.Location = New System.Drawing.Point(185, 170)
+        Me.Label32.Name = "Label32"
+        Me.Label32.TabIndex = 11
+        Me.Label32.Text = "竖向地震系数"
+        Me.TextBox3.Location = New System.Drawing.Point(285, 167)
+        Me.TextBox3.Name = "TextBox3"
+        Me.TextBox3.Size = New System.Drawing.Size(60, 20)
+        Me.TextBox3.TabIndex = 12
+        Me.Label33.AutoSize = True
+        Me.Label33.Location = New System.Drawing.Point(15, 200)
+        Me.Label33.Name = "Label33"
+        Me.Label33.TabIndex = 13
+        Me.Label33.Text = "CAVT"
+        Me.TextBox4.Location = New System.Drawing.Point(110, 197)
+        Me.TextBox4.Name = "TextBox4"
+        Me.TextBox4.Size = New System.Drawing.Size(60, 20)
+        Me.TextBox4.TabIndex = 14
+        Me.Button1.Location = New System.Drawing.Point(15, 235)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Size = New System.Drawing.Size(100, 28)
+        Me.Button1.TabIndex = 15
+        Me.Button1.Text = "计算"
+        Me.Button1.UseVisualStyleBackColor = True
+        Me.Button2.Location = New System.Drawing.Point(130, 235)
+        Me.Button2.Name = "Button2"
+        Me.Button2.Size = New System.Drawing.Size(100, 28)
+        Me.Button2.TabIndex = 16
+        Me.Button2.Text = "打印图形"
+        Me.Button2.UseVisualStyleBackColor = True
+        Me.Button3.Location = New System.Drawing.Point(245, 235)
+        Me.Button3.Name = "Button3"
+        Me.Button3.Size = New System.Drawing.Size(100, 28)
+        Me.Button3.TabIndex = 17
+        Me.Button3.Text = "报告"
+        Me.Button3.UseVisualStyleBackColor = True
+        Me.GroupBox6.Controls.Add(Me.Label34)
+        Me.GroupBox6.Controls.Add(Me.TextBox8)
+        Me.GroupBox6.Controls.Add(Me.DataGridView1)
+        Me.GroupBox6.Location = New System.Drawing.Point(766, 300)
+        Me.GroupBox6.Name = "GroupBox6"
+        Me.GroupBox6.Size = New System.Drawing.Size(360, 316)
+        Me.GroupBox6.TabIndex = 7
+        Me.GroupBox6.TabStop = False
+        Me.GroupBox6.Text = "块体滑面"
+        Me.Label34.AutoSize = True
+        Me.Label34.Location = New System.Drawing.Point(15, 25)
+        Me.Label34.Name = "Label34"
+        Me.Label34.TabIndex = 0
+        Me.Label34.Text = "试算滑面数"
+        Me.TextBox8.Location = New System.Drawing.Point(110, 22)
+        Me.TextBox8.Name = "TextBox8"
+        Me.TextBox8.Size = New System.Drawing.Size(70, 20)
+        Me.TextBox8.TabIndex = 1
+        Me.DataGridView1.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.Column10, Me.Column11, Me.Column12, Me.Column13, Me.Column14})
+        Me.DataGridView1.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
+        Me.DataGridView1.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.DataGridView1.Location = New System.Drawing.Point(15, 52)
+        Me.DataGridView1.Name = "DataGridView1"
+        Me.DataGridView1.Size = New System.Drawing.Size(330, 250)
+        Me.DataGridView1.TabIndex = 2
+        Me.Column10.HeaderText = "左端 X"
+        Me.Column10.Name = "Column10"
+        Me.Column11.HeaderText = "左端 Y"
+        Me.Column11.Name = "Column11"
+        Me.Column12.HeaderText = "右端 X"
+        Me.Column12.Name = "Column12"
+        Me.Column13.HeaderText = "右端 Y"
+        Me.Column13.Name = "Column13"
+        Me.Column14.HeaderText = "高度"
+        Me.Column14.Name = "Column14"
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(766, 628)
+        Me.ClientSize = New System.Drawing.Size(1138, 628)
+        Me.Controls.Add(Me.GroupBox6)
+        Me.Controls.Add(Me.GroupBox5)
         Me.Controls.Add(Me.TabControl1)
         Me.Controls.Add(Me.Result1)
         Me.Controls.Add(Me.GroupBox4)
@@ -483,6 +717,11 @@ Partial Class frmAnalysis
         Me.TabPage1.PerformLayout()
         Me.TabPage2.ResumeLayout(False)
         Me.TabPage2.PerformLayout()
+        Me.GroupBox5.ResumeLayout(False)
+        Me.GroupBox5.PerformLayout()
+        Me.GroupBox6.ResumeLayout(False)
+        Me.GroupBox6.PerformLayout()
+        CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.DataGridView2, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.DataGridView3, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.DataGridView4, System.ComponentModel.ISupportInitialize).EndInit()
@@ -550,4 +789,38 @@ Partial Class frmAnalysis
     Friend WithEvents Column7 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents Column8 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents Column9 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Button9 As System.Windows.Forms.Button
+    Friend WithEvents Button10 As System.Windows.Forms.Button
+    Friend WithEvents Button11 As System.Windows.Forms.Button
+    Friend WithEvents Button12 As System.Windows.Forms.Button
+    Friend WithEvents Button14 As System.Windows.Forms.Button
+    Friend WithEvents Button15 As System.Windows.Forms.Button
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox2 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox7 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox8 As System.Windows.Forms.CheckBox
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents TextBox4 As System.Windows.Forms.TextBox
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents TextBox8 As System.Windows.Forms.TextBox
+    Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
+    Friend WithEvents Column10 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column11 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column12 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column13 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column14 As System.Windows.Forms.DataGridViewTextBoxColumn
 End Class
