@@ -46,6 +46,12 @@ Public Class QuickSlope
         End If
     End Sub
 
+    Private Sub ComHelp_Click(sender As System.Object, e As System.EventArgs) Handles ComHelp.Click
+        On Error GoTo line
+        System.Diagnostics.Process.Start(VSPath & "UsersManual-V7-CN.pdf")
+line:
+    End Sub
+
     Private Sub ComCancel_Click(sender As System.Object, e As System.EventArgs) Handles ComCancel.Click
         Me.Close()
     End Sub

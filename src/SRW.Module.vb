@@ -332,7 +332,7 @@ Module SRW1Module
         ExResult(6).Text = Format(FSS2, "0.00")
 
         r1 = Wu / 2 + 0.5 * ((h - Hu) * Math.Tan(Almiga))
-        Mr = Ww * r1 + Pqdv * (Wu + h / 2 * Math.Tan(Almiga))
+        Mr = Ww * r1 + Pqv * (Wu + h / 2 * Math.Tan(Almiga))
         Mr = Mr + 0.5 * dPdynv * (Wu + h / 2 * Math.Tan(Almiga))
         zz = (Ps1 * Mz1) + (Ps2 * Mz2) + (Ps3 * Mz3) + (Ps4 * Mz3) + (Pqh + Kh * Ww) * Mzw + dPh * 0.25 * h
         FSO = Mr / zz

@@ -134,6 +134,15 @@ Partial Class SRW2
         Me.Column15 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Column16 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Column17 = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.Label65 = New System.Windows.Forms.Label()
+        Me.ComboBox1 = New System.Windows.Forms.ComboBox()
+        Me.Label66 = New System.Windows.Forms.Label()
+        Me.ComboBox2 = New System.Windows.Forms.ComboBox()
+        Me.CheckBox1 = New System.Windows.Forms.CheckBox()
+        Me.MSE_LRFD = New System.Windows.Forms.Button()
+        Me.Button1 = New System.Windows.Forms.Button()
+        Me.Button2 = New System.Windows.Forms.Button()
+        Me.Button3 = New System.Windows.Forms.Button()
         Me.GroupBox1.SuspendLayout()
         Me.GroupBox2.SuspendLayout()
         Me.GroupBox3.SuspendLayout()
@@ -1120,11 +1129,101 @@ Partial Class SRW2
         Me.Column17.Name = "Column17"
         Me.Column17.Visible = False
         '
+        'Label65
+        '
+        Me.Label65.AutoSize = True
+        Me.Label65.Location = New System.Drawing.Point(680, 15)
+        Me.Label65.Name = "Label65"
+        Me.Label65.Size = New System.Drawing.Size(34, 13)
+        Me.Label65.TabIndex = 13
+        Me.Label65.Text = "挡墙:"
+        '
+        'ComboBox1
+        '
+        Me.ComboBox1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBox1.Location = New System.Drawing.Point(726, 11)
+        Me.ComboBox1.Name = "ComboBox1"
+        Me.ComboBox1.Size = New System.Drawing.Size(240, 21)
+        Me.ComboBox1.TabIndex = 14
+        '
+        'Label66
+        '
+        Me.Label66.AutoSize = True
+        Me.Label66.Location = New System.Drawing.Point(12, 651)
+        Me.Label66.Name = "Label66"
+        Me.Label66.Size = New System.Drawing.Size(58, 13)
+        Me.Label66.TabIndex = 15
+        Me.Label66.Text = "设计方法:"
+        '
+        'ComboBox2
+        '
+        Me.ComboBox2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBox2.Items.AddRange(New Object() {"FHWA (AASHTO)", "NCMA", "铁道部规范", "土工合成材料协会法"})
+        Me.ComboBox2.Location = New System.Drawing.Point(80, 647)
+        Me.ComboBox2.Name = "ComboBox2"
+        Me.ComboBox2.Size = New System.Drawing.Size(170, 21)
+        Me.ComboBox2.TabIndex = 16
+        '
+        'CheckBox1
+        '
+        Me.CheckBox1.AutoSize = True
+        Me.CheckBox1.Location = New System.Drawing.Point(266, 649)
+        Me.CheckBox1.Name = "CheckBox1"
+        Me.CheckBox1.Size = New System.Drawing.Size(56, 17)
+        Me.CheckBox1.TabIndex = 17
+        Me.CheckBox1.Text = "LRFD"
+        Me.CheckBox1.UseVisualStyleBackColor = True
+        '
+        'MSE_LRFD
+        '
+        Me.MSE_LRFD.Location = New System.Drawing.Point(332, 645)
+        Me.MSE_LRFD.Name = "MSE_LRFD"
+        Me.MSE_LRFD.Size = New System.Drawing.Size(90, 25)
+        Me.MSE_LRFD.TabIndex = 18
+        Me.MSE_LRFD.Text = "LRFD 系数"
+        Me.MSE_LRFD.UseVisualStyleBackColor = True
+        '
+        'Button1
+        '
+        Me.Button1.Location = New System.Drawing.Point(706, 645)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Size = New System.Drawing.Size(80, 25)
+        Me.Button1.TabIndex = 19
+        Me.Button1.Text = "计算"
+        Me.Button1.UseVisualStyleBackColor = True
+        '
+        'Button2
+        '
+        Me.Button2.Location = New System.Drawing.Point(796, 645)
+        Me.Button2.Name = "Button2"
+        Me.Button2.Size = New System.Drawing.Size(80, 25)
+        Me.Button2.TabIndex = 20
+        Me.Button2.Text = "报告"
+        Me.Button2.UseVisualStyleBackColor = True
+        '
+        'Button3
+        '
+        Me.Button3.Location = New System.Drawing.Point(886, 645)
+        Me.Button3.Name = "Button3"
+        Me.Button3.Size = New System.Drawing.Size(80, 25)
+        Me.Button3.TabIndex = 21
+        Me.Button3.Text = "关闭"
+        Me.Button3.UseVisualStyleBackColor = True
+        '
         'SRW2
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(978, 642)
+        Me.ClientSize = New System.Drawing.Size(978, 680)
+        Me.Controls.Add(Me.Button3)
+        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.MSE_LRFD)
+        Me.Controls.Add(Me.CheckBox1)
+        Me.Controls.Add(Me.ComboBox2)
+        Me.Controls.Add(Me.Label66)
+        Me.Controls.Add(Me.ComboBox1)
+        Me.Controls.Add(Me.Label65)
         Me.Controls.Add(Me.DataGridView1)
         Me.Controls.Add(Me.GroupBox4)
         Me.Controls.Add(Me.GroupBox3)
@@ -1266,4 +1365,13 @@ Partial Class SRW2
     Friend WithEvents Column15 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents Column16 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents Column17 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Label65 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label66 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox2 As System.Windows.Forms.ComboBox
+    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents MSE_LRFD As System.Windows.Forms.Button
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents Button3 As System.Windows.Forms.Button
 End Class

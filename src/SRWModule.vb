@@ -1908,7 +1908,7 @@ L0:
         '3)Check bearing capacity
         If bb < 0 Then
             FSb = 0
-            ExResult(9).Text = Format(FSb, "0.00")
+            ExResult(12).Text = Format(FSb, "0.00")
         Else
             If Control(15) = 0 Then
                 Pres = (Wri + Wrb + (ql + qd) * Lb + Pav) / bb

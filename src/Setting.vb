@@ -179,6 +179,12 @@ ErrMsg:
         Me.Close()
     End Sub
 
+    Private Sub Settingbtn2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Settingbtn2.Click
+        On Error GoTo line
+        System.Diagnostics.Process.Start(VSPath & "UsersManual-V7-CN.pdf")
+line:
+    End Sub
+
     Sub Units_Setting()
         ' With m and kn this gives kn/m^2, m^2, kn/m^2/m, kn/m, kn-m, kn-m/m and kn/m^3 for
         ' indices 2 to 8.

@@ -138,7 +138,7 @@ Partial Public Class VSMain
             G.DrawLine(Pen_One, X_1, Y_1, X_2, Y_2)
         Next I
     End Sub
-    Private Sub MSE_LRFD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Friend Sub MSE_LRFD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         LRFDMSE.ShowDialog()
     End Sub
     ''' <summary>

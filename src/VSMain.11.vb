@@ -577,6 +577,12 @@ Partial Public Class VSMain
         Label5.Visible = False : PanelP.Cursor = System.Windows.Forms.Cursors.Arrow : WProfile.ShowDialog()
     End Sub
 
+    Private Sub ToolStripQuickSlope_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripQuickSlope.Click
+        PanelP.Cursor = System.Windows.Forms.Cursors.Arrow : ButtonCol() : Label4.Text = "Quick Slope"
+        If Control(18) = 0 Then MsgBox("Please set soil parameters first.") : Exit Sub
+        Label5.Visible = False : QuickSlope.ShowDialog()
+    End Sub
+
     Private Sub ToolStripStagedExcavation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripStagedExcavation.Click
         ButtonColorCode(23) = 1
         ' The button state and the label change before the checks and stay changed if a check

@@ -42,6 +42,7 @@ Partial Class VSMain
     Friend WithEvents ToolStripGridGenerator As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripNailGenerator As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripMSEGenerator As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripQuickSlope As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripStagedExcavation As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripFreezingConstructionSetup As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripTunnelGenerator As System.Windows.Forms.ToolStripButton

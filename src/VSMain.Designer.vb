@@ -208,6 +208,7 @@ Partial Class VSMain
         Me.ToolStripNailGenerator = New System.Windows.Forms.ToolStripButton
         Me.ToolStripButton2 = New System.Windows.Forms.ToolStripButton
         Me.ToolStripMSEGenerator = New System.Windows.Forms.ToolStripButton
+        Me.ToolStripQuickSlope = New System.Windows.Forms.ToolStripButton
         Me.ToolStripStagedExcavation = New System.Windows.Forms.ToolStripButton
         Me.ToolStripFreezingConstructionSetup = New System.Windows.Forms.ToolStripButton
         Me.ToolStripTunnelGenerator = New System.Windows.Forms.ToolStripButton
@@ -2032,7 +2033,7 @@ Partial Class VSMain
         '
         Me.ToolStrip5.AutoSize = False
         Me.ToolStrip5.ImageScalingSize = New System.Drawing.Size(32, 32)
-        Me.ToolStrip5.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripGridGenerator, Me.ToolStripNailGenerator, Me.ToolStripButton2, Me.ToolStripMSEGenerator, Me.ToolStripStagedExcavation, Me.ToolStripFreezingConstructionSetup, Me.ToolStripTunnelGenerator, Me.ToolStripButton16, Me.ToolStripButton1, Me.CurveLine, Me.ToolStripSeparator22})
+        Me.ToolStrip5.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripGridGenerator, Me.ToolStripNailGenerator, Me.ToolStripButton2, Me.ToolStripMSEGenerator, Me.ToolStripQuickSlope, Me.ToolStripStagedExcavation, Me.ToolStripFreezingConstructionSetup, Me.ToolStripTunnelGenerator, Me.ToolStripButton16, Me.ToolStripButton1, Me.CurveLine, Me.ToolStripSeparator22})
         Me.ToolStrip5.Location = New System.Drawing.Point(0, 141)
         Me.ToolStrip5.Name = "ToolStrip5"
         Me.ToolStrip5.Size = New System.Drawing.Size(1357, 39)
@@ -2074,6 +2075,12 @@ Partial Class VSMain
         Me.ToolStripMSEGenerator.Name = "ToolStripMSEGenerator"
         Me.ToolStripMSEGenerator.Size = New System.Drawing.Size(36, 36)
         Me.ToolStripMSEGenerator.Text = "块体挡墙"
+        '
+        'ToolStripQuickSlope
+        '
+        Me.ToolStripQuickSlope.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.ToolStripQuickSlope.Name = "ToolStripQuickSlope"
+        Me.ToolStripQuickSlope.Text = "快速边坡"
         '
         'ToolStripStagedExcavation
         '
