@@ -251,7 +251,7 @@ Partial Module Module1
 
 
         'for Shoring system
-        IStage = 0
+        IStage = 0 : NStage = 0 : NSupport = 0 : NSoilLayer = 0 : StageON = False
         ShoringTemp(0) = 1
         ShoringTemp(1) = 1 'for wall friction angle (soil/wall interface)
         ShoringTemp(2) = 1 'water table location

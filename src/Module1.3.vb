@@ -352,6 +352,7 @@ Partial Module Module1
             ' Addition(107) is the 8th value on the 11th addition line. It is only set because the
             ' addition block above was read first.
             Shoring.IStage = Addition(107)
+            Shoring.StageON = Shoring.NStage > 1
             linedata = TextInput.ReadLine
             ' The number of fields on each elevation line comes from NSoilLayer, read just above.
             Call Get_Text(linedata, Shoring.NSoilLayer)

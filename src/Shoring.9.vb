@@ -56,7 +56,7 @@ Partial Module Shoring
         For I = 0 To mRow
             Fsurface(I, 0) = InternalData(I, 41) : Fsurface(I, 1) = InternalData(I, 0)
         Next
-        NPrint = mRow - 2 : PenColor = Shoring_Results.SHButton(0).BackColor
+        NPrint = mRow - 2 : Npoint = mRow + 1 : PenColor = Shoring_Results.SHButton(0).BackColor
         PenThick = 2 : Pen_One = New Pen(PenColor, PenThick)
         VSMain.SFDraw2()
         Shoring_Results.Label41.Text = Units(2) : Shoring_Results.Label40.Text = Units(5) : Shoring_Results.Label39.Text = Units(7)

@@ -62,6 +62,15 @@ Partial Class Shoring_Results
         Me.Label49 = New System.Windows.Forms.Label()
         Me.Label52 = New System.Windows.Forms.Label()
         Me.Label50 = New System.Windows.Forms.Label()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Label21 = New System.Windows.Forms.Label()
+        Me.Label22 = New System.Windows.Forms.Label()
+        Me.Label23 = New System.Windows.Forms.Label()
+        Me.Label24 = New System.Windows.Forms.Label()
+        Me.Label25 = New System.Windows.Forms.Label()
+        Me.Label26 = New System.Windows.Forms.Label()
+        Me.Label27 = New System.Windows.Forms.Label()
         Me.SHButton0 = New System.Windows.Forms.Button()
         Me.SHButton1 = New System.Windows.Forms.Button()
         Me.SHButton2 = New System.Windows.Forms.Button()
@@ -80,7 +89,7 @@ Partial Class Shoring_Results
         Me.DataGridView1.Location = New System.Drawing.Point(12, 12)
         Me.DataGridView1.Name = "DataGridView1"
         Me.DataGridView1.RowHeadersVisible = False
-        Me.DataGridView1.Size = New System.Drawing.Size(736, 280)
+        Me.DataGridView1.Size = New System.Drawing.Size(736, 266)
         Me.DataGridView1.TabIndex = 0
         '
         'Column1
@@ -134,7 +143,7 @@ Partial Class Shoring_Results
         Me.DataGridView2.Location = New System.Drawing.Point(12, 304)
         Me.DataGridView2.Name = "DataGridView2"
         Me.DataGridView2.RowHeadersVisible = False
-        Me.DataGridView2.Size = New System.Drawing.Size(430, 230)
+        Me.DataGridView2.Size = New System.Drawing.Size(330, 230)
         Me.DataGridView2.TabIndex = 1
         '
         'BColumn1
@@ -379,6 +388,78 @@ Partial Class Shoring_Results
         Me.Label50.Text = "-"
         Me.Label50.Visible = False
         '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(460, 284)
+        Me.Label1.Name = "Label1"
+        Me.Label1.TabIndex = 32
+        Me.Label1.Text = "最大值"
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(560, 284)
+        Me.Label2.Name = "Label2"
+        Me.Label2.TabIndex = 33
+        Me.Label2.Text = "最小值"
+        '
+        'Label21
+        '
+        Me.Label21.AutoSize = True
+        Me.Label21.Location = New System.Drawing.Point(350, 308)
+        Me.Label21.Name = "Label21"
+        Me.Label21.TabIndex = 34
+        Me.Label21.Text = "土压力"
+        '
+        'Label22
+        '
+        Me.Label22.AutoSize = True
+        Me.Label22.Location = New System.Drawing.Point(350, 331)
+        Me.Label22.Name = "Label22"
+        Me.Label22.TabIndex = 35
+        Me.Label22.Text = "剪力"
+        '
+        'Label23
+        '
+        Me.Label23.AutoSize = True
+        Me.Label23.Location = New System.Drawing.Point(350, 354)
+        Me.Label23.Name = "Label23"
+        Me.Label23.TabIndex = 36
+        Me.Label23.Text = "弯矩"
+        '
+        'Label24
+        '
+        Me.Label24.AutoSize = True
+        Me.Label24.Location = New System.Drawing.Point(350, 377)
+        Me.Label24.Name = "Label24"
+        Me.Label24.TabIndex = 37
+        Me.Label24.Text = "墙体变形"
+        '
+        'Label25
+        '
+        Me.Label25.AutoSize = True
+        Me.Label25.Location = New System.Drawing.Point(350, 423)
+        Me.Label25.Name = "Label25"
+        Me.Label25.TabIndex = 38
+        Me.Label25.Text = "安全系数 力/矩"
+        '
+        'Label26
+        '
+        Me.Label26.AutoSize = True
+        Me.Label26.Location = New System.Drawing.Point(350, 446)
+        Me.Label26.Name = "Label26"
+        Me.Label26.TabIndex = 39
+        Me.Label26.Text = "抗隆起/抗管涌"
+        '
+        'Label27
+        '
+        Me.Label27.AutoSize = True
+        Me.Label27.Location = New System.Drawing.Point(350, 469)
+        Me.Label27.Name = "Label27"
+        Me.Label27.TabIndex = 40
+        Me.Label27.Text = "最大地表沉降"
+        '
         'SHButton0
         '
         Me.SHButton0.BackColor = System.Drawing.Color.Red
@@ -439,6 +520,15 @@ Partial Class Shoring_Results
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(760, 583)
+        Me.Controls.Add(Me.Label27)
+        Me.Controls.Add(Me.Label26)
+        Me.Controls.Add(Me.Label25)
+        Me.Controls.Add(Me.Label24)
+        Me.Controls.Add(Me.Label23)
+        Me.Controls.Add(Me.Label22)
+        Me.Controls.Add(Me.Label21)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.SHButton4)
         Me.Controls.Add(Me.SHButton3)
         Me.Controls.Add(Me.SHButton2)
@@ -525,4 +615,13 @@ Partial Class Shoring_Results
     Friend WithEvents SHButton2 As System.Windows.Forms.Button
     Friend WithEvents SHButton3 As System.Windows.Forms.Button
     Friend WithEvents SHButton4 As System.Windows.Forms.Button
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
 End Class

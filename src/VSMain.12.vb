@@ -29,10 +29,9 @@ Partial Public Class VSMain
 
         Dim Nsection As Integer
         Call Shoring.SearchShoring(Nsection)
-        ' A count of zero only shows a message. The shoring form still opens, with NWallSection
-        ' set to 0.
         If Nsection = 0 Then
             MsgBox("No retaining wall")
+            Exit Sub
         End If
         Control2(6) = 1
         Shoring.NWallSection = Nsection
@@ -679,6 +678,7 @@ L0:
         Call Shoring.SearchShoring(Nsection)
         If Nsection = 0 Then
             MsgBox("No retaining wall")
+            Exit Sub
         End If
         Control2(6) = 1
         Shoring.NWallSection = Nsection

@@ -1,0 +1,150 @@
+Imports WindowsApplication1.Module1
+
+''' <summary>
+''' Excavation shoring on shoring_staged.slp: a wall at X 20 from 20 down to 4, struts at 18 and
+''' 14, sand over clay, three stages (dig to 17 with no strut, to 13 with strut 1, to 12 with both).
+''' Message boxes are answered with OK and kept in Messages.
+''' </summary>
+Public Class ShoringTests
+    Implements IDisposable
+
+    Private Messages As New List(Of String)
+    Private WithEvents Answer As New System.Windows.Forms.Timer With {.Interval = 50}
+
+    ''' <summary>
+    ''' Reads the project as the program's open does: the stage table allocated as Initialization
+    ''' does, the drawing shapes and scale, the line count.
+    ''' </summary>
+    Private Sub ReadProject()
+        ReDim Shoring.StageBracingTable(30, 30, 0)
+        ProjectFileTests.ReadSample("shoring_staged.slp")
+        TrialOn = False
+        VSPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "\"
+        If GeoLine(0) Is Nothing Then GetType(VSMain).GetMethod("AddNewGeoLines_Shapes", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Global.WindowsApplication1.My.MyProject.Forms.VSMain, Nothing)
+        ScaleFinder()
+        LineNumber = Control(11)
+        Answer.Start()
+    End Sub
+
+    Private Sub Answer_Tick(sender As Object, e As EventArgs) Handles Answer.Tick
+        For Each box In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form).Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+            Messages.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
+            box.Close()
+        Next
+        For Each report In System.Windows.Forms.Application.OpenForms.OfType(Of frmReport).ToList()
+            report.Close()
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Answer.Stop()
+        Shoring.NStage = 0 : Shoring.NSupport = 0 : Shoring.NSoilLayer = 0 : Shoring.StageON = False
+        For Each f In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form).Where(Function(w) TypeOf w Is Shore Or TypeOf w Is Shoring_Results Or TypeOf w Is StageSetup).ToList()
+            f.Close()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The shoring window as the analysis panel's button opens it, then its Run for one stage.
+    ''' </summary>
+    Private Function RunStage(ByVal stage As Integer) As Shore
+        VSPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "\"
+        SysFileName = VSPath & "VS5PF.dll"
+        dsLRFD.Clear() : dsTemp.Clear()
+        DataConnection()
+        DataConnection2()
+        GetType(VSMain).GetMethod("Button11_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Global.WindowsApplication1.My.MyProject.Forms.VSMain, {Nothing, EventArgs.Empty})
+        Dim window = Global.WindowsApplication1.My.MyProject.Forms.Shore
+        window.ComboBox3.SelectedIndex = stage
+        window.Button2.PerformClick()
+        Return window
+    End Function
+
+    ' The stage dialog edits the block the project file keeps: a changed stage reaches the file
+    ' and comes back on reading, and the rest of the file is written back as it was read.
+    <Fact>
+    Public Sub StageTableGoesThroughTheProjectFile()
+        ReadProject()
+        Assert.True(Shoring.StageON)
+        Dim dialog = Global.WindowsApplication1.My.MyProject.Forms.StageSetup
+        dialog.Show()
+        Assert.Equal("1,2", dialog.DataGridView3.Rows(2).Cells(4).Value)
+        Assert.Equal("Clay", dialog.DataGridView1.Rows(1).Cells(1).Value)
+        dialog.DataGridView3.Rows(2).Cells(0).Value = "11.5"
+        dialog.DataGridView3.Rows(2).Cells(4).Value = "2"
+        dialog.Button1.PerformClick()
+
+        FileSavePro()
+        Dim before = File.ReadAllLines(ProjectFileTests.DataFile("shoring_staged.slp"))
+        Dim after = File.ReadAllLines(TempFilename)
+        Assert.Equal(before.Length, after.Length)
+        Dim changed = Enumerable.Range(1, before.Length - 1).Where(Function(i) before(i) <> after(i)).ToList()
+        Assert.Equal(2, changed.Count)
+        Assert.Equal("11.5,0,0,0", after(changed(0)))
+
+        Shoring.NStage = 0
+        FileReadPro()
+        Assert.Equal(3, Shoring.NStage)
+        Assert.Equal(11.5!, Shoring.Stage(2, 0))
+        Assert.Equal(0!, Shoring.StageBracingTable(2, 0, 0))
+        Assert.Equal(1!, Shoring.StageBracingTable(2, 1, 0))
+        Assert.Equal(1, Shoring.SoilEle1(1))
+    End Sub
+
+    ' Last stage: both struts hold the wall; the results window shows their forces.
+    <Fact>
+    Public Sub ShoringRunGivesTheStrutForcesOfTheStage()
+        ReadProject()
+        RunStage(2)
+        Assert.Equal(2, Shoring.NBracing)
+        Assert.Equal(50.2, Shoring.Bracing(0, 1), 1)
+        Assert.Equal(94.7, Shoring.Bracing(1, 1), 1)
+        Assert.Equal(2.2, Shoring.Embedment, 1)
+        Dim results = Global.WindowsApplication1.My.MyProject.Forms.Shoring_Results
+        Assert.Equal("50.2", results.DataGridView2.Rows(0).Cells(2).Value)
+        Assert.Equal("94.7", results.DataGridView2.Rows(1).Cells(2).Value)
+        Assert.Equal(Shoring.mRow + 2, results.DataGridView1.Rows.Count)
+        Assert.Empty(Messages)
+    End Sub
+
+    ' The report button fills the report tables from the run and opens the report window.
+    <Fact>
+    Public Sub ReportTakesTheRunIntoTheReportTables()
+        ReadProject()
+        RunStage(2).Button5.PerformClick()
+        Assert.Equal("ShoringReport", strReport)
+        Dim project = dsProjectInfo.Tables(dbName2).Rows.Cast(Of Data.DataRow).Last()
+        Assert.Equal("墙前支撑", project.Item(12))
+        Assert.Equal("常规分析法", project.Item(13))
+        Assert.Equal("主动土压力", project.Item(14))
+        Assert.Equal(Format(Shoring.Embedment, "#.0"), project.Item(30))
+        Dim struts = dsGeogridInfo.Tables(dbName2).Rows.Cast(Of Data.DataRow).Where(Function(r) r.RowState <> Data.DataRowState.Deleted).ToList()
+        Assert.Equal(2, struts.Count)
+        Assert.Equal(Str(Shoring.Bracing(1, 1)), struts(1).Item(2))
+    End Sub
+
+    ' Earlier stages keep only the struts installed by then: none is a cantilever (case 0), the
+    ' upper strut alone is the one-strut case (1).
+    <Theory>
+    <InlineData(0, 0, 0)>
+    <InlineData(1, 1, 1)>
+    Public Sub StageKeepsItsInstalledStruts(ByVal stage As Integer, ByVal struts As Integer, ByVal shoringCase As Integer)
+        ReadProject()
+        RunStage(stage)
+        Assert.Equal(struts, Shoring.NBracing)
+        Assert.Equal(shoringCase, Shoring.ShoringCase)
+        Assert.Equal(18.0! * struts, Shoring.Bracing(0, 0))
+        Assert.Equal(Shoring.Stage(stage, 0), CSng(Shoring.FrontSoil(0, 1)))
+    End Sub
+
+    ' A project without a wall stops at the program's own message; the shoring window stays shut.
+    <Fact>
+    Public Sub NoWallGivesTheProgramsMessage()
+        ReadProject()
+        LineInfo(3, 0) = 0
+        Dim window = Global.WindowsApplication1.My.MyProject.Forms.VSMain
+        GetType(VSMain).GetMethod("Button11_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(window, {Nothing, EventArgs.Empty})
+        Assert.Equal({"No retaining wall"}, Messages)
+        Assert.Empty(System.Windows.Forms.Application.OpenForms.OfType(Of Shore))
+    End Sub
+End Class
