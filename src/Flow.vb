@@ -2136,7 +2136,7 @@ Finish:
     End Sub
     ''' <summary>
     ''' Picks the phreatic line. Among contours at level 0.5 or more with over 50 points, the lowest
-    ''' level wins, and 20 of its points are kept.
+    ''' level wins, and at most 20 of its points are kept.
     ''' </summary>
     Public Sub ContourDraw2()
         Dim CL As Double, LoopX As Long, LoopY As Integer, C1 As Integer, R1 As Integer, V1 As Long
@@ -2179,8 +2179,9 @@ Finish:
                     first = 1
                 Else
 
-                    ' Example: 100 points give first = 5, keeping points 0, 5, ..., 95.
-                    first = pointCount / 20
+                    ' Rounded up, so at most 20 points fit PhreaticLine. Example: 100 points give
+                    ' first = 5, keeping points 0, 5, ..., 95; 89 give 5 and 18 points.
+                    first = -Int(-pointCount / 20)
                     PhreaticPoints = 20
                 End If
                 LoopY = 0
@@ -2190,6 +2191,7 @@ Finish:
                     PhreaticLine(LoopY, 1) = ContourLine(V1, 1) + 0.5
                     LoopY = LoopY + 1
                 Next
+                PhreaticPoints = LoopY
             End If
 
         Next
