@@ -36,6 +36,8 @@ Public Class frmRainfall
         Next
         t_second = Val(TextBox3.Text)
         Arrange()
+        ' Hydrostatic water lines, whatever seepage run came before.
+        ISeep = 0
         SSInitial()
         SSInput(0)
         Define_Range2()

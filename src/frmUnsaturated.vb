@@ -2,11 +2,13 @@
 Public Class frmUnsaturated
 
     ' The duration and transient switch the solvers read, then the solve the opening button chose:
-    ' free boundary (Button14 sets ISeep = 1) or phreatic line (Button13 sets ISeep = 3). Ncount 1
-    ' lets the duration cap the sweeps.
+    ' free boundary (Button14 sets ISeep = 1) or phreatic line (Button13 sets ISeep = 3). The first
+    ' pass gets the sweep cap the menu's phreatic run sets; with Ncount 1 the duration may cap it
+    ' lower.
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Hours = Val(TextBox1.Text)
         Transient = CheckBox1.Checked
+        NET = 6000
         If ISeep = 1 Then
             Flow_Main2(1)
         Else
