@@ -685,9 +685,13 @@ gd:
                 Next I
                 If LineInfo(N1, 0) = 29 Then LineInfo(N1, 0) = 0
             Case 14
+                GridArray.GuideLine = SelectedLines(0, 0)
                 GridArray.ShowDialog()
             Case 15
+                NailArray.GuideLine = SelectedLines(0, 0)
                 NailArray.ShowDialog()
+            Case 16
+                PileArray.ShowDialog()
 
         End Select
         ' Every case that does not exit early ends here.

@@ -34,6 +34,8 @@ Partial Class NailArray
         Me.TextBox5 = New System.Windows.Forms.TextBox()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.TextBox6 = New System.Windows.Forms.TextBox()
+        Me.Label7 = New System.Windows.Forms.Label()
+        Me.ComboBox1 = New System.Windows.Forms.ComboBox()
         Me.Button1 = New System.Windows.Forms.Button()
         Me.Button2 = New System.Windows.Forms.Button()
         Me.SuspendLayout()
@@ -128,21 +130,37 @@ Partial Class NailArray
         Me.TextBox6.Size = New System.Drawing.Size(90, 20)
         Me.TextBox6.TabIndex = 11
         '
+        'Label7
+        '
+        Me.Label7.AutoSize = True
+        Me.Label7.Location = New System.Drawing.Point(18, 201)
+        Me.Label7.Name = "Label7"
+        Me.Label7.TabIndex = 14
+        Me.Label7.Text = "土钉材料"
+        '
+        'ComboBox1
+        '
+        Me.ComboBox1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBox1.Location = New System.Drawing.Point(130, 198)
+        Me.ComboBox1.Name = "ComboBox1"
+        Me.ComboBox1.Size = New System.Drawing.Size(90, 21)
+        Me.ComboBox1.TabIndex = 15
+        '
         'Button1
         '
-        Me.Button1.Location = New System.Drawing.Point(30, 208)
+        Me.Button1.Location = New System.Drawing.Point(30, 238)
         Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(75, 23)
-        Me.Button1.TabIndex = 12
+        Me.Button1.TabIndex = 16
         Me.Button1.Text = "确定"
         Me.Button1.UseVisualStyleBackColor = True
         '
         'Button2
         '
-        Me.Button2.Location = New System.Drawing.Point(135, 208)
+        Me.Button2.Location = New System.Drawing.Point(135, 238)
         Me.Button2.Name = "Button2"
         Me.Button2.Size = New System.Drawing.Size(75, 23)
-        Me.Button2.TabIndex = 13
+        Me.Button2.TabIndex = 17
         Me.Button2.Text = "取消"
         Me.Button2.UseVisualStyleBackColor = True
         '
@@ -150,9 +168,11 @@ Partial Class NailArray
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(240, 248)
+        Me.ClientSize = New System.Drawing.Size(240, 278)
         Me.Controls.Add(Me.Button2)
         Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.ComboBox1)
+        Me.Controls.Add(Me.Label7)
         Me.Controls.Add(Me.TextBox6)
         Me.Controls.Add(Me.Label6)
         Me.Controls.Add(Me.TextBox5)
@@ -188,6 +208,8 @@ Partial Class NailArray
     Friend WithEvents TextBox5 As System.Windows.Forms.TextBox
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents TextBox6 As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
     Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents Button2 As System.Windows.Forms.Button
 End Class

@@ -199,7 +199,7 @@ Module Reports
         '填入表格
 
 
-        For i = 0 To Control(14) - 1
+        For i = 0 To Control2(12) - 1
             row = dsShoreInfo.Tables(dbName2).NewRow()
             ' Column 0 stays empty, and ShoringProp columns 0 to 2 go into columns 2 to 4.
             row.Item(1) = ShoringName(i)

@@ -111,6 +111,10 @@ Partial Class frmAnalysis
         Me.Column12 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Column13 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Column14 = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.CheckBox9 = New System.Windows.Forms.CheckBox()
+        Me.CheckBox10 = New System.Windows.Forms.CheckBox()
+        Me.Button16 = New System.Windows.Forms.Button()
+        Me.Button17 = New System.Windows.Forms.Button()
         Me.GroupBox1.SuspendLayout()
         Me.GroupBox2.SuspendLayout()
         Me.GroupBox3.SuspendLayout()
@@ -340,9 +344,11 @@ Partial Class frmAnalysis
         Me.GroupBox4.Controls.Add(Me.Label25)
         Me.GroupBox4.Controls.Add(Me.Label16)
         Me.GroupBox4.Controls.Add(Me.Label24)
+        Me.GroupBox4.Controls.Add(Me.CheckBox9)
+        Me.GroupBox4.Controls.Add(Me.CheckBox10)
         Me.GroupBox4.Location = New System.Drawing.Point(12, 451)
         Me.GroupBox4.Name = "GroupBox4"
-        Me.GroupBox4.Size = New System.Drawing.Size(360, 165)
+        Me.GroupBox4.Size = New System.Drawing.Size(360, 190)
         Me.GroupBox4.TabIndex = 3
         Me.GroupBox4.TabStop = False
         Me.GroupBox4.Text = "抗滑桩"
@@ -462,8 +468,22 @@ Partial Class frmAnalysis
         Me.Label24.Size = New System.Drawing.Size(60, 20)
         Me.Label24.TabIndex = 19
         Me.Label24.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.CheckBox9.AutoSize = True
+        Me.CheckBox9.Location = New System.Drawing.Point(15, 160)
+        Me.CheckBox9.Name = "CheckBox9"
+        Me.CheckBox9.TabIndex = 20
+        Me.CheckBox9.Text = "优化桩位"
+        Me.CheckBox9.UseVisualStyleBackColor = True
+        Me.CheckBox10.AutoSize = True
+        Me.CheckBox10.Location = New System.Drawing.Point(190, 160)
+        Me.CheckBox10.Name = "CheckBox10"
+        Me.CheckBox10.TabIndex = 21
+        Me.CheckBox10.Text = "三角形荷载"
+        Me.CheckBox10.UseVisualStyleBackColor = True
         Me.Result1.Controls.Add(Me.Button7)
         Me.Result1.Controls.Add(Me.Button8)
+        Me.Result1.Controls.Add(Me.Button16)
+        Me.Result1.Controls.Add(Me.Button17)
         Me.Result1.Location = New System.Drawing.Point(384, 12)
         Me.Result1.Name = "Result1"
         Me.Result1.Size = New System.Drawing.Size(370, 215)
@@ -483,6 +503,18 @@ Partial Class frmAnalysis
         Me.Button8.TabIndex = 1
         Me.Button8.Text = "FS 范围"
         Me.Button8.UseVisualStyleBackColor = True
+        Me.Button16.Location = New System.Drawing.Point(240, 85)
+        Me.Button16.Name = "Button16"
+        Me.Button16.Size = New System.Drawing.Size(115, 23)
+        Me.Button16.TabIndex = 14
+        Me.Button16.Text = "加筋内力"
+        Me.Button16.UseVisualStyleBackColor = True
+        Me.Button17.Location = New System.Drawing.Point(240, 115)
+        Me.Button17.Name = "Button17"
+        Me.Button17.Size = New System.Drawing.Size(115, 23)
+        Me.Button17.TabIndex = 15
+        Me.Button17.Text = "面板设计"
+        Me.Button17.UseVisualStyleBackColor = True
         Me.TabControl1.Controls.Add(Me.TabPage1)
         Me.TabControl1.Controls.Add(Me.TabPage2)
         Me.TabControl1.Location = New System.Drawing.Point(384, 235)
@@ -691,7 +723,7 @@ Partial Class frmAnalysis
         Me.Column14.Name = "Column14"
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(1138, 628)
+        Me.ClientSize = New System.Drawing.Size(1138, 653)
         Me.Controls.Add(Me.GroupBox6)
         Me.Controls.Add(Me.GroupBox5)
         Me.Controls.Add(Me.TabControl1)
@@ -823,4 +855,8 @@ Partial Class frmAnalysis
     Friend WithEvents Column12 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents Column13 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents Column14 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CheckBox9 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox10 As System.Windows.Forms.CheckBox
+    Friend WithEvents Button16 As System.Windows.Forms.Button
+    Friend WithEvents Button17 As System.Windows.Forms.Button
 End Class

@@ -134,6 +134,39 @@ Public Class frmAnalysis
         End If
         Calculation()
         PostProcess1()
+        Button16.Enabled = Control(3) > 0 Or Control(9) > 0
+        Button17.Enabled = Control(9) > 0
+        If CheckBox3.Checked Then PileDesign()
+    End Sub
+
+    ''' <summary>
+    ''' Resisting pile: the force the pile must take for the expected upslope FS (less the downslope
+    ''' support when CheckBox4 is checked) into Label20-27, and the pile's load, shear, moment and
+    ''' deflection down its length in Shoring_Results.
+    ''' </summary>
+    Private Sub PileDesign()
+        Dim L As Label
+        For Each L In New Label() {Label20, Label21, Label22, Label23, Label24, Label25, Label26, Label27}
+            L.Text = ""
+        Next
+        OptimizeYesNo = CheckBox9.Checked
+        TriangleYesNo = CheckBox10.Checked
+        Minemb = 999999
+        MinimumEmd()
+        Shoring_Results.DataGridView1.Rows.Clear()
+        FindPress(ICase, 1)
+        If Label27.Text <> "" Then Shoring_Results.Show()
+    End Sub
+
+    ' Reinforcement forces in colour over the drawing; the legend title opens Min_Max_Force.
+    Private Sub Button16_Click(sender As System.Object, e As System.EventArgs) Handles Button16.Click
+        VSMain.PanelP.Refresh()
+        ReinforceDraw()
+    End Sub
+
+    ' Facing design of the nails in DataGridView4.
+    Private Sub Button17_Click(sender As System.Object, e As System.EventArgs) Handles Button17.Click
+        frmNailFacing.Show()
     End Sub
 
     ''' <summary>
@@ -225,6 +258,7 @@ Public Class frmAnalysis
     End Sub
 
     Private Sub Button3_Click(sender As System.Object, e As System.EventArgs) Handles Button3.Click
+        ReportGenerator1()
         If CheckBox3.Checked Then
             SlopeReportDataBaseFill1()
         Else
