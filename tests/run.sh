@@ -13,6 +13,6 @@ runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.conso
 cd tests/WindowsApplication1.Tests/bin/Debug/net48
 # Mono keeps the file dialogs' settings under HOME; a fresh one keeps a broken file from hanging them.
 status=0
-HOME=$(mktemp -d) MONO_IOMAP=all xvfb-run -a mono "$runner" WindowsApplication1.Tests.dll -parallel none -xml results.xml || status=$?
+HOME=$(mktemp -d) MONO_IOMAP=all xvfb-run -a mono "$runner" WindowsApplication1.Tests.dll -parallel none -verbose -xml results.xml || status=$?
 python3 -c "import xml.etree.ElementTree as E; a=E.parse('results.xml').getroot().find('assembly'); print('tests: %s passed, %s failed' % (a.get('passed'), int(a.get('failed'))+int(a.get('errors'))))"
 exit $status

@@ -2,6 +2,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports WindowsApplication1.Module1
 
+<FreshState>
 Public Class DrawingTests
     ''' <summary>
     ''' What the main window's Load does before any file opens: its pools of shapes, then the

@@ -6,6 +6,7 @@ Imports WindowsApplication1.Module1
 ''' The material manager and the item dialogs, driven as the program opens them: the dialogs are
 ''' modal, so a timer fills them in once they are up and closes the message boxes they raise.
 ''' </summary>
+<FreshState>
 Public Class MaterialTests
     Private Messages As Integer
 

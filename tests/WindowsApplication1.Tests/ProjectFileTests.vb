@@ -1,5 +1,6 @@
 Imports WindowsApplication1.Module1
 
+<FreshState>
 Public Class ProjectFileTests
     Friend Shared Function DataFile(ByVal name As String) As String
         Return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", name)

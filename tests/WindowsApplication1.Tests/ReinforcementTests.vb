@@ -9,6 +9,7 @@ Imports WindowsApplication1.SlopeStability
 ''' force tables, force picture and its legend range, resisting pile design, nail facing.
 ''' Message boxes are answered (the FHWA question with No) and kept in Messages.
 ''' </summary>
+<FreshState>
 Public Class ReinforcementTests
     Implements IDisposable
 

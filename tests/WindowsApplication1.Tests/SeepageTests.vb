@@ -9,6 +9,7 @@ Imports System.Windows.Forms
 ''' window's handlers, on a 20 x 10 rectangle of one soil (k = 1e-5 m/s) under water lines, or on
 ''' sample1.slp. Message boxes are answered with OK and kept in Messages.
 ''' </summary>
+<FreshState>
 Public Class SeepageTests
     Implements IDisposable
 

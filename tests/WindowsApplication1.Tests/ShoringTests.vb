@@ -5,6 +5,7 @@ Imports WindowsApplication1.Module1
 ''' 14, sand over clay, three stages (dig to 17 with no strut, to 13 with strut 1, to 12 with both).
 ''' Message boxes are answered with OK and kept in Messages.
 ''' </summary>
+<FreshState>
 Public Class ShoringTests
     Implements IDisposable
 

@@ -6,6 +6,7 @@ Imports WindowsApplication1.SlopeStability
 ''' sample's two soils in closed regions, so Arrange keeps their numbers). Message boxes are
 ''' answered with OK and kept in Messages.
 ''' </summary>
+<FreshState>
 Public Class SlopeStabilityTests
     Implements IDisposable
 

@@ -1,5 +1,6 @@
 Imports WindowsApplication1.Module1
 
+<FreshState>
 Public Class StartTests
     ''' <summary>
     ''' The start's own path: the program folder (ending in a backslash, as CheckPath gives it),

@@ -7,6 +7,7 @@ Imports WindowsApplication1.Module1
 ''' φ 28° c 10 γ 19, a surcharge of 10 live + 5 dead. The windows open as the main window opens
 ''' them (MSE1, MSE1_1, the generator buttons) and are driven from their Shown event.
 ''' </summary>
+<FreshState>
 Public Class WallTests
 
     Private Shared Function Forms() As WindowsApplication1.My.MyProject.MyForms
