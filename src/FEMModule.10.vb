@@ -28,7 +28,8 @@ Partial Module FEMModule
                 row2 = .DataGridView2.Rows(.DataGridView2.NewRowIndex - 1)
                 ' Results for combination iCom sit in a block of NE rows (NJ rows for
                 ' displacements) after the blocks of earlier combinations.
-                Row_Select = NE * iCom + i + 1
+                ' Row 48 repeats node 0: the next combination's forces start at NE * iCom + 49.
+                Row_Select = NE * iCom + (i Mod 48) + 1
 
                 ' "#.00" drops the leading zero, so 0.5 shows as ".50".
                 row1.Cells(0).Value = VB.Format(CX + Math.Cos(i * degreei) * R, "#.00")

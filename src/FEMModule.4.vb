@@ -39,10 +39,10 @@ Partial Module FEMModule
             ' Lines drawn this way are lost when the panel repaints.
             graphicsObj = VSMain.PanelP.CreateGraphics
             For I = 0 To 47
-                Fsurface(I, 0) = RX + RC * Math.Cos(I * Radio) + NodeDisplacement(NE * iCom + I + 1, 0) / XX * DScale
-                Fsurface(I, 1) = RY + RC * Math.Sin(I * Radio) + NodeDisplacement(NE * iCom + I + 1, 1) / XX * DScale
+                Fsurface(I, 0) = RX + RC * Math.Cos(I * Radio) + NodeDisplacement(NJ * iCom + I + 1, 0) / XX * DScale
+                Fsurface(I, 1) = RY + RC * Math.Sin(I * Radio) + NodeDisplacement(NJ * iCom + I + 1, 1) / XX * DScale
             Next I
-            Fsurface(I, 0) = RX + RC + NodeDisplacement(NE * iCom + 1, 0) / XX * DScale
+            Fsurface(I, 0) = RX + RC + NodeDisplacement(NJ * iCom + 1, 0) / XX * DScale
             Fsurface(I, 1) = RY
             For I = 0 To 47
                 X_1 = ScreenX(Fsurface(I, 0))

@@ -199,9 +199,9 @@ Partial Module FEMModule
         MyRow.Item(0) = Format(ma, "0000") '序号
         MyRow.Item(2) = ""
         MyRow.Item(3) = Units(8)
-        MyRow.Item(4) = Units(9)
+        MyRow.Item(4) = Units(2)
         MyRow.Item(5) = "deg"
-        MyRow.Item(6) = Units(9)
+        MyRow.Item(6) = Units(2)
         MyRow.Item(7) = ""
         dsTemp.Tables(dbName2).Rows.Add(MyRow)
 
@@ -258,8 +258,8 @@ Partial Module FEMModule
         MyRow.Item(6) = Units(1) & Units(3)
         dsTemp.Tables(dbName2).Rows.Add(MyRow)
 
-        ' The lining rows use the same count, Control(18), as the soil rows.
-        For i = 0 To Control(18) - 1
+        ' Control2(12) is the number of lining rows printed.
+        For i = 0 To Control2(12) - 1
             ma = ma + 1
             MyRow = dsTemp.Tables(dbName2).NewRow()
             MyRow.Item(0) = Format(ma, "0000") '序号
@@ -400,9 +400,9 @@ Partial Module FEMModule
             MyRow = dsTemp.Tables(dbName2).NewRow()
             MyRow.Item(0) = Format(ma, "0000") '序号
             MyRow.Item(2) = "Self Weight"
-            ' The second index of StageBracingTable is a load slot. Slot 0 is self weight, slot 1
-            ' is hydro pressure, slots 2 onward are vertical loads, and horizontal loads follow
-            ' them.
+            ' The second index of StageBracingTable is a load slot, as Data_Prep4 reads it. Slot 0
+            ' is self weight, slot 1 hydro pressure, slot 2 grout, slots 3 onward are vertical
+            ' loads, and horizontal loads follow them.
             MyRow.Item(3) = StageBracingTable(iCom, 0, 0)
             dsTemp.Tables(dbName2).Rows.Add(MyRow)
 
@@ -418,7 +418,7 @@ Partial Module FEMModule
                 MyRow = dsTemp.Tables(dbName2).NewRow()
                 MyRow.Item(0) = Format(ma, "0000") '序号
                 MyRow.Item(2) = AdditionName(45 + j + 1)
-                MyRow.Item(3) = StageBracingTable(iCom, j + 2, 0)
+                MyRow.Item(3) = StageBracingTable(iCom, j + 3, 0)
                 dsTemp.Tables(dbName2).Rows.Add(MyRow)
             Next
             For j = 0 To Addition(142) - 1
@@ -427,8 +427,8 @@ Partial Module FEMModule
                 MyRow.Item(0) = Format(ma, "0000") '序号
                 MyRow.Item(2) = AdditionName(89 + j + 1)
                 ' Horizontal loads start after all vertical slots. With 3 vertical loads,
-                ' horizontal load 0 is slot 5.
-                MyRow.Item(3) = StageBracingTable(iCom, CInt(j + Addition(141) + 2), 0)
+                ' horizontal load 0 is slot 6.
+                MyRow.Item(3) = StageBracingTable(iCom, CInt(j + Addition(141) + 3), 0)
                 dsTemp.Tables(dbName2).Rows.Add(MyRow)
             Next
 

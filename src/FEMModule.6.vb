@@ -143,9 +143,9 @@ Partial Module FEMModule
         nRow(0) = Format(ITemp, "0000")
         nRow(2) = ""
         nRow(3) = Units(8)
-        nRow(4) = Units(9)
+        nRow(4) = Units(2)
         nRow(5) = "deg"
-        nRow(6) = Units(9)
+        nRow(6) = Units(2)
         nRow(7) = ""
         dsTemp.Tables(dbName2).Rows.Add(nRow)
 
@@ -196,9 +196,9 @@ Partial Module FEMModule
         nRow(4) = Units(9)
         dsTemp.Tables(dbName2).Rows.Add(nRow)
 
-        ' Lining rows use the same count, Module1.Control(18). ShoringProp columns 0 to 2 are
+        ' Lining rows are counted by Module1.Control2(12). ShoringProp columns 0 to 2 are
         ' written as EI, EA and Poisson's ratio.
-        For i = 0 To Module1.Control(18) - 1
+        For i = 0 To Module1.Control2(12) - 1
             ITemp += 1
             nRow = dsTemp.Tables(dbName2).NewRow
             nRow(0) = Format(ITemp, "0000")
@@ -330,9 +330,9 @@ Partial Module FEMModule
             nRow = dsTemp.Tables(dbName2).NewRow
             nRow(0) = Format(ITemp, "0000")
             nRow(2) = "Self-Weight"
-            ' In StageBracingTable, column 0 is self-weight. Columns 1 to n1 are the loads counted
-            ' by Addition(141), and the next n2 columns are the loads counted by Addition(142).
-            ' With n1 = 2, the first horizontal load is column 3.
+            ' In StageBracingTable, column 0 is self-weight. As V_H_Load reads it, columns 3 to
+            ' n1 + 2 are the loads counted by Addition(141), and the next n2 columns are the loads
+            ' counted by Addition(142). With n1 = 2, the first horizontal load is column 5.
             nRow(3) = Shoring.StageBracingTable(iCom, 0, 0)
             dsTemp.Tables(dbName2).Rows.Add(nRow)
 
@@ -341,7 +341,7 @@ Partial Module FEMModule
                 nRow = dsTemp.Tables(dbName2).NewRow
                 nRow(0) = Format(ITemp, "0000")
                 nRow(2) = AdditionName(45 + j + 1)
-                nRow(3) = Shoring.StageBracingTable(iCom, j + 1, 0)
+                nRow(3) = Shoring.StageBracingTable(iCom, j + 3, 0)
                 dsTemp.Tables(dbName2).Rows.Add(nRow)
             Next
 
@@ -352,7 +352,7 @@ Partial Module FEMModule
                 nRow(2) = AdditionName(89 + j + 1)
                 ' This offset must match the column layout of StageBracingTable, or horizontal
                 ' factors will print against the wrong load.
-                nRow(3) = Shoring.StageBracingTable(iCom, CInt(j + Addition(141) + 1), 0)
+                nRow(3) = Shoring.StageBracingTable(iCom, CInt(j + Addition(141) + 3), 0)
                 dsTemp.Tables(dbName2).Rows.Add(nRow)
             Next
         Next

@@ -58,12 +58,12 @@ Partial Module FEMModule
                     Mz = MomentS2(Theta * iEl)
                     W = DeflectionS2(Theta * iEl)
                 End If
-                ' Each combination writes rows NE*iCom + 1 onward. Node columns are 3 = radial
-                ' deflection, 0 = x component and 1 = y component. Force columns are 0 = thrust, 1
-                ' = shear and 2 = moment.
-                NodeDisplacement(NE * iCom + iEl + 1, 3) = W
-                NodeDisplacement(NE * iCom + iEl + 1, 0) = W * Cos(Theta * iEl)
-                NodeDisplacement(NE * iCom + iEl + 1, 1) = W * Sin(Theta * iEl)
+                ' Each combination writes node rows NJ*iCom + 1 and force rows NE*iCom + 1 onward.
+                ' Node columns are 3 = radial deflection, 0 = x component and 1 = y component.
+                ' Force columns are 0 = thrust, 1 = shear and 2 = moment.
+                NodeDisplacement(NJ * iCom + iEl + 1, 3) = W
+                NodeDisplacement(NJ * iCom + iEl + 1, 0) = W * Cos(Theta * iEl)
+                NodeDisplacement(NJ * iCom + iEl + 1, 1) = W * Sin(Theta * iEl)
                 ElementForces(NE * iCom + iEl + 1, 0) = Nx
                 ElementForces(NE * iCom + iEl + 1, 1) = Qy
                 ElementForces(NE * iCom + iEl + 1, 2) = Mz
@@ -73,9 +73,9 @@ Partial Module FEMModule
             ' cos(180° - θ) = -cos θ.
             For iEl = 13 To 24
 
-                NodeDisplacement(NE * iCom + iEl + 1, 3) = NodeDisplacement(NE * iCom + 25 - iEl, 3)
-                NodeDisplacement(NE * iCom + iEl + 1, 0) = -NodeDisplacement(NE * iCom + 25 - iEl, 0)
-                NodeDisplacement(NE * iCom + iEl + 1, 1) = NodeDisplacement(NE * iCom + 25 - iEl, 1)
+                NodeDisplacement(NJ * iCom + iEl + 1, 3) = NodeDisplacement(NJ * iCom + 25 - iEl, 3)
+                NodeDisplacement(NJ * iCom + iEl + 1, 0) = -NodeDisplacement(NJ * iCom + 25 - iEl, 0)
+                NodeDisplacement(NJ * iCom + iEl + 1, 1) = NodeDisplacement(NJ * iCom + 25 - iEl, 1)
                 ElementForces(NE * iCom + iEl + 1, 0) = ElementForces(NE * iCom + 25 - iEl, 0)
                 ElementForces(NE * iCom + iEl + 1, 1) = ElementForces(NE * iCom + 25 - iEl, 1)
                 ElementForces(NE * iCom + iEl + 1, 2) = ElementForces(NE * iCom + 25 - iEl, 2)
@@ -85,16 +85,16 @@ Partial Module FEMModule
             ' 0, which closes the ring.
             For iEl = 25 To 48
 
-                NodeDisplacement(NE * iCom + iEl + 1, 3) = NodeDisplacement(NE * iCom + 49 - iEl, 3)
-                NodeDisplacement(NE * iCom + iEl + 1, 0) = NodeDisplacement(NE * iCom + 49 - iEl, 0)
-                NodeDisplacement(NE * iCom + iEl + 1, 1) = -NodeDisplacement(NE * iCom + 49 - iEl, 1)
+                NodeDisplacement(NJ * iCom + iEl + 1, 3) = NodeDisplacement(NJ * iCom + 49 - iEl, 3)
+                NodeDisplacement(NJ * iCom + iEl + 1, 0) = NodeDisplacement(NJ * iCom + 49 - iEl, 0)
+                NodeDisplacement(NJ * iCom + iEl + 1, 1) = -NodeDisplacement(NJ * iCom + 49 - iEl, 1)
                 ElementForces(NE * iCom + iEl + 1, 0) = ElementForces(NE * iCom + 49 - iEl, 0)
                 ElementForces(NE * iCom + iEl + 1, 1) = ElementForces(NE * iCom + 49 - iEl, 1)
                 ElementForces(NE * iCom + iEl + 1, 2) = ElementForces(NE * iCom + 49 - iEl, 2)
                 CString(0) = Str(iEl + 1)   'centreline
-                CString(1) = NodeDisplacement(NE * iCom + iEl + 1, 3)
-                CString(2) = NodeDisplacement(NE * iCom + iEl + 1, 0)   'x
-                CString(3) = NodeDisplacement(NE * iCom + iEl + 1, 1)   'y
+                CString(1) = NodeDisplacement(NJ * iCom + iEl + 1, 3)
+                CString(2) = NodeDisplacement(NJ * iCom + iEl + 1, 0)   'x
+                CString(3) = NodeDisplacement(NJ * iCom + iEl + 1, 1)   'y
                 CString(4) = ElementForces(NE * iCom + iEl + 1, 0)
                 CString(5) = ElementForces(NE * iCom + iEl + 1, 1)
                 CString(6) = ElementForces(NE * iCom + iEl + 1, 2)
@@ -168,9 +168,9 @@ Partial Module FEMModule
                     Mz = MomentE2(Theta * iEl)
                     W = DeflectionE2(Theta * iEl)
                 End If
-                NodeDisplacement(NE * iCom + iEl + 1, 3) = W
-                NodeDisplacement(NE * iCom + iEl + 1, 0) = W * Cos(Theta * iEl)
-                NodeDisplacement(NE * iCom + iEl + 1, 1) = W * Sin(Theta * iEl)
+                NodeDisplacement(NJ * iCom + iEl + 1, 3) = W
+                NodeDisplacement(NJ * iCom + iEl + 1, 0) = W * Cos(Theta * iEl)
+                NodeDisplacement(NJ * iCom + iEl + 1, 1) = W * Sin(Theta * iEl)
                 ElementForces(NE * iCom + iEl + 1, 0) = Nx
                 ElementForces(NE * iCom + iEl + 1, 1) = Qy
                 ElementForces(NE * iCom + iEl + 1, 2) = Mz
@@ -178,16 +178,16 @@ Partial Module FEMModule
             Next iEl
             For iEl = 13 To 24
 
-                NodeDisplacement(NE * iCom + iEl + 1, 3) = NodeDisplacement(NE * iCom + 25 - iEl, 3)
-                NodeDisplacement(NE * iCom + iEl + 1, 0) = -NodeDisplacement(NE * iCom + 25 - iEl, 0)
-                NodeDisplacement(NE * iCom + iEl + 1, 1) = NodeDisplacement(NE * iCom + 25 - iEl, 1)
+                NodeDisplacement(NJ * iCom + iEl + 1, 3) = NodeDisplacement(NJ * iCom + 25 - iEl, 3)
+                NodeDisplacement(NJ * iCom + iEl + 1, 0) = -NodeDisplacement(NJ * iCom + 25 - iEl, 0)
+                NodeDisplacement(NJ * iCom + iEl + 1, 1) = NodeDisplacement(NJ * iCom + 25 - iEl, 1)
                 ElementForces(NE * iCom + iEl + 1, 0) = ElementForces(NE * iCom + 25 - iEl, 0)
                 ElementForces(NE * iCom + iEl + 1, 1) = ElementForces(NE * iCom + 25 - iEl, 1)
                 ElementForces(NE * iCom + iEl + 1, 2) = ElementForces(NE * iCom + 25 - iEl, 2)
                 CString(0) = Str(iEl + 1)   'centreline./point
-                CString(1) = NodeDisplacement(NE * iCom + iEl + 1, 3)
-                CString(2) = NodeDisplacement(NE * iCom + iEl + 1, 0)   'x
-                CString(3) = NodeDisplacement(NE * iCom + iEl + 1, 1)   'y
+                CString(1) = NodeDisplacement(NJ * iCom + iEl + 1, 3)
+                CString(2) = NodeDisplacement(NJ * iCom + iEl + 1, 0)   'x
+                CString(3) = NodeDisplacement(NJ * iCom + iEl + 1, 1)   'y
                 CString(4) = ElementForces(NE * iCom + iEl + 1, 0)
                 CString(5) = ElementForces(NE * iCom + iEl + 1, 1)
                 CString(6) = ElementForces(NE * iCom + iEl + 1, 2)
@@ -195,17 +195,17 @@ Partial Module FEMModule
             Next iEl
             For iEl = 25 To 48
 
-                NodeDisplacement(NE * iCom + iEl + 1, 3) = NodeDisplacement(NE * iCom + 49 - iEl, 3)
-                NodeDisplacement(NE * iCom + iEl + 1, 0) = NodeDisplacement(NE * iCom + 49 - iEl, 0)
-                NodeDisplacement(NE * iCom + iEl + 1, 1) = -NodeDisplacement(NE * iCom + 49 - iEl, 1)
+                NodeDisplacement(NJ * iCom + iEl + 1, 3) = NodeDisplacement(NJ * iCom + 49 - iEl, 3)
+                NodeDisplacement(NJ * iCom + iEl + 1, 0) = NodeDisplacement(NJ * iCom + 49 - iEl, 0)
+                NodeDisplacement(NJ * iCom + iEl + 1, 1) = -NodeDisplacement(NJ * iCom + 49 - iEl, 1)
                 ElementForces(NE * iCom + iEl + 1, 0) = ElementForces(NE * iCom + 49 - iEl, 0)
                 ElementForces(NE * iCom + iEl + 1, 1) = ElementForces(NE * iCom + 49 - iEl, 1)
                 ElementForces(NE * iCom + iEl + 1, 2) = ElementForces(NE * iCom + 49 - iEl, 2)
 
                 CString(0) = Str(iEl + 1)   'centreline
-                CString(1) = NodeDisplacement(NE * iCom + iEl + 1, 3)
-                CString(2) = NodeDisplacement(NE * iCom + iEl + 1, 0)   'x
-                CString(3) = NodeDisplacement(NE * iCom + iEl + 1, 1)   'y
+                CString(1) = NodeDisplacement(NJ * iCom + iEl + 1, 3)
+                CString(2) = NodeDisplacement(NJ * iCom + iEl + 1, 0)   'x
+                CString(3) = NodeDisplacement(NJ * iCom + iEl + 1, 1)   'y
                 CString(4) = ElementForces(NE * iCom + iEl + 1, 0)
                 CString(5) = ElementForces(NE * iCom + iEl + 1, 1)
                 CString(6) = ElementForces(NE * iCom + iEl + 1, 2)
@@ -267,8 +267,9 @@ Partial Module FEMModule
         Return VP * (R ^ 2) * (0.5 * (1 - K0) * (1 - 2 * a2S) * Cos(2 * Theta))
     End Function
     Public Function ShearS1(ByVal Theta As Double)
-        ' This is the θ-derivative of MomentS1, so a change to one must be matched in the other.
-        Return -2 * VP * (R ^ 2) * (0.5 * (1 - K0) * (1 - 2 * a2S) * Sin(2 * Theta))
+        ' This is the θ-derivative of MomentS1 divided by R (dM/ds), so a change to one must be
+        ' matched in the other.
+        Return -2 * VP * R * (0.5 * (1 - K0) * (1 - 2 * a2S) * Sin(2 * Theta))
     End Function
     Public Function DeflectionS1(ByVal Theta As Double)
         ' The uniform term uses (1 + K0) and the oval term (1 - K0)·cos 2θ, so the deflection is
@@ -282,8 +283,9 @@ Partial Module FEMModule
         Return VP * (R ^ 2) * (0.25 * (1 - K0) * (1 - 2 * a2Sn + 2 * b2S) * Cos(2 * Theta))
     End Function
     Public Function ShearS2(ByVal Theta As Double)
-        ' This is the θ-derivative of MomentS2, so a change to one must be matched in the other.
-        Return -2 * VP * (R ^ 2) * (0.25 * (1 - K0) * (1 - 2 * a2Sn + 2 * b2S) * Sin(2 * Theta))
+        ' This is the θ-derivative of MomentS2 divided by R (dM/ds), so a change to one must be
+        ' matched in the other.
+        Return -2 * VP * R * (0.25 * (1 - K0) * (1 - 2 * a2Sn + 2 * b2S) * Sin(2 * Theta))
     End Function
     Public Function DeflectionS2(ByVal Theta As Double)
         Return VP * R * (1 + vg) / Eg * (0.5 * (1 + K0) * a0S + (1 - K0) * (2 * (1 - vg) * b2S - a2Sn) * Cos(2 * Theta))
@@ -292,7 +294,8 @@ Partial Module FEMModule
         Return 0.5 * VP * R * ((1 + K0) * (1 - Lf) + (1 - K0) * (1 - Jf) * Cos(2 * Theta))
     End Function
     Public Function ShearE1(ByVal Theta As Double)
-        Return -0.5 * VP * R * (1 - K0) * (1 - 2 * Jf) * Sin(2 * Theta)
+        ' This is the θ-derivative of MomentE1 divided by R (dM/ds).
+        Return -VP * R * (1 - K0) * (1 - 2 * Jf) * Sin(2 * Theta)
     End Function
     Public Function MomentE1(ByVal Theta As Double)
         Return VP * (R ^ 2) * 0.5 * ((1 + K0) * (Lf / (6 * FS)) + (1 - K0) * (1 - 2 * Jf) * Cos(2 * Theta))
