@@ -11,8 +11,18 @@ fi
 dotnet build tests/WindowsApplication1.Tests/WindowsApplication1.Tests.vbproj -nologo -v q
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 cd tests/WindowsApplication1.Tests/bin/Debug/net48
-# Mono keeps the file dialogs' settings under HOME; a fresh one keeps a broken file from hanging them.
+# Each test class runs in a process of its own, as the program runs once per session: the
+# program keeps its model in module variables. Mono keeps the file dialogs' settings under HOME;
+# a fresh one keeps a broken file there from hanging them.
 status=0
-HOME=$(mktemp -d) MONO_IOMAP=all xvfb-run -a mono "$runner" WindowsApplication1.Tests.dll -parallel none -verbose -xml results.xml || status=$?
-python3 -c "import xml.etree.ElementTree as E; a=E.parse('results.xml').getroot().find('assembly'); print('tests: %s passed, %s failed' % (a.get('passed'), int(a.get('failed'))+int(a.get('errors'))))"
+rm -f results-*.xml
+for class in $(sed -n 's/^Public Class \(.*Tests\)$/\1/p' ../../../*.vb); do
+  HOME=$(mktemp -d) MONO_IOMAP=all timeout 900 xvfb-run -a mono "$runner" WindowsApplication1.Tests.dll \
+    -parallel none -class "WindowsApplication1.Tests.$class" -xml "results-$class.xml" || status=1
+done
+python3 - <<'PY'
+import glob, xml.etree.ElementTree as E
+a = [E.parse(f).getroot().find('assembly') for f in glob.glob('results-*.xml')]
+print('tests: %d passed, %d failed' % (sum(int(x.get('passed')) for x in a), sum(int(x.get('failed')) + int(x.get('errors')) for x in a)))
+PY
 exit $status
