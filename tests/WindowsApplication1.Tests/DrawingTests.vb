@@ -1,3 +1,4 @@
+Imports System.Drawing
 Imports System.Reflection
 Imports System.Windows.Forms
 Imports WindowsApplication1.Module1
@@ -28,6 +29,20 @@ Public Class DrawingTests
         Dim main = WindowsApplication1.My.MyProject.Forms.VSMain
         main.CoordinateT.Text = text
         GetType(VSMain).GetMethod("CoordinateT_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, New Object() {main.CoordinateT, New KeyEventArgs(Keys.Enter)})
+    End Sub
+
+    ''' <summary>
+    ''' Presses, moves or releases a mouse button on the canvas at a point of the drawing, after
+    ''' the cursor has come there (the canvas keeps the cursor's last position).
+    ''' </summary>
+    Private Shared Sub Mouse(ByVal handler As String, ByVal button As MouseButtons, ByVal x As Single, ByVal y As Single)
+        Dim main = WindowsApplication1.My.MyProject.Forms.VSMain
+        If handler <> "PanelP_MouseMove" Then Mouse("PanelP_MouseMove", If(handler = "PanelP_MouseUp", button, MouseButtons.None), x, y)
+        GetType(VSMain).GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, New Object() {main.PanelP, New MouseEventArgs(button, 1, CInt(ScreenX(x)), CInt(ScreenY(y)), 0)})
+    End Sub
+
+    Private Shared Sub Click(ByVal form As Form, ByVal handler As String)
+        form.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form, New Object() {Nothing, EventArgs.Empty})
     End Sub
 
     <Fact>
@@ -66,5 +81,141 @@ Public Class DrawingTests
         Control(11) = count + 1
         DeletVeryShortLines()
         Assert.Equal(count, Control(11))
+    End Sub
+
+    <Fact>
+    Public Sub RescaleSetsTheViewAndRefusesReversedLimits()
+        OpenSample("sample1.slp")
+        Dim dialog = WindowsApplication1.My.MyProject.Forms.ReScale
+        dialog.TextBox1.Text = "50" : dialog.TextBox2.Text = "10" : dialog.TextBox3.Text = "0" : dialog.TextBox4.Text = "30"
+        Dim before = X0
+        ProjectFileTests.AnswerDialogs("", Sub() Click(dialog, "Button1_Click"))
+        Assert.Equal(before, X0)
+        dialog.TextBox1.Text = "10" : dialog.TextBox2.Text = "50"
+        NScale = 3
+        Click(dialog, "Button1_Click")
+        ' The left and lower limits stay as typed; ScaleFinder widens the right or upper one to the
+        ' canvas's proportions, and the view becomes the new base of the zoom history.
+        Assert.Equal({10, 0}, {X0, Y0})
+        Assert.Equal({10, 50, 0, 30}, Enumerable.Range(0, 4).Select(Function(i) CInt(ScaleXY(0, i))).ToArray())
+        Assert.Equal(0, NScale)
+    End Sub
+
+    <Fact>
+    Public Sub ZoomWindowThenZoomOutGoesBackToTheView()
+        OpenSample("sample1.slp")
+        NScale = 0
+        ' As the program opens a file: the file's limits are the base of the zoom history, and the
+        ' view is fitted to the canvas.
+        ScaleXY(0, 0) = X0 : ScaleXY(0, 1) = X1 : ScaleXY(0, 2) = Y0 : ScaleXY(0, 3) = Y1
+        ScaleFinder()
+        Dim view = {X0, X1, Y0, Y1}
+        LineType = 16
+        Mouse("PanelP_MouseDown", MouseButtons.Left, 10, 15)
+        Mouse("PanelP_MouseUp", MouseButtons.Left, 30, 5)
+        Assert.Equal({10, 5, 1, 0}, {X0, Y0, NScale, LineType})
+        ZoomOutPro()
+        Assert.Equal(view, {X0, X1, Y0, Y1})
+        Assert.Equal(0, NScale)
+    End Sub
+
+    <Fact>
+    Public Sub PanAndWheelMoveTheView()
+        OpenSample("sample1.slp")
+        Dim x = X0, y = Y0
+        LineType = 22
+        Mouse("PanelP_MouseDown", MouseButtons.Left, 20, 10)
+        Mouse("PanelP_MouseUp", MouseButtons.Left, 30, 15)
+        ' The drawing follows the cursor, so the view's limits move back by the drag.
+        Assert.Equal({x - 10, y - 5}, {X0, Y0})
+        X0 = 0 : X1 = 200 : Y0 = 0 : Y1 = 100
+        Dim main = WindowsApplication1.My.MyProject.Forms.VSMain
+        GetType(VSMain).GetMethod("VSMain_MouseWheel", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, New Object() {main, New MouseEventArgs(MouseButtons.None, 0, 0, 0, 120)})
+        Assert.Equal({10, 5, 10}, {X0, Y0, X00})
+    End Sub
+
+    <Fact>
+    Public Sub CrossingLinesAreSplitOnlyWithAutoConnect()
+        Dim main = WindowsApplication1.My.MyProject.Forms.VSMain
+        For Each connect In {True, False}
+            OpenMainWindow()
+            If AutoConnect <> connect Then Click(main, "Button20_Click_1")
+            LineType = 1 : LineStatus = 1
+            TypePoint("10 20") : TypePoint("50 20")
+            Mouse("PanelP_MouseUp", MouseButtons.Right, 50, 20)
+            LineType = 1
+            TypePoint("30 10") : TypePoint("30 30")
+            Mouse("PanelP_MouseUp", MouseButtons.Right, 30, 30)
+            Assert.Equal(If(connect, 4, 2), Control(1))
+        Next
+        Click(main, "Button20_Click_1")
+    End Sub
+
+    <Fact>
+    Public Sub ForceDrawnUpwardsIsRefused()
+        OpenMainWindow()
+        LineType = 26 : LineStatus = 1
+        TypePoint("30 20")
+        ProjectFileTests.AnswerDialogs("", Sub() TypePoint("30 25"))
+        Assert.Equal(0, Control2(16))
+        ' The refused end is typed again, and the force points down to it.
+        TypePoint("30 15")
+        Assert.Equal(1, Control2(16))
+        Assert.Equal(New Single() {26, 30, 20, 30, 15}, Enumerable.Range(0, 5).Select(Function(i) LineInfo(0, i)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub QuickBoundaryClosesAnOpenModel()
+        OpenSample("sample1.slp")
+        Boundary_Lines()
+        Dim boundary = Enumerable.Range(0, Control(11)).Where(Function(i) LineInfo(i, 0) = 27).Select(Function(i) String.Join(",", Enumerable.Range(1, 4).Select(Function(j) LineInfo(i, j)))).OrderBy(Function(r) r).ToArray()
+        ' The bottom lies a tenth of the way from the lowest soil line down to the view's lower limit.
+        Assert.Equal({"0,0.5,80,0.5", "0,10,0,5", "0,5,0,0.5", "80,20,80,5", "80,5,80,0.5"}, boundary)
+    End Sub
+
+    <Fact>
+    Public Sub DraggedPointMovesTheEndsOfItsLines()
+        OpenSample("sample1.slp")
+        LineType = 0
+        Mouse("PanelP_MouseDown", MouseButtons.Left, 40, 20)
+        Mouse("PanelP_MouseMove", MouseButtons.Left, 44, 22)
+        Mouse("PanelP_MouseUp", MouseButtons.Left, 44, 22)
+        ' Both lines that met at the crest now meet at the point it was dragged to.
+        Dim ends = Enumerable.Range(0, Control(11)).Where(Function(i) LineInfo(i, 0) = 1).SelectMany(Function(i) {New PointF(LineInfo(i, 1), LineInfo(i, 2)), New PointF(LineInfo(i, 3), LineInfo(i, 4))})
+        Assert.Equal(2, ends.Count(Function(p) Math.Abs(p.X - 44) < 0.2 And Math.Abs(p.Y - 22) < 0.2))
+        Assert.DoesNotContain(ends, Function(p) p.X = 40 And p.Y = 20)
+    End Sub
+
+    <Fact>
+    Public Sub GroupDeleteRemovesTheLinesInTheWindow()
+        OpenSample("sample1.slp")
+        LineType = 25 : NewSelection = True
+        Mouse("PanelP_MouseDown", MouseButtons.Left, 45, 11)
+        Mouse("PanelP_MouseUp", MouseButtons.Left, 75, 13)
+        Assert.Equal(1, NSelected)
+        ActiveOn = 1
+        LineActions()
+        ' Only the right half of the water table was in the window.
+        Assert.Equal(1, Control(2))
+        Assert.Equal(6, Control(11))
+    End Sub
+
+    <Fact>
+    Public Sub RightClickShowsTheSoilOfTheLineAbove()
+        OpenSample("sample1.slp")
+        ' Side lines close the upper region, and soil 1 is put in it as a click with its button does.
+        For Each side In {New Single() {1, 0, 5, 0, 10}, New Single() {1, 80, 5, 80, 20}}
+            For i = 0 To 4 : LineInfo(Control(11), i) = side(i) : Next
+            Control(11) += 1
+        Next
+        Arrange()
+        LineType = 12 : SoilCurrent = 1
+        Mouse("PanelP_MouseUp", MouseButtons.Left, 60, 15)
+        Dim label = WindowsApplication1.My.MyProject.Forms.VSMain.Material_Label4
+        LineType = 0 : IFlow = 0 : label.Text = ""
+        Mouse("PanelP_MouseDown", MouseButtons.Right, 60, 30)
+        Assert.Equal("", label.Text)
+        Mouse("PanelP_MouseDown", MouseButtons.Right, 60, 15)
+        Assert.StartsWith("Upper sand  D= 18  C= ", label.Text)
     End Sub
 End Class
