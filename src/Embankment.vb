@@ -53,7 +53,9 @@ Module Embankment
         End If
 
         Emb_Data1()
+        Flag2 = False
         Emb_Data2()
+        If Flag2 Then Exit Sub
         Emb_Data3()
         Emb_Data4()
         PileSettel()
@@ -267,14 +269,14 @@ Module Embankment
             TempW = ShoringProp(J - 1, 0)
             InternalData(I, 31) = TempW
             InternalData(I, 16) = SoilProp(SoilNo - 1, 13)   'KR
-            ' On bad pile data the routine stops, so later piles keep their columns from any
-            ' earlier run while the caller carries on.
+            ' On bad pile data the routine stops and Flag2 tells the caller to stop too.
             If TempW > 0.0! And TempU > 0.0! Then
                 ' Column 17: elastic shortening F·L/(A·E). Example: F = 500, L = 10, A = 0.2, E =
                 ' 2.5e7 gives 0.001.
                 InternalData(I, 17) = TempX * TempV / (TempW * TempU)
             Else
                 MsgBox("Cross section and modulus of the pile must be greater than zero.")
+                Flag2 = True
                 Exit Sub
             End If
 

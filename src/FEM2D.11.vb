@@ -192,6 +192,8 @@ Partial Module FEM2D
 
         Call DefineBoundaryPolygon()
         DZ = (Valuemax - Valuemin) / 14 'Max Contoured value
+        ' A field of one value (no plastic zone, say) gives DZ = 0; as in ReinforceDraw, 1 keeps the divisions finite.
+        If DZ = 0 Then DZ = 1
         DX = (FXmax - FXmin) / Nx
         DY = (FYmax - FYmin) / Ny
 

@@ -316,7 +316,8 @@ Partial Module FEM2D
         CString(2) = "0"
         MyFile2.WriteLine(One_Line_String2(2))
         MyFile2.Close()
-        FName = VSPath & "Triangle64.exe"
+        ' The mesher is the program's setting Mesher (App.config): a path of its own or one taken from the program's folder.
+        FName = IO.Path.Combine(VSPath, Configuration.ConfigurationManager.AppSettings("Mesher"))
         ShellandWait(FName)
         If Flag2 Then
             FName = VSPath & "Triangle32.exe"

@@ -94,11 +94,11 @@ Partial Module FEM2D
         dtnew.Item(2) = "User Name：" ''Name of the User
         dtnew.Item(3) = GetUserName() ''Name of the User
         Select Case FEM2D.FEMTYPE
-            Case Is = 0
+            Case Is = 2
                 dtnew.Item(5) = "Plane Stress"
             Case Is = 1
                 dtnew.Item(5) = "Plane Strain"
-            Case Is = 2
+            Case Is = 3
                 dtnew.Item(5) = "Axial Symmetric"
         End Select
         dsTemp.Tables(dbName2).Rows.Add(dtnew)

@@ -8,4 +8,12 @@ Public Class frmFEMCal
         Label20.Visible = False
 
     End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        ' Runs the elasto-plastic analysis with the boxes above; FEM2D_MAIN4 reads them and disables this button when done.
+        Label20.Visible = True
+        Me.Update()
+        FEM2D_MAIN4()
+        Label20.Visible = False
+    End Sub
 End Class
