@@ -234,6 +234,44 @@ Public Class FemTests
         Assert.Equal("Plane Stress", CStr(dsTemp.Tables(dbName2).Rows.Cast(Of DataRow).First(Function(r) r.RowState <> DataRowState.Deleted).Item(5)))
     End Sub
 
+    <Fact>
+    Public Sub PileForcesAreListedElementByElement()
+        Mesh("embankment.slp")
+        Assert.Contains("Do you want to include piles?", Messages)
+        RunFem(0)
+        ' The pile at x = 20 picked with the group selection (a box dragged round it), then the
+        ' selection's action 结构单元的内力.
+        Dim pile = Enumerable.Range(0, Control(11)).First(Function(i) LineInfo(i, 0) = 10 AndAlso LineInfo(i, 1) = 20)
+        If DischargeLine Is Nothing Then GetType(VSMain).GetMethod("AddNewGeoLines_Shapes", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main, Nothing)
+        NewSelection = True
+        ZoomX = ScreenX(19.5) : ZoomY = ScreenY(18)
+        ZoomXX = ScreenX(20.5) : ZoomYY = ScreenY(12)
+        GroupSelectPro2()
+        Assert.Equal(1, NSelected)
+        ActiveOn = 7
+        Dim rows As New List(Of Object())
+        OnForm = Function(f)
+                     If Not TypeOf f Is frmList2 Then Return False
+                     For Each r As DataGridViewRow In Forms.frmList2.DataGridView1.Rows
+                         If Not r.IsNewRow Then rows.Add(r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value).ToArray())
+                     Next
+                     f.Close()
+                     Return True
+                 End Function
+        LineActions()
+        Assert.Equal("Beam# ", rows(0)(0))
+        Assert.Equal(CStr(pile), rows(0)(1))
+        Dim elements = Enumerable.Range(1, NELEP).Count(Function(e) LNODP(e, 3) = pile)
+        Assert.True(elements > 1)
+        Assert.Equal(elements, rows.Count - 1)
+        ' One row per element along the pile, each at its middle, sinking under the fill.
+        For Each r In rows.Skip(1)
+            Assert.Equal("20.00", r(0))
+            Assert.InRange(Val(r(1)), 10.0, 20.0)
+            Assert.True(Val(r(3)) < 0)
+        Next
+    End Sub
+
     ' Pile-top force of the arching method: σs = 72.21 kPa on the soil between caps (triangular
     ' layout, spacing 2.5 m, arch span 5 m, Kp = 3), the rest of (γH + q) = 120 kPa on the tributary
     ' area 7.8125 m² goes to the 1 m² cap: (120 - 72.21) × 7.8125 + 72.21 = 445.59 kN.
