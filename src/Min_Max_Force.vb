@@ -1,30 +1,44 @@
-' Legend range dialog: minimum and maximum of the reinforcement force legend.
+' Legend range dialog: minimum and maximum of the force/contour legend.
 Public Class Min_Max_Force
 
-    Private Sub Min_Max_Force_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
-        TextBox1.Text = Format(MinReinf, "0.0")
-        TextBox2.Text = Format(MaxReinf, "0.0")
+    ''' <summary>
+    ''' The legend's title tells whose legend was clicked: ReinforceDraw's reinforcement forces
+    ''' (MinReinf, MaxReinf) or a finite-element contour plot of ContourDraw6 (Valuemin, Valuemax).
+    ''' </summary>
+    Private Function ReinforceLegend() As Boolean
+        Return VSMain.Force_Label.Text.StartsWith("Reinforcement")
+    End Function
+
+    Private Sub Min_Max_Force_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        If ReinforceLegend() Then
+            TextBox1.Text = MinReinf
+            TextBox2.Text = MaxReinf
+        Else
+            TextBox1.Text = Valuemin
+            TextBox2.Text = Valuemax
+        End If
     End Sub
 
-    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
-        If Val(TextBox2.Text) <= Val(TextBox1.Text) Then
-            MsgBox("设置的最大值小于最小值")
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        If Val(TextBox1.Text) >= Val(TextBox2.Text) Then
+            MsgBox("最小值必须小于最大值")
             Exit Sub
         End If
-        MinReinf = Val(TextBox1.Text)
-        MaxReinf = Val(TextBox2.Text)
-        Me.Close()
-        ' The panel repaints once the dialog has gone, so the forces are drawn after that.
-        VSMain.BeginInvoke(New MethodInvoker(AddressOf Redraw))
-    End Sub
-
-    Private Sub Redraw()
-        Application.DoEvents()
-        VSMain.PanelP.Refresh()
-        ReinforceDraw()
-    End Sub
-
-    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
-        Me.Close()
+        ' The legend is drawn again over the new range by the routine that drew it.
+        If ReinforceLegend() Then
+            MinReinf = Val(TextBox1.Text)
+            MaxReinf = Val(TextBox2.Text)
+            Clear()
+            ReLabel()
+            ReinforceDraw()
+        Else
+            Valuemin = Val(TextBox1.Text)
+            Valuemax = Val(TextBox2.Text)
+            Clear()
+            ReLabel()
+            ' A legend titled with the length unit is a displacement plot (unit code 1); the others are stresses.
+            If VSMain.Force_Label.Text = Units(0) Then ContourDraw6(PageNo, 1) Else ContourDraw6(PageNo, 2)
+        End If
+        Close()
     End Sub
 End Class

@@ -188,12 +188,12 @@ Public Class ReinforcementTests
         Assert.Equal("Reinforcement (kn/m)", Forms.VSMain.Force_Label.Text)
         Dim range = Forms.Min_Max_Force
         range.Show()
-        Assert.Equal(Format(MinReinf, "0.0"), range.TextBox1.Text)
+        Assert.Equal(CStr(MinReinf), range.TextBox1.Text)
         range.TextBox1.Text = "50"
         range.TextBox2.Text = "10"
         Messages.Clear()
         range.Button1.PerformClick()
-        Assert.Contains("设置的最大值小于最小值", Messages)
+        Assert.Contains("最小值必须小于最大值", Messages)
         Assert.NotEqual(50, MinReinf)
         range.TextBox1.Text = "0"
         range.TextBox2.Text = "40"
