@@ -8,6 +8,8 @@ for p in mono-complete xvfb xauth; do dpkg -s $p >/dev/null 2>&1 || need="$need 
 if [ -n "$need" ]; then
   apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $need >/dev/null
 fi
+command -v npm >/dev/null || { apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq nodejs npm >/dev/null; }
+npm ci --prefix stubs/triangle --no-audit --no-fund >/dev/null
 dotnet build tests/WindowsApplication1.Tests/WindowsApplication1.Tests.vbproj -nologo -v q
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 cd tests/WindowsApplication1.Tests/bin/Debug/net48
