@@ -406,4 +406,11 @@ Public Class QuickSlope
 
     End Sub
 
+    Private Sub ComHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComHelp.Click
+        ' The help is the user's manual, opened as the Help strip opens it.
+        On Error GoTo line
+        System.Diagnostics.Process.Start(VSPath & "UsersManual-V7-CN.pdf")
+line:
+    End Sub
+
 End Class

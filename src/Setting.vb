@@ -344,4 +344,11 @@ ErrMsg:
         Units_Setting()
     End Sub
 
+    Private Sub Settingbtn2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Settingbtn2.Click
+        ' The help is the user's manual, opened as the Help strip opens it.
+        On Error GoTo line
+        System.Diagnostics.Process.Start(VSPath & "UsersManual-V7-CN.pdf")
+line:
+    End Sub
+
 End Class

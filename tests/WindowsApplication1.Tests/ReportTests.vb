@@ -1,0 +1,147 @@
+Imports System.Drawing
+Imports System.Drawing.Printing
+Imports WindowsApplication1.Module1
+
+Public Class ReportTests
+    ''' <summary>
+    ''' The report database the start opens from the program folder, and sample1 read into the model.
+    ''' </summary>
+    Private Shared Sub OpenSample()
+        VSPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "\"
+        If dsTemp.Tables(dbName2) Is Nothing Then DataConnection2()
+        DrawingTests.OpenMainWindow()
+        ProjectFileTests.ReadSample("sample1.slp")
+        TrialOn = False
+        Arrange()
+    End Sub
+
+    ''' <summary>Opens a report window on the named report and checks it while it is shown.</summary>
+    Private Shared Sub ShowReport(ByVal name As String, ByVal check As Action(Of frmReport))
+        Reports.strReport = name
+        Dim report As New frmReport()
+        report.Show()
+        Try
+            check(report)
+        Finally
+            report.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SlopeReportFillsTheTempTableTheViewerShows()
+        OpenSample()
+        Reports.SlopeReportDataBaseFill()
+        Dim stored As New DataSet()
+        daTemp.Fill(stored, dbName2)
+        Dim rows = stored.Tables(dbName2).Rows.Cast(Of DataRow)().ToList()
+        ' Lines numbered in print order: the user and the method first, then the input, with the
+        ' fourth soil boundary among the lines.
+        Dim numbers = rows.Select(Function(r) CStr(r(0))).ToList()
+        Assert.Equal("0000", numbers(0))
+        Assert.Equal(numbers.OrderBy(Function(n) n, StringComparer.Ordinal), numbers)
+        Assert.Equal("用户名", rows(0)(2))
+        Assert.Contains(rows, Function(r) r(2).Equals(" 4") And r(3).Equals("0.00") And r(4).Equals("5.00") And r(5).Equals("80.00"))
+        ShowReport("SlopeReport", Sub(report)
+                                      Dim temp = report.VSPFDataSet1.Temp
+                                      Assert.Equal(rows.Count, temp.Rows.Count)
+                                      Assert.Equal("用户名", CType(temp.Rows(0), VSPFDataSet.TempRow).P3)
+                                      ' The line numbers and the columns no line uses stay hidden.
+                                      Assert.Equal({"P2", "P3", "P4", "P5", "P6", "P7", "P8", "P9"}, report.DataGridView1.Columns.Cast(Of Windows.Forms.DataGridViewColumn)().Where(Function(c) c.Visible).Select(Function(c) c.DataPropertyName))
+                                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WallReportBindsTheProjectAndSoilTablesTyped()
+        OpenSample()
+        Reports.ReportGenerator1()
+        Reports.MSEReportGenerator()
+        ShowReport("MSEReport", Sub(report)
+                                    Assert.Equal({"ProjectInfo", "soilInfo", "WallInfo", "GeogridInfo", "Temp"}, report.ToolStripComboBox1.Items.Cast(Of String)())
+                                    Assert.Equal("Sample slope", report.VSPFDataSet1.ProjectInfo.Rows(0)(0))
+                                    ' The soil table's numbers are written as text and read back as numbers.
+                                    Dim clay = CType(report.VSPFDataSet1.soilInfo.Rows(1), VSPFDataSet.soilInfoRow)
+                                    Assert.Equal("Lower clay", clay.Label)
+                                    Assert.Equal(20.0F, clay.C)
+                                    report.ToolStripComboBox1.SelectedIndex = 1
+                                    Assert.Equal("soilInfo", report.BindingSource1.DataMember)
+                                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ASecondPrintStartsAgainFromTheFirstLine()
+        OpenSample()
+        Reports.SlopeReportDataBaseFill()
+        ShowReport("SlopeReport", Sub(report)
+                                      Dim pages = Function()
+                                                      Dim preview As New PreviewPrintController()
+                                                      report.PrintDocument1.PrintController = preview
+                                                      report.PrintDocument1.Print()
+                                                      Return preview.GetPreviewPageInfo().Length
+                                                  End Function
+                                      Dim first = pages()
+                                      Assert.True(first > 1)
+                                      Assert.Equal(first, pages())
+                                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GraphReportShowsThePicturePrintingSaved()
+        OpenSample()
+        Using picture As New Bitmap(40, 20), file As New IO.FileStream(VSPath & "Test1.bmp", IO.FileMode.Create)
+            picture.Save(file, Imaging.ImageFormat.Bmp)
+        End Using
+        ShowReport("GraphReport", Sub(report)
+                                      Assert.True(report.PictureBox1.Visible)
+                                      Assert.False(report.DataGridView1.Visible)
+                                      Assert.Equal(New Size(40, 20), report.PictureBox1.Image.Size)
+                                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TrialDisablesTheReportWindow()
+        OpenSample()
+        TrialOn = True
+        Arrange()
+        TrialOn = False
+        Assert.False(WindowsApplication1.My.MyProject.Forms.frmReport.Enabled)
+        WindowsApplication1.My.MyProject.Forms.frmReport = Nothing
+    End Sub
+
+    ''' <summary>Fills the curve generator's boxes and presses OK, answering any message.</summary>
+    Private Shared Sub GenerateArc(ByVal ParamArray values() As String)
+        Dim generator As New frmLineGenerator()
+        generator.Show()
+        Dim boxes = {generator.TextBox1, generator.TextBox2, generator.TextBox3, generator.TextBox4, generator.TextBox5, generator.TextBox6}
+        For i = 0 To 5
+            boxes(i).Text = values(i)
+        Next
+        ProjectFileTests.AnswerDialogs("", AddressOf generator.Button1.PerformClick)
+        generator.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ArcBecomesSegmentsOfTheChosenTypeAndMaterial()
+        OpenSample()
+        Dim count = Control(11)
+        GenerateArc("60", "20", "8", "180", "360", "4")
+        Assert.Equal(count + 4, Control(11))
+        ' The lower half circle round (60, 20) as soil boundaries, each segment left end first and
+        ' both ends on the circle.
+        Dim arc = Enumerable.Range(0, Control(11)).Where(Function(i) LineInfo(i, 1) >= 51.9 And LineInfo(i, 2) < 20.1 And LineInfo(i, 0) = 1 And LineInfo(i, 4) < 20.1 And LineInfo(i, 3) <= 68.1 And LineInfo(i, 1) < 68).ToList()
+        Assert.Equal(4, arc.Count)
+        For Each i In arc
+            Assert.True(LineInfo(i, 1) < LineInfo(i, 3))
+            Assert.Equal(8, Math.Sqrt((LineInfo(i, 1) - 60) ^ 2 + (LineInfo(i, 2) - 20) ^ 2), 3)
+            Assert.Equal(8, Math.Sqrt((LineInfo(i, 3) - 60) ^ 2 + (LineInfo(i, 4) - 20) ^ 2), 3)
+        Next
+        Assert.Equal({52.0F, 54.34F, 60.0F, 65.66F}, arc.Select(Function(i) CSng(Math.Round(LineInfo(i, 1), 2))).OrderBy(Function(x) x))
+    End Sub
+
+    <Fact>
+    Public Sub ArcOverTheLineLimitAddsNothing()
+        OpenSample()
+        Dim count = Control(11)
+        GenerateArc("60", "20", "8", "180", "360", "300")
+        Assert.Equal(count, Control(11))
+    End Sub
+End Class
