@@ -1,14 +1,18 @@
 #!/bin/bash
 # Builds the program and its tests, then runs the tests under Mono and Xvfb.
-# Installs what is missing: Debian's mono-complete, xvfb and xauth; NuGet packages come by restore.
+# Installs what is missing: Debian's mono-complete, xvfb, xauth, CUPS and its PDF printer, Node.js
+# and npm; NuGet and npm packages come by restore.
 set -e
 cd "$(dirname "$0")/.."
 need=""
-for p in mono-complete xvfb xauth; do dpkg -s $p >/dev/null 2>&1 || need="$need $p"; done
+for p in mono-complete xvfb xauth cups printer-driver-cups-pdf; do dpkg -s $p >/dev/null 2>&1 || need="$need $p"; done
 if [ -n "$need" ]; then
   apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $need >/dev/null
 fi
 command -v npm >/dev/null || { apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq nodejs npm >/dev/null; }
+# The printer for the print tests: CUPS's PDF printer.
+pgrep -x cupsd >/dev/null || cupsd
+lpstat -p PDF >/dev/null 2>&1 || { lpadmin -p PDF -v cups-pdf:/ -E -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd && lpadmin -d PDF; }
 npm ci --prefix stubs/triangle --no-audit --no-fund >/dev/null
 dotnet build tests/WindowsApplication1.Tests/WindowsApplication1.Tests.vbproj -nologo -v q
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
