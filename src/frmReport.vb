@@ -11,6 +11,18 @@ Public Class frmReport
     Private TextReport As Boolean
 
     ''' <summary>
+    ''' Trial mode disables this window (Trial), and a disabled window cannot be shown modally, so
+    ''' the callers' ShowDialog tells the user instead of failing.
+    ''' </summary>
+    Public Shadows Function ShowDialog() As DialogResult
+        If Not Enabled Then
+            MsgBox("The report is not available in the trial version.")
+            Return DialogResult.Cancel
+        End If
+        Return MyBase.ShowDialog()
+    End Function
+
+    ''' <summary>
     ''' "GraphReport" shows the picture frmAnalysis.PrintingPro saved as Test1.bmp. The form-style
     ''' reports of the walls and the shoring (ProjectInfo with its soil, wall and geogrid tables and
     ''' the results in Temp) list their tables in the combo box; every other report is the text the

@@ -104,6 +104,19 @@ Public Class ReportTests
         Arrange()
         TrialOn = False
         Assert.False(WindowsApplication1.My.MyProject.Forms.frmReport.Enabled)
+        ' A report asked for then gets the trial message, which is closed here, and no window.
+        Dim closer As New Windows.Forms.Timer With {.Interval = 50}
+        Dim told As Boolean
+        AddHandler closer.Tick, Sub()
+                                    For Each f In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm").ToArray()
+                                        told = True
+                                        f.Close()
+                                    Next
+                                End Sub
+        closer.Start()
+        Assert.Equal(Windows.Forms.DialogResult.Cancel, WindowsApplication1.My.MyProject.Forms.frmReport.ShowDialog())
+        closer.Stop()
+        Assert.True(told)
         WindowsApplication1.My.MyProject.Forms.frmReport = Nothing
     End Sub
 
