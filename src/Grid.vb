@@ -34,17 +34,7 @@ Public Class Grid
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim i As Integer
-        If Trim(TextBox1.Text) = "" Then
-            MsgBox("Name must not be empty", MsgBoxStyle.Exclamation, "Data Check Warning")
-            Exit Sub
-        End If
-        For i = 0 To 6
-            If Not IsNumeric(T(i).Text) Then
-                MsgBox("Geogrid inputs must be numbers", MsgBoxStyle.Exclamation, "Data Check Warning")
-                T(i).Focus()
-                Exit Sub
-            End If
-        Next
+        If Not Material.InputsAccepted(TextBox1, T, "Geogrid") Then Exit Sub
         GridName(Jselected) = Trim(TextBox1.Text)
         For i = 0 To 6
             GridProp(Jselected, i) = Val(T(i).Text)

@@ -33,17 +33,7 @@ Public Class MSE
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim i As Integer
-        If Trim(TextBox1.Text) = "" Then
-            MsgBox("Name must not be empty", MsgBoxStyle.Exclamation, "Data Check Warning")
-            Exit Sub
-        End If
-        For i = 0 To 5
-            If Not IsNumeric(T(i).Text) Then
-                MsgBox("Block inputs must be numbers", MsgBoxStyle.Exclamation, "Data Check Warning")
-                T(i).Focus()
-                Exit Sub
-            End If
-        Next
+        If Not Material.InputsAccepted(TextBox1, T, "Block") Then Exit Sub
         WallName(Jselected) = Trim(TextBox1.Text)
         For i = 0 To 5
             WallProp(Jselected, i) = Val(T(i).Text)

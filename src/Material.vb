@@ -149,4 +149,23 @@ Public Class Material
         If V = K Then NewNumber = 0
         If V > K And V <= N Then NewNumber = V - 1
     End Function
+
+    ''' <summary>
+    ''' The item dialogs' OK check: a name, and a number in every value box. What names the item in
+    ''' the message, as in "Soil inputs must be numbers"; the first box in error takes the focus.
+    ''' </summary>
+    Friend Shared Function InputsAccepted(ByVal Name As TextBox, ByVal Values() As TextBox, ByVal What As String) As Boolean
+        If Trim(Name.Text) = "" Then
+            MsgBox("Name must not be empty", MsgBoxStyle.Exclamation, "Data Check Warning")
+            Return False
+        End If
+        For Each Box As TextBox In Values
+            If Not IsNumeric(Box.Text) Then
+                MsgBox(What & " inputs must be numbers", MsgBoxStyle.Exclamation, "Data Check Warning")
+                Box.Focus()
+                Return False
+            End If
+        Next
+        Return True
+    End Function
 End Class

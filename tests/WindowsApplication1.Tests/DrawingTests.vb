@@ -10,11 +10,16 @@ Public Class DrawingTests
     ''' program's initial state.
     ''' </summary>
     Friend Shared Sub OpenMainWindow()
+        MakeShapes()
+        Initialization()
+        ScaleFinder()
+    End Sub
+
+    ''' <summary>The main window's pools of shapes, made once as its Load makes them.</summary>
+    Friend Shared Sub MakeShapes()
         If GeoLine(0) Is Nothing Then
             GetType(VSMain).GetMethod("AddNewGeoLines_Shapes", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(WindowsApplication1.My.MyProject.Forms.VSMain, Nothing)
         End If
-        Initialization()
-        ScaleFinder()
     End Sub
 
     Private Shared Sub OpenSample(ByVal name As String)

@@ -206,7 +206,7 @@ Public Class FemTests
         RunFem(0)
         Pick(Main.ToolStripComboBox1, 2, "ToolStripComboBox1_SelectedIndexChanged1")
         ' The data line is one of the shapes the main window makes when it loads.
-        If DischargeLine Is Nothing Then GetType(VSMain).GetMethod("AddNewGeoLines_Shapes", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main, Nothing)
+        DrawingTests.MakeShapes()
         DischargeLine.X1 = ScreenX(30) : DischargeLine.Y1 = ScreenY(1)
         DischargeLine.X2 = ScreenX(30) : DischargeLine.Y2 = ScreenY(9)
         Dim rows As New List(Of Double)
@@ -242,7 +242,7 @@ Public Class FemTests
         ' The pile at x = 20 picked with the group selection (a box dragged round it), then the
         ' selection's action 结构单元的内力.
         Dim pile = Enumerable.Range(0, Control(11)).First(Function(i) LineInfo(i, 0) = 10 AndAlso LineInfo(i, 1) = 20)
-        If DischargeLine Is Nothing Then GetType(VSMain).GetMethod("AddNewGeoLines_Shapes", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main, Nothing)
+        DrawingTests.MakeShapes()
         NewSelection = True
         ZoomX = ScreenX(19.5) : ZoomY = ScreenY(18)
         ZoomXX = ScreenX(20.5) : ZoomYY = ScreenY(12)

@@ -28,7 +28,7 @@ Public Class ReinforcementTests
 
     ''' <summary>What the program's open does for the project, as far as the tests need it.</summary>
     Private Sub OpenModel()
-        If GeoLine(0) Is Nothing Then GetType(VSMain).GetMethod("AddNewGeoLines_Shapes", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Forms.VSMain, Nothing)
+        DrawingTests.MakeShapes()
         Initialization()
         ProjectFileTests.ReadSample("sample4_materials.slp")
         TrialOn = False

@@ -36,7 +36,7 @@ Public Class SeepageTests
         Next
         TrialOn = trial
         VSPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "\"
-        If GeoLine(0) Is Nothing Then GetType(VSMain).GetMethod("AddNewGeoLines_Shapes", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main, Nothing)
+        DrawingTests.MakeShapes()
         ScaleFinder()
         Messages.Clear()
         Answer.Start()

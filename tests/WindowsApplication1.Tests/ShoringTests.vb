@@ -21,7 +21,7 @@ Public Class ShoringTests
         ProjectFileTests.ReadSample("shoring_staged.slp")
         TrialOn = False
         VSPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "\"
-        If GeoLine(0) Is Nothing Then GetType(VSMain).GetMethod("AddNewGeoLines_Shapes", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Global.WindowsApplication1.My.MyProject.Forms.VSMain, Nothing)
+        DrawingTests.MakeShapes()
         ScaleFinder()
         LineNumber = Control(11)
         Answer.Start()

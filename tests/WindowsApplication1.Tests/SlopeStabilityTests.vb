@@ -23,7 +23,7 @@ Public Class SlopeStabilityTests
         TrialOn = False
         VSPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "\"
         RandomInitial()
-        If GeoLine(0) Is Nothing Then GetType(VSMain).GetMethod("AddNewGeoLines_Shapes", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Global.WindowsApplication1.My.MyProject.Forms.VSMain, Nothing)
+        DrawingTests.MakeShapes()
         ScaleFinder()
         LineNumber = Control(11)
         Window = Global.WindowsApplication1.My.MyProject.Forms.frmAnalysis

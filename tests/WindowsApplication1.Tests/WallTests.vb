@@ -17,11 +17,7 @@ Public Class WallTests
     Private Shared Sub OpenWall()
         ' What the main window's Load makes first: its pools of shapes, through which Arrange
         ' redraws the model and gives each boundary line its soil.
-        If GeoLine(0) Is Nothing Then
-            GetType(VSMain).GetMethod("AddNewGeoLines_Shapes", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Forms.VSMain, Nothing)
-        End If
-        Initialization()
-        ScaleFinder()
+        DrawingTests.OpenMainWindow()
         ProjectFileTests.ReadSample("wall1.slp")
         TrialOn = False
         ' The wall-reinforcement connection row FindConnection2 looks up in the settings database.
