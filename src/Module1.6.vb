@@ -453,10 +453,6 @@ shift:      For m = 0 To 5
                     Exit Sub
                 Case vbYes
                     SaveFilePro()
-                Case vbNo
-                    NeverSaved = True
-                    Initialization()
-                    Setting.ShowDialog()
             End Select
         End If
         ' Any error from here on jumps to nophaseplane, skipping the cursor and label updates.

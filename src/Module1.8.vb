@@ -519,10 +519,11 @@ gd:
                 '             Midpoint
             Case 6
                 '-------------------------------------
-                XE = PPX(ZoomX)
-                XX1 = PPX(ZoomXX)
-                YA = PPY(ZoomYY)
-                YC = PPY(ZoomY)
+                ' The window's corners in order, whatever direction it was dragged.
+                XE = Math.Min(PPX(ZoomX), PPX(ZoomXX))
+                XX1 = Math.Max(PPX(ZoomX), PPX(ZoomXX))
+                YA = Math.Min(PPY(ZoomYY), PPY(ZoomY))
+                YC = Math.Max(PPY(ZoomYY), PPY(ZoomY))
                 J = 0
                 K = 0
                 For I = 0 To Count - 1

@@ -41,6 +41,14 @@ Partial Module SlopeStability
             Next J
             ITP(I + 1) = LineInfo(I, 5)
         Next I
+        ' FYmax, the top of the ground and boundary lines, gives the nail depths in SNFORCE.
+        FYmax = -99999
+        For I = 0 To Control(11) - 1
+            If LineInfo(I, 0) = 1 Or LineInfo(I, 0) = 27 Then
+                If LineInfo(I, 2) > FYmax Then FYmax = LineInfo(I, 2)
+                If LineInfo(I, 4) > FYmax Then FYmax = LineInfo(I, 4)
+            End If
+        Next I
         If (Control(18) > 0) Then
             J = Control(18)
             ' ReDim clears these. VcTan keeps zeros unless the check box is set and NRisk is 0.

@@ -206,6 +206,25 @@ Public Class DrawingTests
         Assert.Equal(6, Control(11))
     End Sub
 
+    ' A window dragged from bottom-left to top-right takes the two ends it covers, and the connect
+    ' joins them at their mean.
+    <Fact>
+    Public Sub ConnectJoinsTheEndsInAWindowDraggedUpwards()
+        OpenMainWindow()
+        For Each row In {New Single() {1, 20, 100, 40, 100}, New Single() {1, 42, 101, 60, 100}}
+            For i = 0 To 4 : LineInfo(Control(11), i) = row(i) : Next
+            Control(11) += 1
+        Next
+        Arrange()
+        LineType = 25 : NewSelection = True
+        Mouse("PanelP_MouseDown", MouseButtons.Left, 39, 99)
+        Mouse("PanelP_MouseUp", MouseButtons.Left, 43, 102)
+        ActiveOn = 6
+        LineActions()
+        Dim rows = Enumerable.Range(0, Control(11)).Select(Function(i) String.Join(",", Enumerable.Range(1, 4).Select(Function(j) LineInfo(i, j))))
+        Assert.Equal({"20,100,41,100.5", "41,100.5,60,100"}, rows.OrderBy(Function(r) r))
+    End Sub
+
     <Fact>
     Public Sub RightClickShowsTheSoilOfTheLineAbove()
         OpenSample("sample1.slp")

@@ -70,6 +70,31 @@ Public Class ProjectFileTests
         Assert.Equal(7, Control(11))
     End Sub
 
+    ' A new project answered No to saving the change asks for its settings once, and keeps them.
+    <Fact>
+    Public Sub NewProjectAnsweredNoAsksForTheSettingsOnce()
+        DrawingTests.OpenMainWindow()
+        Saved = False
+        Dim shown = 0
+        Dim t As New Windows.Forms.Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToList()
+                                   If f.GetType().Name = "MessageBoxForm" Then
+                                       f.Controls.OfType(Of Windows.Forms.Button).First(Function(b) b.Text.Replace("&", "") = "No").PerformClick()
+                                   ElseIf TypeOf f Is Setting Then
+                                       shown += 1
+                                       CType(f, Setting).settingText0.Text = "Title " & shown
+                                       CType(f, Setting).Settingbtn0.PerformClick()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        OpenNewPro()
+        t.Stop()
+        Assert.Equal(1, shown)
+        Assert.Equal("Title 1", JobID(0))
+    End Sub
+
     <Theory>
     <InlineData("V3", 3, 0)>
     <InlineData("V4", 4, 0)>

@@ -7,7 +7,7 @@ Imports WindowsApplication1.SlopeStability
 ''' Geogrids, nails and piles laid by the generator dialogs on sample4_materials.slp (the closed
 ''' sample with one geogrid, one nail and one pile section), then the analysis window's runs:
 ''' force tables, force picture and its legend range, resisting pile design, nail facing.
-''' Message boxes are answered (the FHWA question with No) and kept in Messages.
+''' Message boxes are answered (the FHWA question with No unless AnswerYes) and kept in Messages.
 ''' </summary>
 <FreshState>
 Public Class ReinforcementTests
@@ -19,6 +19,8 @@ Public Class ReinforcementTests
     ' Filled into the next generator dialog that opens modally, then its OK pressed.
     Private DialogValues() As String
     Private DialogSeen As String
+    ' Set for the FHWA runs: the questions are answered Yes instead of No.
+    Private AnswerYes As Boolean
 
     Private Shared ReadOnly Property Forms As WindowsApplication1.My.MyProject.MyForms
         Get
@@ -83,7 +85,8 @@ Public Class ReinforcementTests
     Private Sub Answer_Tick(sender As Object, e As EventArgs) Handles Answer.Tick
         For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
             Messages.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
-            box.Close()
+            Dim yes = box.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
+            If AnswerYes And yes IsNot Nothing Then yes.PerformClick() Else box.Close()
         Next
         If DialogValues IsNot Nothing Then
             For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal And x.Name.EndsWith("Array")).ToList()
@@ -176,6 +179,22 @@ Public Class ReinforcementTests
         Assert.Equal({"17.00", "14.00"}, {0, 1}.Select(Function(i) CStr(Window.DataGridView4.Rows(i).Cells(0).Value)))
         Assert.Equal(Format(NailRein(0, 0, 2), "##0.0"), Window.DataGridView4.Rows(0).Cells(1).Value)
         Assert.Equal({"Pullout", "No Pullout Length"}, {0, 1}.Select(Function(i) CStr(Window.DataGridView4.Rows(i).Cells(2).Value)))
+    End Sub
+
+    ' With the FHWA method each nail's depth is taken below the top of the model, so the nails
+    ' that reach past the critical circle of a grid search carry tension.
+    <Fact>
+    Public Sub FhwaNailRunGivesNailForces()
+        AnswerYes = True
+        OpenModel()
+        Generate(Forms.NailArray, "11", "19", "2", "15", "3", "9")
+        OpenWindow()
+        Window.CheckBox1.Checked = False
+        Run()
+        Assert.Contains("Do you want to use FHWA method?", Messages)
+        Dim rows = Enumerable.Range(0, 5).Select(Function(i) Window.DataGridView4.Rows(i)).ToList()
+        Assert.Equal({"Pullout", "Pullout", "Pullout", "No Pullout Length", "Pullout"}, rows.Select(Function(r) CStr(r.Cells(2).Value)))
+        Assert.All(rows.Where(Function(r) CStr(r.Cells(2).Value) = "Pullout"), Sub(r) Assert.True(Val(r.Cells(1).Value) > 0))
     End Sub
 
     ' The force picture's legend title opens the range dialog; a maximum below the minimum is refused.
