@@ -481,7 +481,7 @@ Partial Module FEM2D
         Next NPOINT
 
         NVElement = 0
-        For JELEM = 1 To NInact
+        For JELEM = 1 To NInact - 1
             IELEM = NInactEle(JELEM)
             For JNODE = 1 To 3
                 NPOINT = LNODS(IELEM, JNODE)
@@ -650,6 +650,7 @@ Partial Module FEM2D
             DY = NodeDisplacement(NE * iCom + I + 1, 1)
 
             TotalLength = 9999999999.0#
+            IFind = 0
             For IPoint = 1 To NVPoint
                 NP = VPoint(IPoint)
                 If NP > 0 Then
@@ -662,6 +663,7 @@ Partial Module FEM2D
                     End If
                 End If
             Next
+            If IFind = 0 Then Continue For
             NP = VPoint(IFind)
             ' Negating the chosen node hides it from the nearest-node search (NP > 0), so each
             ' boundary node takes at most one ring point. The loop after the ring restores the
