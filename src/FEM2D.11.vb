@@ -5,6 +5,7 @@ Partial Module FEM2D
     'slope.net variables
     'support elements
     'shared variables
+    Private LastContourBitmap As System.Drawing.Bitmap
 
     Sub ContourDraw5(ByVal II As Integer)
         Dim X1, X2, Y1, Y2, X, Y, Z As Single
@@ -45,6 +46,7 @@ Partial Module FEM2D
             J = Int(15 - (Z - zmin) / DZ)
             If (J > 14) Then J = 14
             If (J < 0) Then J = 0
+            If Pen_One IsNot Nothing Then Pen_One.Dispose()
             Pen_One = New Pen(ColorCode(J), 1)
             For I = 0 To pointCount - 2
                 X1 = ScreenX(ContourLine(I, 0))
@@ -54,6 +56,7 @@ Partial Module FEM2D
                 g.DrawLine(Pen_One, X1, Y1, X2, Y2)
             Next I
         Next n
+        g.Dispose()
         VSMain.PanelP.Image = thmb
         VSMain.PanelP.Refresh()
 
@@ -232,14 +235,14 @@ Partial Module FEM2D
                         If YP > SlopeStability.FINDY5(XP) Then Exit For
                     End If
 
-                    ' Assigning a Double to an Integer rounds to the nearest whole number, half to
-                    ' even, so I1 and J1 are the nearest grid line, not the floor of the cell
-                    ' position.
-                    I1 = (XP - FXmin) / DX 'Array indicies of the coordinates using BoreHole Information
-                    J1 = (YP - FYmin) / DY
+                    ' Int takes the floor of the cell position, so I1 and J1 are the lower-left
+                    ' grid line of the cell that holds the point.
+                    I1 = Int((XP - FXmin) / DX) 'Array indicies of the coordinates using BoreHole Information
+                    J1 = Int((YP - FYmin) / DY)
 
                     ' All four corner cells must be active; one zero flag makes the product zero
                     ' and the pixel is not interpolated.
+                    FI = Single.NaN
                     If FlowCell(J1, I1, 0) * FlowCell(J1 + 1, I1, 0) * FlowCell(J1 + 1, I1 + 1, 0) * FlowCell(J1, I1 + 1, 0) > 0 Then 'If the grid lies within the field
 
                         X1 = I1 * DX + FXmin 'Cell Coordinates
@@ -317,6 +320,7 @@ Partial Module FEM2D
 
         PenColor = Color.White : PenThick = 1 : Pen_One = New Pen(PenColor, PenThick)
         chosen_font = New Font("Arial", 12, FontStyle.Bold)
+        If solid_brush IsNot Nothing Then solid_brush.Dispose()
         solid_brush = New SolidBrush(Color.Blue)
         string_format = New StringFormat
         Select Case IUnit
@@ -345,6 +349,7 @@ Partial Module FEM2D
         ' Fifteen swatches, 30 pixels apart, top one at Valuemax. The order matches colour index 0
         ' being the highest value.
         For KK = 0 To 14
+            solid_brush.Dispose()
             solid_brush = New SolidBrush(ColorCode(KK))
             FI = Valuemax - KK * DZ
             Text_To_Draw = Format(FI, "Scientific")
@@ -354,9 +359,14 @@ Partial Module FEM2D
             g.FillRectangle(solid_brush, rect)
 1:
         Next KK
+        brsh.Dispose()
 77:
+        g.Dispose()
 
+        Dim oldBitmap As System.Drawing.Bitmap = LastContourBitmap
         VSMain.PanelP.Image = Bitmap1
+        LastContourBitmap = Bitmap1
+        If oldBitmap IsNot Nothing Then oldBitmap.Dispose()
         VSMain.PanelP.Refresh()
         System.Windows.Forms.Cursor.Current = Cursors.Arrow
     End Sub
