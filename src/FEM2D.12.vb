@@ -157,8 +157,8 @@ Partial Module FEM2D
                 frmList2.DataGridView1.Rows.Add()
                 frmList2.DataGridView1.Rows(frmList2.DataGridView1.NewRowIndex - 1).Cells(0).Value = Format(((R1 + L1) * 0.5), "#.#0")
                 frmList2.DataGridView1.Rows(frmList2.DataGridView1.NewRowIndex - 1).Cells(1).Value = Format(((R2 + L2) * 0.5), "#.#0")
-                frmList2.DataGridView1.Rows(frmList2.DataGridView1.NewRowIndex - 1).Cells(2).Value = Format(((ND(1) + ND(3)) * 0.5), "Scientific")
-                frmList2.DataGridView1.Rows(frmList2.DataGridView1.NewRowIndex - 1).Cells(3).Value = Format(((ND(2) + ND(4)) * 0.5), "Scientific")
+                frmList2.DataGridView1.Rows(frmList2.DataGridView1.NewRowIndex - 1).Cells(2).Value = Format(((ND(1) + ND(4)) * 0.5), "Scientific")
+                frmList2.DataGridView1.Rows(frmList2.DataGridView1.NewRowIndex - 1).Cells(3).Value = Format(((ND(2) + ND(5)) * 0.5), "Scientific")
                 frmList2.DataGridView1.Rows(frmList2.DataGridView1.NewRowIndex - 1).Cells(4).Value = Format(((F(3) + F(6)) * 0.5), "Scientific")
                 frmList2.DataGridView1.Rows(frmList2.DataGridView1.NewRowIndex - 1).Cells(5).Value = Format(((F(2) - F(5)) * 0.5), "Scientific")
                 frmList2.DataGridView1.Rows(frmList2.DataGridView1.NewRowIndex - 1).Cells(6).Value = Format(F(1), "Scientific")
@@ -269,14 +269,14 @@ Partial Module FEM2D
                     R1 = COORD(INOD1, 1)
                     R2 = LineInfo(JLREF, 2)
 
-                    ' Exit Sub ends the whole listing, so no later segment or grid is shown.
+                    ' Continue For skips only this segment; later segments and grids are still shown.
                     If (BL = 0) Then ' Pin connected-can not carry axial load
-                        Exit Sub
+                        Continue For
                     End If
 
-                    JJ = (INOD1 - 1) * 2
+                    JJ = (INOD1 - 1) * 2 + 1
                     U1 = TDISP(JJ)
-                    JJ = (INOD2 - 1) * 2
+                    JJ = (INOD2 - 1) * 2 + 1
                     U2 = TDISP(JJ)
                     DELU = U2 - U1
                     ' Only stretching gives a force. E.g. D = 500, DELU = 0.002, BL = 0.5 gives FF
@@ -326,6 +326,11 @@ Partial Module FEM2D
             ' ReDim without Preserve clears the store, so this runs only while RedimOn is False.
             ReDim StageLineinfo(2000, 6)
             RedimOn = True
+        End If
+
+        If (Control2(21) * Control(11) + Control(11) - 1 > StageLineinfo.GetUpperBound(0)) Then
+            MsgBox("No room for another stage.", MsgBoxStyle.OkOnly, "Stage")
+            Exit Sub
         End If
 
         Control2(21) = Control2(21) + 1
@@ -389,7 +394,7 @@ Partial Module FEM2D
 
         ' Later blocks move down one slot, closing the gap left by the deleted stage.
         Dim nstage = Control2(21) - (CurrentStage + 1)
-        For j = 0 To nstage
+        For j = 0 To nstage - 1
             Dim kstart As Integer = (CurrentStage + j) * Control(11)
             Dim kstart1 As Integer = kstart + Control(11)
             For i = 0 To Control(11) - 1
@@ -429,6 +434,11 @@ Partial Module FEM2D
 
         Dim nStage = Control2(21) - (CurrentStage)
         Dim kcurr As Integer
+
+        If (Control2(21) * Control(11) + Control(11) - 1 > StageLineinfo.GetUpperBound(0)) Then
+            MsgBox("No room for another stage.", MsgBoxStyle.OkOnly, "Stage")
+            Exit Sub
+        End If
 
         ' The count grows first so the shifting below can run from the new last block.
         Control2(21) += 1
