@@ -229,6 +229,7 @@ L0:
                 EdgeEndPoint(TNODE, J) = Val(CString(J + 1))
             Next
         Next
+        myreader.Close()
 L0:
     End Sub
     Public Sub MeshDraw()
@@ -239,6 +240,9 @@ L0:
         graphicsImage.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
         PenThick = 1
         PenColor = Color.Red
+        If Pen_One IsNot Nothing Then Pen_One.Dispose()
+        If chosen_font IsNot Nothing Then chosen_font.Dispose()
+        If solid_brush IsNot Nothing Then solid_brush.Dispose()
         Pen_One = New Pen(PenColor, Convert.ToSingle(PenThick))
         chosen_font = New Font("Arial", 3 * 2.0, FontStyle.Regular)
         solid_brush = New SolidBrush(Color.Black)
@@ -264,6 +268,7 @@ L0:
                 Next
             End If
         Next
+        graphicsImage.Dispose()
         ' In trace mode the mesh is drawn into Thmb but not pushed to the panel.
         If ImageTraceOn = True Then Exit Sub
         VSMain.PanelP.Image = Thmb
@@ -344,7 +349,7 @@ L0:
             End If
         Next I1
         NHElement = 0
-        For K = 0 To NInact - 1
+        For K = 1 To NInact - 1
             J1 = NInactEle(K)
             For I1 = 0 To N - 1
                 Tempnode = HPoint(I1)
@@ -440,13 +445,13 @@ L0:
                 DVOL = PHI * WEIGP * THICK / 2
                 Call BMATPS()
                 ' Columns 2 to 4 of ASTRE are the three stress components at this Gauss point.
-                ' DD11 sums B transpose times stress over the seven points.
+                ' DD11 sums B transpose times stress, weighted by DVOL, over the seven points.
                 For I6 = 1 To 3
                     ATEMP(I6) = ASTRE(M1, I4, I6 + 1)
                 Next I6
                 For I2 = 1 To NEVAB
                     For I6 = 1 To 3
-                        DD11(I2) = DD11(I2) + BMATX(I6, I2) * ATEMP(I6)
+                        DD11(I2) = DD11(I2) + BMATX(I6, I2) * ATEMP(I6) * DVOL
                     Next I6
                 Next I2
             Next I4
@@ -555,7 +560,7 @@ L0:
                 Next I6
                 For I2 = 1 To NEVAB
                     For I6 = 1 To 3
-                        DD11(I2) = DD11(I2) + BMATX(I6, I2) * ATEMP(I6)
+                        DD11(I2) = DD11(I2) + BMATX(I6, I2) * ATEMP(I6) * DVOL
                     Next I6
                 Next I2
             Next I4
@@ -576,6 +581,7 @@ L0:
                 Next I6
 560:        Next I2
 570:
+            If NP1 < 2 Then Continue For
             If VNodeT(0) = 1 And VNodeT(1) = 2 Then VNodeT(2) = 4
             If VNodeT(0) = 2 And VNodeT(1) = 3 Then VNodeT(2) = 5
             If VNodeT(0) = 1 And VNodeT(1) = 3 Then VNodeT(2) = 6
