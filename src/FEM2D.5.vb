@@ -414,6 +414,7 @@ Partial Module FEM2D
     Sub JACOB1(ByVal IELEM As Integer, ByVal DJACB As Double, ByVal KGASP As Integer)
 
         Dim I, J As Integer
+        Dim DYDS As Double = 0
 
 
         DJACB = 0
@@ -429,9 +430,11 @@ Partial Module FEM2D
         Next I
         For J = 1 To NNODE1
             DJACB = DJACB + DERIV(1, J) * ELCOD(1, J)
+            DYDS = DYDS + DERIV(1, J) * ELCOD(2, J)
         Next J
+        DJACB = Sqrt(DJACB ^ 2 + DYDS ^ 2)
 
-        ' A non-positive dx/dS leaves CARTD as the previous call set it.
+        ' A zero ds/dS leaves CARTD as the previous call set it.
         If DJACB <= 0 Then Exit Sub
         For J = 1 To NNODE1
             CARTD(1, J) = DERIV(1, J) / DJACB
@@ -612,7 +615,7 @@ Partial Module FEM2D
 
         If FEMTYPE > 0 Then
             'PLANE STRAIN PROBLEM
-            E1 = E1 * (1 - P) * (1 - P) / (1 - 2 * P)
+            E1 = E1 / (1 - P * P)
             P = P / (1 - P)
 
 
