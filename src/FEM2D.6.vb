@@ -459,6 +459,7 @@ Partial Module FEM2D
             ASLOD(NEQNS) = ASLOD(NEQNS) / ASTIF(NEQNS, 1)
         Else
             ' After the loop, IEQNS equals NEQNS, so this reads FIXED(NEQNS).
+            REACT(NEQNS) = -(ASLOD(NEQNS) - ASTIF(NEQNS, 1) * FIXED(NEQNS))
             ASLOD(NEQNS) = FIXED(IEQNS)
         End If
         For IEQNS = 1 To NEQNS - 1
