@@ -510,13 +510,13 @@ Partial Module FEM2D
         End Select
 
         'Finds out the scale at which to draw the deformed draw for a failed area
-        Scale2 = ((dX_dY / TDISPmax) * 6)
+        If TDISPmax <> 0 Then Scale2 = ((dX_dY / TDISPmax) * 6)
 
         'Draws a deformed draw of the finalfailed area
         Select Case DeformIndex
             ' Scale2 makes the largest displacement six times dX_dY. With dX_dY = 0.5 and TDISPmax
-            ' = 0.01, Scale2 = 300 and a 0.01 shift draws as 3. A TDISPmax of 0 gives infinity,
-            ' not an error, since / works in floating point. If no equation is active it stays
+            ' = 0.01, Scale2 = 300 and a 0.01 shift draws as 3. A TDISPmax of 0 leaves Scale2 at
+            ' 0, so the mesh draws undeformed. If no equation is active it stays
             ' -99999 and the scale turns negative.
             Case Is = 0
                 For I = 1 To NPOIN
@@ -555,6 +555,7 @@ Partial Module FEM2D
 
             PenThick = 1
             PenColor = Color.Gray
+            If Pen_One IsNot Nothing Then Pen_One.Dispose()
             Pen_One = New Pen(PenColor, PenThick)
 
 
@@ -591,6 +592,8 @@ Partial Module FEM2D
 
                 End If
             Next
+
+            .Dispose()
 
             ' With ImageTraceOn the lines are still drawn on thmb, but the panel is neither given
             ' the image nor refreshed.
