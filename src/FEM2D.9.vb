@@ -343,6 +343,7 @@ Partial Module FEM2D
         Dim string_brush As Brush = New SolidBrush(Color.Black)
         Dim color_number As Long
         For color_number = 0 To 14
+            solid_brush.Dispose()
             solid_brush = New SolidBrush(ColorCode(color_number))
             Dim SHD As Single = Valuemax - color_number * ContourInterval
             Text_To_Draw = Format(SHD, "Scientific")
@@ -352,6 +353,8 @@ Partial Module FEM2D
             color_rec = New Rectangle(15, ZZ2 - 7.5, 20, 30)
             g.FillRectangle(solid_brush, color_rec)
         Next
+        string_brush.Dispose()
+        g.Dispose()
     End Sub
 
     Public Sub FEM2DWaterPressure()
@@ -384,6 +387,7 @@ Partial Module FEM2D
         '  IF LINES ARE NOT DEFINED, RETURN
 
         If Control(2) < 1 Then Exit Sub
+        ReDim KDGTD(Math.Max(20, Control(2) * (Control(0) + 1) - 1), 1)
 
         ' Stretches the first and last water lines beyond the model's x range, so every boundary
         ' edge falls under some line.
@@ -398,7 +402,7 @@ Partial Module FEM2D
                 YR = FY(KLINE1, X)
                 YL = LineInfo(JL, 2)
                 If (YR - YL) <= 0 Then Continue For
-                ' KDGTD holds at most 21 line/edge pairs.
+                ' KDGTD holds one row per line/edge pair.
                 KDGTD(KLine, 0) = KLINE1
                 KDGTD(KLine, 1) = JL
                 KLine = KLine + 1
@@ -494,7 +498,7 @@ Partial Module FEM2D
                         NOED(3) = 3
                     End If
                     BIG = False
-                    NMID = LNODS(NB, NOED(0))
+                    NMID = LNODS(NB, NOED(3))
                     YL = COORD(NMID, 2)
                     X = COORD(NMID, 1)
                     NLine = KDGTD(KLINE1, 0)
