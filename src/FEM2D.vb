@@ -57,7 +57,7 @@ Partial Module FEM2D
 
         Flag2 = False
         FEM2D_Check()
-        If Flag2 = True Then Exit Sub
+        If Flag2 = True Then VSMain.Cursor = Cursors.Arrow : Exit Sub
         ResetOn = True
         NCRIT = 0
         NAILELEM()
@@ -86,7 +86,7 @@ Partial Module FEM2D
         ICalculation += 1
         Flag2 = False
         FEM2D_Check()
-        If Flag2 = True Then Exit Sub
+        If Flag2 = True Then VSMain.Cursor = Cursors.Arrow : Exit Sub
 
         NCRIT = VSMain.ToolStripComboBox7.SelectedIndex
         NALGO = 1
@@ -133,6 +133,7 @@ Partial Module FEM2D
         RELEAS2()
         Call LOADPS2()
         Call ZERO()
+        II = 0
 
         Select Case NCRIT
             Case 0
@@ -283,7 +284,7 @@ Partial Module FEM2D
         Select Case ICalculation
             Case Is = 1
                 FEM2D_Check()
-                If Flag2 = True Then Exit Sub
+                If Flag2 = True Then VSMain.Cursor = Cursors.Arrow : Exit Sub
                 NEDGE = 0
                 ' On the first call the element loads start from zero.
                 ReDim ELOAD(NELEM, NEVAB) 'Modify on 17.08.2019
@@ -448,8 +449,8 @@ Partial Module FEM2D
         End If
         frmFEMCal.Label18.Text = Format(AR, "#.##")
         frmFEMCal.Update()
-        ' NCRIT still holds the value read by the previous FEM2D_MAIN6 call. On the first pass it
-        ' is 0 from the elastic run, so properties are copied only from the second pass on.
+        ' Setting ToolStripComboBox7 to 3 above runs its handler, which sets NCRIT to 3, so
+        ' properties are copied from the first pass on.
         If NCRIT > 0 Then
             'Cam-Clay Model
             For I = 0 To Control(18) - 1
