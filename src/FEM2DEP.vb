@@ -336,6 +336,7 @@ Module FEM2DEP
                         ASTEP = ESCUR * 8.0 / UNIAX + 1.0
                         If ASTEP > 100.0 Then ASTEP = 100.0
                         MSTEP = ASTEP
+                        ASTEP = MSTEP
                         RFACT = 1.0 - REDUC
                         ' SGTOT starts from the stress reached elastically, and STRES is cut down
                         ' to the plastic slice handed out per sub-step.
@@ -351,7 +352,7 @@ Module FEM2DEP
                             For ISTR1 = 1 To NSTR1
                                 AGASH = AGASH + AVECT(ISTR1) * STRES(ISTR1)
                             Next
-                            DLAMD = AGASH * ABETA / ASTEP
+                            DLAMD = AGASH * ABETA
                             ' A negative multiplier means the sub-step unloads, so no plastic flow
                             ' and no plastic strain are added.
                             If DLAMD < 0.0 Then DLAMD = 0.0
@@ -659,7 +660,10 @@ NextLoad:
         Next
         Flag2 = False
         FEM2D_Check()
-        If Flag2 = True Then Exit Sub
+        If Flag2 = True Then
+            VSMain.Cursor = Cursors.Arrow
+            Exit Sub
+        End If
         NINCS = Val(frmFEMCal.TextBox1.Text)
         MITER = Val(frmFEMCal.TextBox2.Text)
         TOLER = Val(frmFEMCal.TextBox3.Text)
