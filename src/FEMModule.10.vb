@@ -527,7 +527,7 @@ Partial Module FEMModule
             yj = yi - n * InterDepth
             xi = xi1 - Slope * (yi1 - yj)
             ElementInfo(n + mRow - 1, 1) = xi
-            ElementInfo(n + mRow - 1, 4) = yi - (n + 1) * InterDepth
+            ElementInfo(n + mRow - 1, 4) = yi - n * InterDepth
             ElementInfo(n + mRow - 1, 3) = xi + 1
             If ElementInfo(n + mRow - 1, 4) <= FrontSoil(0, 1) Then
                 ElementInfo(n + mRow - 1, 5) = 2
@@ -559,10 +559,11 @@ Partial Module FEMModule
         'NBracing difines the number of braceing
         For i = 0 To NBracing - 1
             ' CInt rounds to the nearest integer, with halves going to even. A bracing 3.2 below
-            ' yi with InterDepth 0.5 gives 6.4, so row 6 + mRow.
+            ' yi with InterDepth 0.5 gives 6.4, so the spring of node 6, row 6 + mRow - 1. The
+            ' top node has no spring, so a bracing there goes to the top spring, row mRow.
             n = CInt((yi - Bracing(i, 0)) / InterDepth)
             'Set the bracing level to 3
-            ElementInfo(n + mRow, 5) = 3
+            ElementInfo(Math.Max(n, 1) + mRow - 1, 5) = 3
         Next i
 
         NumWallEle = 0
