@@ -89,10 +89,10 @@ Partial Module FEMModule
             x_1 = y_1 - slope * (y_2 - x_2)
             ElementInfo(J + mRow - 1, 1) = x_1
 
-            ElementInfo(J + mRow - 1, 4) = Dredge_depth - (J + 1) * InterDepth
+            ElementInfo(J + mRow - 1, 4) = Dredge_depth - J * InterDepth
             ElementInfo(J + mRow - 1, 3) = x_1 + 1
-            ' A spring whose lower end is at or below the dredge elevation is type 2, otherwise
-            ' type 1. Bracing later overrides this with type 3.
+            ' A spring at or below the dredge elevation is type 2, otherwise type 1. Bracing
+            ' later overrides this with type 3.
             If ElementInfo(J + mRow - 1, 4) <= Dredge Then
                 ElementInfo(J + mRow - 1, 5) = 2
             Else
@@ -121,9 +121,10 @@ Partial Module FEMModule
         Dim iii As Integer
         Dim ii As Integer
         For iii = 0 To NBracing - 1
-            ' Assigning to an Integer rounds the bracing depth to the nearest row.
+            ' Assigning to an Integer rounds the bracing depth to the nearest row. The spring of
+            ' node J is row J + mRow - 1; the top node has none, so a bracing there takes row mRow.
             J = (Dredge_depth - Bracing(iii, 0)) / InterDepth
-            ElementInfo(J + mRow, 5) = 3
+            ElementInfo(Math.Max(J, 1) + mRow - 1, 5) = 3
         Next
 
         Dim i1 As Integer
@@ -367,10 +368,11 @@ Partial Module FEMModule
         For ii = 0 To NPreload - 1
             For J = 0 To mRow - 1
                 ' A preload goes to the top node of the first element whose span contains its
-                ' elevation. A preload exactly at a node elevation lands on that node, and one
-                ' outside the wall is dropped.
+                ' elevation, or to its bottom node when it sits there (within 0.001). A preload
+                ' at a node elevation lands on that node, and one outside the wall is dropped.
                 If PreLoad(ii, 0) <= Y(1 + 3 * J) And PreLoad(ii, 0) >= Y(1 + 3 * (J + 1)) Then
                     K = JN(1, 1 + 3 * J)
+                    If Abs(PreLoad(ii, 0) - Y(1 + 3 * (J + 1))) < 0.001 Then K = JN(1, 1 + 3 * (J + 1))
                     P(K) = P(K) + PreLoad(ii, 1)
                     Exit For
                 End If
@@ -455,6 +457,7 @@ Partial Module FEMModule
             For J = 0 To mRow - 1
                 If PreLoad(ii, 0) <= Y(1 + 3 * J) And PreLoad(ii, 0) >= Y(1 + 3 * (J + 1)) Then
                     K = JN(1, 1 + 3 * J)
+                    If Abs(PreLoad(ii, 0) - Y(1 + 3 * (J + 1))) < 0.001 Then K = JN(1, 1 + 3 * (J + 1))
                     P(K) = P(K) + PreLoad(ii, 1)
                     Exit For
                 End If
@@ -515,8 +518,8 @@ Partial Module FEMModule
 
         Next i
 
-        ' Row 0 is left out of the extreme ranges.
-        For i = 1 To mRow
+        ' Every node, including row 0, is taken into the extreme ranges.
+        For i = 0 To mRow
             If MaxD < InternalData(i, 37) Then MaxD = InternalData(i, 37)
             If MinD > InternalData(i, 37) Then MinD = InternalData(i, 37)
             If MaxM < InternalData(i, 35) Then MaxM = InternalData(i, 35)
@@ -530,12 +533,12 @@ Partial Module FEMModule
         VSMain.ProgressBar1.Value = 90
         ' Each result is scaled so that its full range spans half the wall height, then drawn
         ' offset from the wall line. For example, a height of 20 and a moment range of -50 to 150
-        ' give t1 = 10 / 200 = 0.05.
+        ' give t1 = 10 / 200 = 0.05. A zero range gives a zero scale.
         t4 = (InternalData(0, 0) - InternalData(mRow, 0)) * 0.5
-        t1 = t4 / (MaxM - MinM)
-        t2 = t4 / (MaxF - MinF)
-        t3 = t4 / (MaxB - MinB)
-        DfromY = t4 / (MaxD - MinD)
+        t1 = If(MaxM = MinM, 0.0, t4 / (MaxM - MinM))
+        t2 = If(MaxF = MinF, 0.0, t4 / (MaxF - MinF))
+        t3 = If(MaxB = MinB, 0.0, t4 / (MaxB - MinB))
+        DfromY = If(MaxD = MinD, 0.0, t4 / (MaxD - MinD))
         X1 = WallLine(0, 1)
         Y1 = WallLine(0, 3)
         X2 = WallLine(0, 2)
