@@ -80,8 +80,8 @@ Partial Module FEMModule
         Next row4
         ' The last node copies the value of the node above it.
         InternalData(mRow, 32) = InternalData((mRow - 1), 32)
-        ' Row 0 is left out of the extremes.
-        For row5 = 1 To mRow
+        ' Every node, including row 0, is taken into the extremes.
+        For row5 = 0 To mRow
             If MaxD < InternalData(row5, 37) Then
                 MaxD = InternalData(row5, 37)
             End If
@@ -110,13 +110,13 @@ Partial Module FEMModule
 
         VSMain.ProgressBar1.Value = 90
         ' Each result range is scaled to half the wall height. Example: wall from 10 to 0 with a
-        ' moment range of 200 gives t1 = 5 / 200 = 0.025. A zero range gives an infinite or NaN
+        ' moment range of 200 gives t1 = 5 / 200 = 0.025. A zero range gives a zero
         ' scale.
         temp1 = (InternalData(0, 0) - InternalData(mRow, 0)) * 0.5
-        t1 = temp1 / (MaxM - MinM)
-        t2 = temp1 / (MaxF - MinF)
-        t3 = temp1 / (MaxB - MinB)
-        t4 = temp1 / (MaxD - MinD)
+        t1 = If(MaxM = MinM, 0.0, temp1 / (MaxM - MinM))
+        t2 = If(MaxF = MinF, 0.0, temp1 / (MaxF - MinF))
+        t3 = If(MaxB = MinB, 0.0, temp1 / (MaxB - MinB))
+        t4 = If(MaxD = MinD, 0.0, temp1 / (MaxD - MinD))
 
         t5 = WallLine(0, 1)   'X1
         t6 = WallLine(0, 3)  'X2

@@ -380,8 +380,8 @@ Partial Module Shoring
             Next i
         End If
         ' The extremes start at zero, so each maximum is never below 0 and each minimum never
-        ' above 0. Row 0 is not scanned.
-        For i = 1 To mrow
+        ' above 0. Every row, including row 0, is scanned.
+        For i = 0 To mrow
             If MaxD < InternalData(i, 37) Then MaxD = InternalData(i, 37)
             If MinD > InternalData(i, 37) Then MinD = InternalData(i, 37)
             If MaxM < InternalData(i, 35) Then MaxM = InternalData(i, 35)
@@ -395,10 +395,10 @@ Partial Module Shoring
         ' to WallLine(0,1). For example, a height of 9 with column 35 ranging from -30 to 60 gives
         ' RatioM = 3/90, so 60 plots 2 units from the line.
         ck = (InternalData(0, 0) - InternalData(mrow, 0)) / 3
-        RatioM = ck / (MaxM - MinM)
-        RatioF = ck / (MaxF - MinF)
-        RatioB = ck / (MaxB - MinB)
-        RatioD = ck / (MaxD - MinD)
+        RatioM = If(MaxM = MinM, 0.0, ck / (MaxM - MinM))
+        RatioF = If(MaxF = MinF, 0.0, ck / (MaxF - MinF))
+        RatioB = If(MaxB = MinB, 0.0, ck / (MaxB - MinB))
+        RatioD = If(MaxD = MinD, 0.0, ck / (MaxD - MinD))
         ck = WallLine(0, 1)
         For i = 0 To mrow
             InternalData(i, 38) = InternalData(i, 37) * RatioD + ck

@@ -93,8 +93,8 @@ Partial Module Shoring
         End If
 
         ' The extremes start at zero, so a Max value is never negative and a Min value never
-        ' positive. Row 0 is not scanned.
-        For j = 1 To mRow
+        ' positive. Every row, including row 0, is scanned.
+        For j = 0 To mRow
             If MaxD < InternalData(j, 37) Then MaxD = InternalData(j, 37)
             If MinD > InternalData(j, 37) Then MinD = InternalData(j, 37)
             If MaxM < InternalData(j, 35) Then MaxM = InternalData(j, 35)
@@ -106,10 +106,10 @@ Partial Module Shoring
         Next j
         'Scaling
         Arm = (InternalData(0, 0) - InternalData(mRow, 0)) / 3
-        McY = Arm / (MaxM - MinM)
-        MfY = Arm / (MaxF - MinF)
-        MbY = Arm / (MaxB - MinB)
-        MdY = Arm / (MaxD - MinD)
+        McY = If(MaxM = MinM, 0.0, Arm / (MaxM - MinM))
+        MfY = If(MaxF = MinF, 0.0, Arm / (MaxF - MinF))
+        MbY = If(MaxB = MinB, 0.0, Arm / (MaxB - MinB))
+        MdY = If(MaxD = MinD, 0.0, Arm / (MaxD - MinD))
         Arm = WallLine(0, 1)
         For i = 0 To mRow
             InternalData(i, 38) = (InternalData(i, 37) * MdY) + Arm
