@@ -410,19 +410,19 @@ Partial Module FEMModule
         Dim A1X As Double = ElementInfo(G, 3), A1Y As Double = ElementInfo(G, 4)
         For IJ As Integer = 0 To Control2(15) - 1
             Dim FX As Double = Freezing.FreezeInfo(IJ, 1), FY As Double = Freezing.FreezeInfo(IJ, 2)
-            ' Any freeze point at the end of G counts here, whatever its factor in column 3.
-            If Abs(A1X - FX) < S And Abs(A1Y - FY) < S Then
+            ' Only a freeze point at the end of G with factor 0 in column 3 counts here.
+            If Abs(A1X - FX) < S And Abs(A1Y - FY) < S And Freezing.FreezeInfo(IJ, 3) = 0 Then
                 IF1 = 1
                 Exit For
             End If
         Next
 
         If IF1 = 0 Then
-            ' With no freeze point there, G ends on the end node of element I-1, so the last
+            ' With no factor 0 freeze point there, G ends on the end node of element I-1, so the last
             ' foundation and main elements share one node.
             ElementInfo(G, 8) = ElementInfo(I - 1, 8) : L = L - 1
         Else
-            ' With a freeze point there, G gets its own node that shares the translations and adds
+            ' With a factor 0 freeze point there, G gets its own node that shares the translations and adds
             ' one new rotation equation.
             ElementInfo(G, 8) = L + 1
             X(L + 1) = ElementInfo(G, 3) : Y(L + 1) = ElementInfo(G, 4)
