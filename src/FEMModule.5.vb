@@ -3,9 +3,9 @@ Imports System.Math
 Partial Module FEMModule
 
     Public Sub TunnelReportDataBaseFill()
-        ' Any failing statement is skipped and the next one runs. A row whose later cells failed
-        ' is still added, and Update at the end still runs.
-        On Error Resume Next
+        ' A failing statement raises its error to the caller, so Update at the end does not run
+        ' for an incomplete report.
+        On Error GoTo 0
         Dim i, k, j, sum As Integer, ma As Integer
         Dim MyRow As DataRow
         Dim cb As System.Data.OleDb.OleDbCommandBuilder
@@ -514,6 +514,12 @@ Partial Module FEMModule
         QMM(4, 1) = 10000000000.0
         DMM(4, 0) = -10000000000.0
         DMM(4, 1) = 10000000000.0
+        XMM(4, 0) = -10000000000.0
+        XMM(4, 1) = 10000000000.0
+        YMM(4, 0) = -10000000000.0
+        YMM(4, 1) = 10000000000.0
+        RMM(4, 0) = -10000000000.0
+        RMM(4, 1) = 10000000000.0
         ' Column 0 keeps the largest maximum of rows 0 to 3, and column 1 keeps the smallest
         ' minimum.
         For j = 0 To 3

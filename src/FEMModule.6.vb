@@ -357,9 +357,8 @@ Partial Module FEMModule
             Next
         Next
 
-        ' Only the envelope row 4 of MMM, NMM, QMM and DMM is seeded here, with -1E10 for the
-        ' maximum and +1E10 for the minimum, so the first compared value replaces the seed. XMM,
-        ' YMM and RMM row 4 keep whatever values they already hold.
+        ' The envelope row 4 is seeded here, with -1E10 for the maximum and +1E10 for the minimum,
+        ' so the first compared value replaces the seed.
         MMM(4, 0) = -10000000000.0
         MMM(4, 1) = 10000000000.0
         NMM(4, 0) = -10000000000.0
@@ -368,6 +367,12 @@ Partial Module FEMModule
         QMM(4, 1) = 10000000000.0
         DMM(4, 0) = -10000000000.0
         DMM(4, 1) = 10000000000.0
+        XMM(4, 0) = -10000000000.0
+        XMM(4, 1) = 10000000000.0
+        YMM(4, 0) = -10000000000.0
+        YMM(4, 1) = 10000000000.0
+        RMM(4, 0) = -10000000000.0
+        RMM(4, 1) = 10000000000.0
 
         ' The envelope scans rows 0 to 3 only, whatever NComb is; row 4 holds the combined result.
         ' Column 0 is the maximum and column 1 the minimum.
