@@ -69,15 +69,15 @@ Partial Module FEMModule
                 ElementForces(NE * iCom + iEl + 1, 2) = Mz
             Next iEl
             ' Node iEl copies node 24 - iEl, its mirror at 180° - θ. For example, node 13 (97.5°)
-            ' copies row 12, which is node 11 (82.5°). Only the x component changes sign, because
-            ' cos(180° - θ) = -cos θ.
+            ' copies row 12, which is node 11 (82.5°). Of the displacements only the x component
+            ' changes sign, because cos(180° - θ) = -cos θ. Shear changes sign with sin 2θ.
             For iEl = 13 To 24
 
                 NodeDisplacement(NJ * iCom + iEl + 1, 3) = NodeDisplacement(NJ * iCom + 25 - iEl, 3)
                 NodeDisplacement(NJ * iCom + iEl + 1, 0) = -NodeDisplacement(NJ * iCom + 25 - iEl, 0)
                 NodeDisplacement(NJ * iCom + iEl + 1, 1) = NodeDisplacement(NJ * iCom + 25 - iEl, 1)
                 ElementForces(NE * iCom + iEl + 1, 0) = ElementForces(NE * iCom + 25 - iEl, 0)
-                ElementForces(NE * iCom + iEl + 1, 1) = ElementForces(NE * iCom + 25 - iEl, 1)
+                ElementForces(NE * iCom + iEl + 1, 1) = -ElementForces(NE * iCom + 25 - iEl, 1)
                 ElementForces(NE * iCom + iEl + 1, 2) = ElementForces(NE * iCom + 25 - iEl, 2)
             Next iEl
             ' Node iEl copies node 48 - iEl, its mirror at 360° - θ. This pass reads rows the
@@ -89,7 +89,7 @@ Partial Module FEMModule
                 NodeDisplacement(NJ * iCom + iEl + 1, 0) = NodeDisplacement(NJ * iCom + 49 - iEl, 0)
                 NodeDisplacement(NJ * iCom + iEl + 1, 1) = -NodeDisplacement(NJ * iCom + 49 - iEl, 1)
                 ElementForces(NE * iCom + iEl + 1, 0) = ElementForces(NE * iCom + 49 - iEl, 0)
-                ElementForces(NE * iCom + iEl + 1, 1) = ElementForces(NE * iCom + 49 - iEl, 1)
+                ElementForces(NE * iCom + iEl + 1, 1) = -ElementForces(NE * iCom + 49 - iEl, 1)
                 ElementForces(NE * iCom + iEl + 1, 2) = ElementForces(NE * iCom + 49 - iEl, 2)
                 CString(0) = Str(iEl + 1)   'centreline
                 CString(1) = NodeDisplacement(NJ * iCom + iEl + 1, 3)
@@ -182,7 +182,7 @@ Partial Module FEMModule
                 NodeDisplacement(NJ * iCom + iEl + 1, 0) = -NodeDisplacement(NJ * iCom + 25 - iEl, 0)
                 NodeDisplacement(NJ * iCom + iEl + 1, 1) = NodeDisplacement(NJ * iCom + 25 - iEl, 1)
                 ElementForces(NE * iCom + iEl + 1, 0) = ElementForces(NE * iCom + 25 - iEl, 0)
-                ElementForces(NE * iCom + iEl + 1, 1) = ElementForces(NE * iCom + 25 - iEl, 1)
+                ElementForces(NE * iCom + iEl + 1, 1) = -ElementForces(NE * iCom + 25 - iEl, 1)
                 ElementForces(NE * iCom + iEl + 1, 2) = ElementForces(NE * iCom + 25 - iEl, 2)
                 CString(0) = Str(iEl + 1)   'centreline./point
                 CString(1) = NodeDisplacement(NJ * iCom + iEl + 1, 3)
@@ -199,7 +199,7 @@ Partial Module FEMModule
                 NodeDisplacement(NJ * iCom + iEl + 1, 0) = NodeDisplacement(NJ * iCom + 49 - iEl, 0)
                 NodeDisplacement(NJ * iCom + iEl + 1, 1) = -NodeDisplacement(NJ * iCom + 49 - iEl, 1)
                 ElementForces(NE * iCom + iEl + 1, 0) = ElementForces(NE * iCom + 49 - iEl, 0)
-                ElementForces(NE * iCom + iEl + 1, 1) = ElementForces(NE * iCom + 49 - iEl, 1)
+                ElementForces(NE * iCom + iEl + 1, 1) = -ElementForces(NE * iCom + 49 - iEl, 1)
                 ElementForces(NE * iCom + iEl + 1, 2) = ElementForces(NE * iCom + 49 - iEl, 2)
 
                 CString(0) = Str(iEl + 1)   'centreline
