@@ -250,8 +250,8 @@ Partial Module FEMModule
                     ElementInfo(E, 0) = 8
                     ElementInfo(E, 1) = X1
                     ElementInfo(E, 2) = Y1 - i * ElementLength
-                    ElementInfo(E, 3) = X1 + (RP - R1) * 0.707
-                    ElementInfo(E, 4) = ElementInfo(E, 2) + (RP - R1) * 0.707
+                    ElementInfo(E, 3) = X1 - (RP - R1) * 0.707
+                    ElementInfo(E, 4) = ElementInfo(E, 2) - (RP - R1) * 0.707
                     ElementInfo(E, 5) = 2
                     E = E + 1
 
