@@ -156,12 +156,13 @@ Partial Module FEMModule
                 Exit For
             End If
         Next
+        If i = NSegment Then Angles(i + 1, 0) = 180
         k = i + 1
         For i = k To NSegment - 1
             s = Addition(i * 5 + 150 + 1)
             Angles(i + 2, 0) = s
         Next
-        Angles(i + 2, 0) = 360
+        Angles(NSegment + 2, 0) = 360
         N = NSegment + 1
         For i = 0 To N
             Angles(i, 1) = Angles(i + 1, 0) - Angles(i, 0)
@@ -277,7 +278,7 @@ Partial Module FEMModule
         If N = 0 Then
             AngleX = (FirstY - cy) / r
             ' Keeps Asin in its domain when FirstY lies slightly beyond the circle.
-            If Abs(AngleX) > 1 Then AngleX = 1
+            If Abs(AngleX) > 1 Then AngleX = Sign(AngleX)
             ' Asin returns between -π/2 and π/2, so the start node is treated as lying on the half
             ' of the circle with x >= cx.
             AngleX = Asin(AngleX)
@@ -337,7 +338,7 @@ Partial Module FEMModule
         End If
         ' The end angle is kept so LineMaker2 can bisect the spring directions at the shared node.
         OldAngle = AngleX - i * IndexX
-        OldAngle1 = OldAngle - 1.579796327
+        OldAngle1 = OldAngle - 1.5707963267948966
         ' The end of segment 0 is not snapped here.
         If ISegment > 0 Then
             ElementInfo(N1 - 1, 3) = Segments(ISegment, 1)
