@@ -467,6 +467,7 @@ Partial Module FEMModule
 
     Public Sub EFX(ByVal w As Integer) 'Subroutine EFX
         Dim I, NE1 As Integer
+        NE1 = Int(PF(1, w))
         IND = Int(PF(2, w))
         A = PF(3, w)
         Q = PF(4, w)
