@@ -105,6 +105,7 @@ Partial Module FEMModule
 
             End If
         Next j
+        Pen_One.Dispose()
     End Sub
     Public Sub TunnelForcePrint1(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
 
@@ -134,6 +135,7 @@ Partial Module FEMModule
             Y_1 = PrY(CY + R * Math.Sin((j + 1) * O))
             e.Graphics.DrawLine(Pen_One, X_1, Y_1, X_2, Y_2)
         Next
+        Pen_One.Dispose()
     End Sub
     Public Sub TunnelDisplacementPrint(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
         Dim i, k1, k2 As Integer
@@ -163,6 +165,7 @@ Partial Module FEMModule
         X_2 = PrX(Fsurface(1, 0))
         Y_2 = PrY(Fsurface(1, 1))
         e.Graphics.DrawLine(Pen_One, X_1, Y_1, X_2, Y_2)
+        Pen_One.Dispose()
 
     End Sub
 
@@ -184,6 +187,7 @@ Partial Module FEMModule
             e.Graphics.DrawLine(Pen_One, X_1, Y_1, X_2, Y_2)
 
         Next
+        Pen_One.Dispose()
     End Sub
 
 
@@ -210,6 +214,7 @@ Partial Module FEMModule
             Y_1 = PrY(FreezeInfo(i, 2))
             e.Graphics.DrawEllipse(Pen_One, X_1 - FRY / 2, Y_1 - FRX / 2, FRY, FRX)
         Next
+        Pen_One.Dispose()
     End Sub
 
 End Module
