@@ -6,7 +6,9 @@ Public Class FILE_SELECTION
         On Error GoTo L0
         ExitProjectOpt.Checked = True
         FillFileList()
+        Exit Sub
 L0:
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
         Resume Next
     End Sub
     Sub FillFileList()
