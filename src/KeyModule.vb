@@ -58,7 +58,7 @@ Module KeyModule
         Ireader.Close()
 
         If CB > iVersion Then
-            DownloadedFile = "C:\Users\" + GetUserName() + "\Downloads\" + UpdateFileName
+            DownloadedFile = "C:\Users\" + GetUserName() + "\Downloads\" + Path.GetFileName(UpdateFileName)
             IDownload = System.IO.File.Exists(DownloadedFile)
 
             If IDownload Then

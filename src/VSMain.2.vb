@@ -18,7 +18,7 @@ Partial Public Class VSMain
             Label5.BackColor = Color.White
             Label5.Text = "Visual Slope is downloading a update..."
             Cursor = Cursors.WaitCursor
-            path = "C:\Users\" & GetUserName() & "\Downloads\" & UpdateFileName
+            path = "C:\Users\" & GetUserName() & "\Downloads\" & System.IO.Path.GetFileName(UpdateFileName)
 
             System.IO.File.Delete(path)
             Dim movepath As String = "http://www.downloads.example//ftp/Updates/ICNR/" & UpdateFileName
