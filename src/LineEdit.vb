@@ -184,6 +184,8 @@ Public Class LineEdit
                 FreezeInfo(NowSelected, 0) = 0
             Else
                 FreezeInfo(NowSelected, 0) += -10
+                If Text1(0).Text <> "" Then FreezeInfo(NowSelected, 1) = Val(Text1(0).Text)
+                If Text1(1).Text <> "" Then FreezeInfo(NowSelected, 2) = Val(Text1(1).Text)
                 FreezeInfo(NowSelected, 3) = Val(TextBox7.Text)
             End If
             Arrange1()
@@ -195,7 +197,7 @@ Public Class LineEdit
             j = SelectedLines(i, 0)
             ' Making a line inactive (code 30) keeps its previous type code in column 6, the same
             ' column a Boundary uses for its kind.
-            If SelectedLines(i, 1) = 30 Then
+            If SelectedLines(i, 1) = 30 And LineInfo(j, 0) <> 30 Then
                 LineInfo(j, 6) = LineInfo(j, 0)
                 LineInfo(j, 0) = SelectedLines(i, 1)
             Else
@@ -241,8 +243,9 @@ Public Class LineEdit
         Arrange1()
         Arrange()
         Me.Close()
+        Exit Sub
 1:
-        Resume Next
+        MsgBox(Err.Description, MsgBoxStyle.Critical, "Warning")
     End Sub
 
 
@@ -301,6 +304,7 @@ Public Class LineEdit
         ' The remark and joint branches return above and keep the index set in Load, so only lines
         ' take the index from the list.
         Iselected = ListBox1.SelectedIndex
+        If ListBox1.Text = "Deleted" Then Exit Sub
         j = SelectedLines(Iselected, 0)
         ' Text1(5) also receives LineInfo column 6 here, and Load and Rainfall overwrite it below.
         For i = 1 To 6
@@ -322,6 +326,10 @@ Public Class LineEdit
                 ComboBox1.SelectedIndex = 15
             Case 13 'Bond
                 ComboBox1.SelectedIndex = 16
+            Case 29 'Note Line
+                ComboBox1.SelectedIndex = 17
+            Case 30 'Inactive
+                ComboBox1.SelectedIndex = 18
             Case Else
                 ComboBox1.SelectedIndex = m
         End Select
@@ -368,6 +376,8 @@ Public Class LineEdit
             Label7.Visible = False
         Else
             GroupBox1.Enabled = False
+            Text1(4).Visible = True
+            Label7.Visible = True
         End If
         If ListBox1.Text = "C-Force" Then
             Text1(4).Visible = True
