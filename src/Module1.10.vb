@@ -71,8 +71,8 @@ Partial Module Module1
                 U2 = LineInfo(I, 3)
                 W2 = LineInfo(I, 4)
                 Interc6(0)
-                U1 = Val(Format(U1, "#####0.###"))
-                W1 = Val(Format(W1, "#####0.###"))
+                U1 = CSng(Format(U1, "#####0.###"))
+                W1 = CSng(Format(W1, "#####0.###"))
                 ' When the crossing lies right of the stored start, columns 2-3 also take the
                 ' crossing; otherwise they keep the stored start.
                 If U1 > LineInfo(I, 1) Then
@@ -164,6 +164,8 @@ Partial Module Module1
             If S2 <> S1 Then
                 X = (S2 * Y1 - S1 * U1 - X1 + W1) / (S2 - S1)
                 Y = S2 * (X - Y1) + X1
+            Else
+                Continue For
             End If
             ' For U1 <= U2 these tests accept any X up to U2, including points left of U1.
             If (X >= U1 And X <= U2) Or X <= U1 Then
@@ -334,6 +336,7 @@ Partial Module Module1
         Dim A1 As Single
         If Y1 = Y2 Then
             X = X_1
+            If A2 <> 0 And A2 <= 100000000.0 Then X = X_1 + (Y1 - Y_1) / A2
             Y = Y1
             Exit Sub
         End If
@@ -523,7 +526,8 @@ Partial Module Module1
             Next I
         End With
         srd.Close()
-1000: Exit Sub
+1000:   If srd IsNot Nothing Then srd.Close()
+        Exit Sub
     End Sub
     ''' <summary>
     ''' REINFO.OUT is read in this order: a grid block (count, then 31 lines per grid), a nail block
@@ -628,7 +632,8 @@ Partial Module Module1
             Next
         End With
         srd.Close()
-1000: Exit Sub
+1000:   If srd IsNot Nothing Then srd.Close()
+        Exit Sub
     End Sub
     ''' <summary>
     ''' Fills one row per layer; LayerENF rows start at 1, so row 0 is not shown.
