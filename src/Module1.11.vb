@@ -57,6 +57,7 @@ Partial Module Module1
             canvas = Graphics.FromImage(Flow.thmb)
             VSMain.Force_Label.Visible = False
             canvas.Clear(VSMain.PanelP.BackColor)
+            canvas.Dispose()
             VSMain.PanelP.Refresh() 'Refresh the screen
         End If
     End Sub
@@ -146,14 +147,14 @@ Partial Module Module1
                     Next J
                     PenColor = frmAnalysis.FSButton(N - 1).BackColor       'The back color is changed appropriately
                     Pen_One = New Pen(PenColor, PenThick)                  ' Creates new pen using the color and width of the pen
-                    Npoint = SurfPoint(K) - 1
+                    Npoint = SurfPoint(K)
                     Call VSMain.SFDraw2
                 End If
             Next K
         End If
 
-        VSMain.Cursor = Cursors.Arrow
 ending:
+        VSMain.Cursor = Cursors.Arrow
     End Sub
 
     Public Sub ReinforceDraw()
@@ -201,6 +202,7 @@ ending:
                     x2 = ScreenX(GridForce(I, J + 1, 0))
                     y2 = ScreenY(GridForce(I, J + 1, 1))
                     G.DrawLine(Pen_One, x1, y1, x2, y2)
+                    Pen_One.Dispose()
                 Next J
             Next I
         End If
@@ -219,6 +221,7 @@ ending:
                     x2 = ScreenX(NailForce(I, J + 1, 0))
                     y2 = ScreenY(NailForce(I, J + 1, 1))
                     G.DrawLine(Pen_One, x1, y1, x2, y2)
+                    Pen_One.Dispose()
                 Next J
             Next I
         End If
@@ -248,6 +251,7 @@ ending:
         ' Legend of the 15 colours, top to bottom, each 30 pixels below the previous. Entry N2 is
         ' labelled (15 - N2) * DF, the lowest force drawn in that colour.
         For N2 = 0 To 14
+            solid_brush.Dispose()
             solid_brush = New SolidBrush(ColorCode(N2))
             ForceV = (15 - N2) * DF
             Text_To_Draw = Format(Math.Abs(ForceV), "0.0")
@@ -256,6 +260,9 @@ ending:
             Rectangle1 = New Rectangle(15, CInt(y - 7.5), 20, 30)
             G.FillRectangle(solid_brush, Rectangle1)
         Next N2
+        solid_brush.Dispose()
+        My_Brush.Dispose()
+        G.Dispose()
     End Sub
     Public Function PrX(ByVal x As Single)
         Return ((x - PX0) * PratioX + PrX0) ' Convert actual distance to screen distance
@@ -352,8 +359,8 @@ ending:
             TotalAngle += GetAngle(points(I).X, points(I).Y, X, Y, points(I + 1).X, points(I + 1).Y)
         Next I
         ' The angles add up to about ±2π for a point inside and about 0 outside, so any total
-        ' clearly away from zero counts as inside. The sign only follows the order of the points.
-        Return Math.Abs(TotalAngle) > 0.000001
+        ' larger than π in size counts as inside. The sign only follows the order of the points.
+        Return Math.Abs(TotalAngle) > Math.PI
     End Function
     Public Function GetAngle(ByVal Ax As Single, ByVal Ay As Single, ByVal Bx As Single, ByVal By As Single, ByVal Cx As Single, ByVal Cy As Single) As Single
         Dim CrossProduct As Single
@@ -584,7 +591,7 @@ NextLine:
             Next J
             N = 0
             ' N counts the consecutive split points that belong to line K.
-            Do While K = Inter(I + N, 0)
+            Do While I + N < NInter AndAlso K = Inter(I + N, 0)
                 N = N + 1
             Loop
             ' Segments are appended at LineNumber, so LineInfo needs room for N + 1 extra rows per
