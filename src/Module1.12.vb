@@ -408,6 +408,7 @@ Partial Module Module1
         Dim A, B As List(Of Integer)
         Dim AllLines As New List(Of Line)
         Dim MaxLineIndex As Integer = -1
+        Dim LineIndex As New List(Of Integer)
 
 
         '--line information
@@ -416,6 +417,7 @@ Partial Module Module1
             If LineInfo(I, 0) = 1 Or LineInfo(I, 0) = 27 Then
                 AllLines.Add(New Line With {.StartX = LineInfo(I, 1), .StartY = LineInfo(I, 2), .EndX = LineInfo(I, 3), .EndY = LineInfo(I, 4)})
                 MaxLineIndex += 1
+                LineIndex.Add(I)
             End If
 
         Next
@@ -470,9 +472,9 @@ Partial Module Module1
 
         '--show the lines that have connection error
         For Each K In B
-            CType(GeoLine(K), Microsoft.VisualBasic.PowerPacks.Shape).BorderColor = Color.Red
-            CType(GeoLine(K), Microsoft.VisualBasic.PowerPacks.Shape).BorderStyle = System.Drawing.Drawing2D.DashStyle.Solid
-            CType(GeoLine(K), Microsoft.VisualBasic.PowerPacks.Shape).BorderWidth = 3
+            CType(GeoLine(LineIndex(K)), Microsoft.VisualBasic.PowerPacks.Shape).BorderColor = Color.Red
+            CType(GeoLine(LineIndex(K)), Microsoft.VisualBasic.PowerPacks.Shape).BorderStyle = System.Drawing.Drawing2D.DashStyle.Solid
+            CType(GeoLine(LineIndex(K)), Microsoft.VisualBasic.PowerPacks.Shape).BorderWidth = 3
         Next
 
         If B.Count > 0 Then 'there are errors
@@ -539,16 +541,16 @@ Partial Module Module1
                     CompLine = LineCoord(J)
 
                     '--start x,y first, compare start x,y and end x,y with other line's start xy and end xy
-                    If DISTANCE(CurLine.StartX, CurLine.StartY, CompLine.StartX, CompLine.StartY) < 0.001 Then
+                    If DISTANCE(CurLine.StartX, CurLine.StartY, CompLine.StartX, CompLine.StartY) < 1 Then
                         CurLine.StartX = CompLine.StartX : CurLine.StartY = CompLine.StartY
                     End If
-                    If DISTANCE(CurLine.EndX, CurLine.EndY, CompLine.StartX, CompLine.StartY) < 0.001 Then
+                    If DISTANCE(CurLine.EndX, CurLine.EndY, CompLine.StartX, CompLine.StartY) < 1 Then
                         CurLine.EndX = CompLine.StartX : CurLine.EndY = CompLine.StartY
                     End If
-                    If DISTANCE(CurLine.StartX, CurLine.StartY, CompLine.EndX, CompLine.EndY) < 0.001 Then
+                    If DISTANCE(CurLine.StartX, CurLine.StartY, CompLine.EndX, CompLine.EndY) < 1 Then
                         CurLine.StartX = CompLine.EndX : CurLine.StartY = CompLine.EndY
                     End If
-                    If DISTANCE(CurLine.EndX, CurLine.EndY, CompLine.EndX, CompLine.EndY) < 0.001 Then
+                    If DISTANCE(CurLine.EndX, CurLine.EndY, CompLine.EndX, CompLine.EndY) < 1 Then
                         CurLine.EndX = CompLine.EndX : CurLine.EndY = CompLine.EndY
                     End If
 
