@@ -57,8 +57,8 @@ Partial Module Module1
             Y2 = LineInfo(i, 4)
 
             ' The swap is written back to LineInfo, so redrawing also reorders the stored line.
-            ' Unlike Arrange1, it applies to type 26 lines as well.
-            If X1 > X2 Then
+            ' As in Arrange1, type 26 lines keep their direction.
+            If X1 > X2 And LineInfo(i, 0) <> 26 Then
                 LineInfo(i, 1) = X2
                 LineInfo(i, 2) = Y2
                 LineInfo(i, 3) = X1
@@ -212,7 +212,7 @@ Partial Module Module1
 
                 C1 = Xc1 - X1
                 If C1 = 0 Then
-                    tangle = 1.570796327
+                    tangle = 1.570796327 * Delta_Sign(Xc2 - X2)
                 Else
                     X2 = Xc2 - X2
                     tangle = Math.Atan(X2 / C1)
@@ -515,6 +515,7 @@ NxtLabel:
                     ' Grid walls stack Control2(7) + 1 units, each with its own property row taken
                     ' from Addition(40) onward. Each unit rises by W and shifts sideways by W
                     ' times tan theta, with theta stored in degrees.
+                    k = k + 1
                     For j = 0 To Control2(7)
                         N = Addition(j + 40)
                         W = WallProp(N, 0)
