@@ -303,8 +303,7 @@ x0:
         For n = 0 To 10
             Control(n) = 0
         Next n
-        ' Unlike Arrange, this does not collect type 34. Such lines are lost when LineInfo is
-        ' cleared, and Control2(22) keeps its old value.
+        ' As in Arrange, type 34 is collected too, after type 30, and counted in Control2(22).
         For n = 1 To 10
             For j = 0 To 300
                 If LineInfo(j, 0) = n Then
@@ -365,6 +364,16 @@ x0:
         For j = 0 To 300
             If LineInfo(j, 0) = 30 Then
                 Control2(18) = Control2(18) + 1
+                For i = 0 To 6
+                    Templineinfo(m, i) = LineInfo(j, i)
+                Next i
+                m = m + 1
+            End If
+        Next j
+        Control2(22) = 0  'joint
+        For j = 0 To 300
+            If LineInfo(j, 0) = 34 Then
+                Control2(22) = Control2(22) + 1
                 For i = 0 To 6
                     Templineinfo(m, i) = LineInfo(j, i)
                 Next i
@@ -572,6 +581,7 @@ x0:
 
         PanelpX = ScreenX(XX)
         PanelpY = ScreenY(YY)
+        YY = PanelpY
 
         ' Only the first Control(0) rows are scanned, and those are ground lines only after
         ' Arrange has packed them.
@@ -584,7 +594,7 @@ x0:
                 ' When this holds and the point lies between x1 and x2, YY is interpolated along
                 ' the line. For example, from (0, 100) to (50, 150) at x = 20: alpha = 1 and YY =
                 ' 120. Later matching lines overwrite earlier results.
-                If x2 - x1 < Tol Then
+                If x2 - x1 > Tol Then
                     If PanelpX >= x1 And PanelpX <= x2 Then
                         alpha = (y2 - y1) / (x2 - x1)
                         YY = alpha * (PanelpX - x1) + y1
