@@ -290,6 +290,7 @@ findp:
         For m = LN1 To LN2
             If Templineinfo(m, 0) = LT Then i = m : GoTo findp
         Next m
+        Exit Sub
 findp:
         ' Only one line is traced here, starting from the row with the highest average end y.
         Slope = (Templineinfo(m, 2) + Templineinfo(m, 4)) / 2
@@ -467,7 +468,7 @@ nophaseplane:
         On Error GoTo 0
     End Sub
     Sub SaveFilePro()
-        ' Any error ends the save silently, with Saved left as it was.
+        ' Any error ends the save with Saved left as it was, and a message is shown when the file is missing.
         On Error GoTo savepasswrong
         Call Key_Reader()
         Call Key_Assign()
@@ -485,7 +486,9 @@ nophaseplane:
         VSMain.Text = ProgramName & "-" & Str$(iVersion) & "-" & FileName
         StoreFileName()
         UndoInitial()
+        Exit Sub
 savepasswrong:
+        If Not System.IO.File.Exists(FileName) Then MsgBox("The file could not be saved.")
     End Sub
     Sub SaveFileAsPro2()
         Dim response As Integer
@@ -546,10 +549,12 @@ savepasswrong:
         FileName = VSMain.SaveFD.FileName
 
         ' File.Copy does not overwrite, so any existing file is deleted first, and a failed delete
-        ' is ignored here.
+        ' ends the save with a message.
         Try
             System.IO.File.Delete(FileName)
         Catch ex As Exception
+            MsgBox("The file could not be saved.")
+            Exit Sub
         End Try
         System.IO.File.Copy(TempFilename, FileName)
         Saved = True
