@@ -120,8 +120,10 @@ Partial Module Module1
                     G2 = G1 : NLine1 = LineFound(NLine)
                 End If
             Next NLine
-            LineInfo(NLine1, 6) = LineInfo(NLine1, 0)
-            LineInfo(NLine1, 0) = 30
+            If (NLineFound <> 0) Then
+                LineInfo(NLine1, 6) = LineInfo(NLine1, 0)
+                LineInfo(NLine1, 0) = 30
+            End If
         Loop
 exit1:
 
@@ -177,8 +179,10 @@ exit1:
                     G2 = G1 : NLine1 = LineFound(NLine)
                 End If
             Next NLine
-            LineInfo(NLine1, 6) = LineInfo(NLine1, 0)
-            LineInfo(NLine1, 0) = 30
+            If (NLineFound <> 0) Then
+                LineInfo(NLine1, 6) = LineInfo(NLine1, 0)
+                LineInfo(NLine1, 0) = 30
+            End If
         Loop
 exit2:
         Exit Sub
@@ -224,7 +228,7 @@ exit2:
         Arrange3()
     End Sub
 
-    Public Sub Interc2(ByVal XX1 As Single, ByVal YY1 As Single, ByVal XX2 As Single, ByVal YY2 As Single, ByVal XXc As Single, ByVal YYc As Single, ByVal IEND As Integer)
+    Public Sub Interc2(ByVal XX1 As Single, ByVal YY1 As Single, ByVal XX2 As Single, ByVal YY2 As Single, ByVal XXc As Single, ByVal YYc As Single, ByRef IEND As Integer)
 
 
         Dim G1, G2 As Single
@@ -484,6 +488,8 @@ L1:
 
                 XX = (SS1 * X1 - SS2 * U1 - Y1 + W1) / (SS1 - SS2)
                 YY = SS1 * (XX - X1) + Y1
+            Else
+                Continue For
             End If
             If ((XX >= U1 And XX <= U2) Or (XX <= U1 And XX >= U2)) Then
                 If ((XX >= X1 And XX <= X2)) Then
@@ -586,7 +592,7 @@ L0:
         ' Reading stops at the first error, normally the end of the file. J is then the surface
         ' being read, so surfaces 1 to J - 1 are complete; if all 10000 are read, J is 10001.
         Nsurface = J
-        RInfoFile.Close()
+        If RInfoFile IsNot Nothing Then RInfoFile.Close()
     End Sub
     '============================================================================================
     Public Sub DataCheck()
@@ -697,6 +703,7 @@ L0:
                     LayerSurf(J, 1, JS) = Surface(J, 1, SI)
                 Next J
                 JS = JS + 1
+                SI = I
             End If
 
         Next I
