@@ -313,21 +313,24 @@ ErrHandler:
         Dim G As Drawing.Graphics = PanelXY.CreateGraphics
         Dim PenOne As New Pen(PenColor, PenThick)
         G.DrawLine(PenOne, X_1, Y_1, X_2, Y_2)
+        PenOne.Dispose()
+        G.Dispose()
     End Sub
 
     ''' <summary>
     ''' Fits the drawing range to the panel's shape, then picks a ruler step (Division, in drawing
     ''' units) and its length on screen (DivisionTwip, in pixels). Any run-time error, such as a
-    ''' zero Y range, a zero panel height or an overflow, jumps to the label at the end, so Division
-    ''' and DivisionTwip keep their earlier values.
+    ''' zero panel height or an overflow, jumps to the label at the end, so Division and
+    ''' DivisionTwip keep their earlier values; a zero range in both axes fails only at
+    ''' DivisionTwip, after Division is set to 1.
     ''' </summary>
     Sub ScaleFinder()
         'Find the value for Division
         On Error GoTo ErrHandler
-        Dim NyPanelP As Integer, IRange As Integer, LargerPart As Integer
+        Dim NyPanelP As Integer, IRange As Integer, LargerPart As Single
         Dim LargerX As Single, RangeX As Integer, RangeY As Integer
         LargerX = VSMain.PanelP.Width / VSMain.PanelP.Height
-        ' LargerPart is an Integer, so the drawing's width-to-height ratio is rounded before being
+        ' LargerPart holds the drawing's width-to-height ratio, unrounded, so it can be
         ' compared with the panel's ratio.
         LargerPart = (X1 - X0) / (Y1 - Y0)
         ' Only X1 or Y1 ever grows; X0 and Y0 stay fixed. Example: panel 800 x 500 gives LargerX
