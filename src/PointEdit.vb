@@ -42,10 +42,12 @@ Public Class PointEdit
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim K As Integer
         Dim Ua, Ub, Wa, Wb, RR As Single
+        Dim Un, Wn As Single
+        ' Empty or non-numeric text ends the handler here, before anything is recorded or moved.
+        If Not Single.TryParse(TextBox1.Text, Un) OrElse Not Single.TryParse(TextBox2.Text, Wn) Then Exit Sub
         UndoRec()
         Tol = 0.05
-        ' CSng raises an exception on non-numeric text, and then no line is moved.
-        U2 = CSng(TextBox1.Text) : W2 = CSng(TextBox2.Text)
+        U2 = Un : W2 = Wn
         For K = 0 To LineNumber - 1
             If LineInfo(K, 0) > 0 Then
                 Ua = LineInfo(K, 1) : Wa = LineInfo(K, 2)
