@@ -133,7 +133,7 @@ line:
         End If
 
 
-        If SlopeAngle < 0 Then
+        If SlopeAngle <= 0 Then
             MsgBox("坡角必须大与０度")
             ErroFlag = 1
             Exit Sub
@@ -147,7 +147,7 @@ line:
 
 
         ' Layer elevations must lie within Y0 to Y1 and must not rise from one row to the next.
-        For I = 0 To NSlopeSoil - 1 Step 1
+        For I = 0 To NSlopeSoil Step 1
             If Fsurface1(I, 0) < Y0 Or Fsurface1(I, 0) > Y1 Then
                 MsgBox("Please change elevation: " & Str(Fsurface1(I, 0)))
                 ErroFlag = 1
@@ -205,7 +205,7 @@ line:
 
         For I5 = 0 To 300 Step 1
             For J = 0 To 5 Step 1
-                Templineinfo(I, J) = 0
+                Templineinfo(I5, J) = 0
             Next J
         Next I5
 
@@ -257,9 +257,9 @@ line:
         If I3 = 0 Then
 
             I5 = 0
-            ' This stops at the first layer top below the toe, so I5 - 1 is the layer holding the
-            ' pit floor.
-            Do Until WY > Fsurface1(I5, 0)
+            ' This stops at the first layer top below the toe, or past the lowest layer, so I5 - 1
+            ' is the layer holding the pit floor.
+            Do Until I5 > NSlopeSoil OrElse WY > Fsurface1(I5, 0)
                 I5 = I5 + 1
             Loop
 
@@ -333,7 +333,7 @@ line:
         EX = EX0
         SY = Templineinfo(I5, 4)
         EY = TY1
-        J = Templineinfo(I5 - 1, 5)
+        J = Templineinfo(I5, 5)
         Call SlopeLineMaker(J, 27)
 
         SX = SX0
@@ -362,7 +362,7 @@ line:
             Nlabel = Nlabel + 1
         Next I5
 
-        Control2(0) = Nlabel + 1
+        Control2(0) = Nlabel
 
 
         If Check1.Checked = True Then
