@@ -1228,16 +1228,16 @@ L0:
                 row = dsTemp.Tables(dbName2).NewRow()
                 row.Item(0) = Format(l, "0000")
                 row.Item(1) = "破坏面由"
-                ' The header reports NTenPoint(k) points for surface k, and SURFC's third index k
-                ' lists them below.
-                row.Item(2) = NTenPoint(k)
+                ' The header reports NTenPoint(k - 1) points for surface k, and SURFC's third index
+                ' k - 1 lists them below.
+                row.Item(2) = NTenPoint(k - 1)
                 row.Item(3) = "点定义"
                 row.Item(4) = "FS="
                 row.Item(5) = Format(FSs(k - 1), "#0.0##")
                 row.Item(6) = "水平滑动力"
                 row.Item(7) = Units(5)
                 ' Format "#" rounds to a whole number and turns 0 into an empty string.
-                row.Item(6) = Format(SUMBS(k - 1), "#")
+                row.Item(8) = Format(SUMBS(k - 1), "#")
                 dsTemp.Tables(dbName2).Rows.Add(row)
 
 
@@ -1293,13 +1293,13 @@ L0:
                 row.Item(6) = Units(0)
                 dsTemp.Tables(dbName2).Rows.Add(row)
 
-                For i = 0 To NTenPoint(k) - 1
+                For i = 0 To NTenPoint(k - 1) - 1
                     l = l + 1
                     row = dsTemp.Tables(dbName2).NewRow()
                     row.Item(0) = Format(l, "0000")
                     row.Item(2) = i + 1
-                    row.Item(4) = Format(SURFC(i, 0, k), "#0.0#")
-                    row.Item(6) = Format(SURFC(i, 1, k), "#0.0#")
+                    row.Item(4) = Format(SURFC(i, 0, k - 1), "#0.0#")
+                    row.Item(6) = Format(SURFC(i, 1, k - 1), "#0.0#")
                     dsTemp.Tables(dbName2).Rows.Add(row)
                 Next i
             End If
@@ -1333,13 +1333,13 @@ L0:
 
                         ' The height is the Y of the first point of layer i in GridForce.
                         row.Item(2) = Format(GridForce(i, 0, 1), "##0.00")
-                        row.Item(4) = Format(GridRein(0, i, 2), "##0.0")
+                        row.Item(4) = Format(GridRein(k - 1, i, 2), "##0.0")
                         ' Codes 0 to 3 pick the failure label. Any other code leaves strTemp as it
                         ' was, so the previous row's label repeats.
-                        If GridRein(k, i, 3) = 0 Then strTemp = "不相交"
-                        If GridRein(k, i, 3) = 1 Then strTemp = "后方拔出"
-                        If GridRein(k, i, 3) = 2 Then strTemp = "前方拔出"
-                        If GridRein(k, i, 3) = 3 Then strTemp = "土工织物强度"
+                        If GridRein(k - 1, i, 3) = 0 Then strTemp = "不相交"
+                        If GridRein(k - 1, i, 3) = 1 Then strTemp = "后方拔出"
+                        If GridRein(k - 1, i, 3) = 2 Then strTemp = "前方拔出"
+                        If GridRein(k - 1, i, 3) = 3 Then strTemp = "土工织物强度"
                         row.Item(6) = strTemp
                         dsTemp.Tables(dbName2).Rows.Add(row)
 
@@ -1369,14 +1369,14 @@ L0:
                     row = dsTemp.Tables(dbName2).NewRow()
                     row.Item(0) = Format(l, "0000")
                     row.Item(2) = i + 1
-                    row.Item(4) = Format(NailRein(0, i, 2), "##0.0")
+                    row.Item(4) = Format(NailRein(k - 1, i, 2), "##0.0")
 
                     ' The codes mean the same as for geogrid layers, except that code 3 names the
                     ' nail strength.
-                    If NailRein(k, i, 3) = 0 Then strTemp = "不相交"
-                    If NailRein(k, i, 3) = 1 Then strTemp = "后方拔出"
-                    If NailRein(k, i, 3) = 2 Then strTemp = "前方拔出"
-                    If NailRein(k, i, 3) = 3 Then strTemp = "土钉强度"
+                    If NailRein(k - 1, i, 3) = 0 Then strTemp = "不相交"
+                    If NailRein(k - 1, i, 3) = 1 Then strTemp = "后方拔出"
+                    If NailRein(k - 1, i, 3) = 2 Then strTemp = "前方拔出"
+                    If NailRein(k - 1, i, 3) = 3 Then strTemp = "土钉强度"
 
                     row.Item(6) = strTemp
                     dsTemp.Tables(dbName2).Rows.Add(row)
@@ -2212,13 +2212,13 @@ L0:
                 row = dsTemp.Tables(dbName2).NewRow()
                 row.Item(0) = Format(l, "0000")
                 row.Item(1) = "破坏面由"
-                row.Item(2) = NTenPoint(k)
+                row.Item(2) = NTenPoint(k - 1)
                 row.Item(3) = "点定义"
                 row.Item(4) = "FS="
                 row.Item(5) = Format(FSs(k - 1), "#0.0##")
                 row.Item(6) = "水平滑动力"
                 row.Item(7) = Units(5)
-                row.Item(6) = Format(SUMBS(k - 1), "#")
+                row.Item(8) = Format(SUMBS(k - 1), "#")
                 dsTemp.Tables(dbName2).Rows.Add(row)
                 l = AddLine(1, l)
 
@@ -2267,13 +2267,13 @@ L0:
                 row.Item(6) = Units(0)
                 dsTemp.Tables(dbName2).Rows.Add(row)
 
-                For i = 0 To NTenPoint(k) - 1
+                For i = 0 To NTenPoint(k - 1) - 1
                     l = l + 1
                     row = dsTemp.Tables(dbName2).NewRow()
                     row.Item(0) = Format(l, "0000")
                     row.Item(2) = i + 1
-                    row.Item(4) = Format(SURFC(i, 0, k), "#0.0#")
-                    row.Item(6) = Format(SURFC(i, 1, k), "#0.0#")
+                    row.Item(4) = Format(SURFC(i, 0, k - 1), "#0.0#")
+                    row.Item(6) = Format(SURFC(i, 1, k - 1), "#0.0#")
                     dsTemp.Tables(dbName2).Rows.Add(row)
                 Next i
             End If
@@ -2304,11 +2304,11 @@ L0:
                         row.Item(0) = Format(l, "0000")
 
                         row.Item(2) = Format(GridForce(i, 0, 1), "##0.00")
-                        row.Item(4) = Format(GridRein(k, i, 2), "##0.0")
-                        If GridRein(k, i, 3) = 0 Then strTemp = "不相交"
-                        If GridRein(k, i, 3) = 1 Then strTemp = "后方拔出"
-                        If GridRein(k, i, 3) = 2 Then strTemp = "前方拔出"
-                        If GridRein(k, i, 3) = 3 Then strTemp = "土工织物强度"
+                        row.Item(4) = Format(GridRein(k - 1, i, 2), "##0.0")
+                        If GridRein(k - 1, i, 3) = 0 Then strTemp = "不相交"
+                        If GridRein(k - 1, i, 3) = 1 Then strTemp = "后方拔出"
+                        If GridRein(k - 1, i, 3) = 2 Then strTemp = "前方拔出"
+                        If GridRein(k - 1, i, 3) = 3 Then strTemp = "土工织物强度"
                         row.Item(6) = strTemp
                         dsTemp.Tables(dbName2).Rows.Add(row)
 
@@ -2338,12 +2338,12 @@ L0:
                     row = dsTemp.Tables(dbName2).NewRow()
                     row.Item(0) = Format(l, "0000")
                     row.Item(2) = i + 1
-                    row.Item(4) = Format(NailRein(k, i, 2), "##0.0")
+                    row.Item(4) = Format(NailRein(k - 1, i, 2), "##0.0")
 
-                    If NailRein(k, i, 3) = 0 Then strTemp = "不相交"
-                    If NailRein(k, i, 3) = 1 Then strTemp = "后方拔出"
-                    If NailRein(k, i, 3) = 2 Then strTemp = "前方拔出"
-                    If NailRein(k, i, 3) = 3 Then strTemp = "土钉强度"
+                    If NailRein(k - 1, i, 3) = 0 Then strTemp = "不相交"
+                    If NailRein(k - 1, i, 3) = 1 Then strTemp = "后方拔出"
+                    If NailRein(k - 1, i, 3) = 2 Then strTemp = "前方拔出"
+                    If NailRein(k - 1, i, 3) = 3 Then strTemp = "土钉强度"
 
                     row.Item(6) = strTemp
                     dsTemp.Tables(dbName2).Rows.Add(row)
