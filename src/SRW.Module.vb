@@ -162,7 +162,7 @@ Module SRW1Module
         ' Embedment from toe slope: h/7 above 26°, h/10 from 18° to 26°, h/20 below 18°, with a
         ' floor of 0.5 ft or 0.15 m.
         If (Persa > 26) Then Hemb = h / 7
-        If (Persa <= 26 And Persa > 18) Then Hemb = h / 10
+        If (Persa <= 26 And Persa >= 18) Then Hemb = h / 10
         If (Persa < 18) Then Hemb = h / 20
         If Units(0) = "ft" Then
             If Hemb < 0.5 Then Hemb = 0.5
@@ -413,7 +413,7 @@ Module SRW1Module
             ji = ji + 1
         Loop
         WallLine(IMSEWall - 1, 45) = MFSB
-        WallLine(IMSEWall - 1, 46) = HW
+        WallLine(IMSEWall - 1, 46) = hs
         ExResult(2).Text = Format(MFSB, "0.00")
         ExResult(3).Text = "(" + Format(hs, "0.0") + " " + Units(0) + " from the top)"
     End Sub
@@ -472,7 +472,7 @@ Module SRW1Module
         ' Delta is two thirds of Fii; when it is below the batter Almiga, Delta − Almiga is
         ' negative and so are the vertical thrust components, so the user decides whether to stop.
         Delta = Fii * 2 / 3
-        If Delta < Almiga Then
+        If Delta < Almiga And Not Flag2 Then
             Ans = MsgBox("背坡太短嗎？ 太短, 按 (Yes).  不短, 按 (No)", vbYesNo, "MSE")
             If Ans = vbYes Then
                 Flag2 = True

@@ -651,7 +651,7 @@ Module SRWModule
         If Persa > 26 Then Hemb = h / 7
         ' Over 26 degrees h/7, 18 to 26 h/10, below 18 h/20. The minimum is 0.5 in feet and 0.15
         ' otherwise; h = 6 at 20 degrees gives 0.6.
-        If Persa <= 26 And Persa > 18 Then Hemb = h / 10
+        If Persa <= 26 And Persa >= 18 Then Hemb = h / 10
         If Persa < 18 Then Hemb = h / 20
         If Units(0) = "ft" Then
             If Hemb < 0.5 Then Hemb = 0.5
