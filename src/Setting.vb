@@ -113,7 +113,7 @@ Public Class Setting
         End If
         ' Length indices 0-1 are m and cm, 2-3 are ft and in; force indices 0-2 are kn, kg and t,
         ' 3-4 are lb and kip.
-        If ComboBox1.SelectedIndex > 1 And ComboBox2.SelectedIndex < 2 Then
+        If ComboBox1.SelectedIndex > 1 And ComboBox2.SelectedIndex < 3 Then
             MsgBox("Units are inconsistent")
             Exit Sub
         End If
@@ -201,7 +201,7 @@ line:
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
         ' These are the same mixed-unit rules as the OK button, so a mixed pair leaves A, B and
         ' the fields unchanged.
-        If ComboBox1.SelectedIndex > 1 And ComboBox2.SelectedIndex < 2 Then Exit Sub
+        If ComboBox1.SelectedIndex > 1 And ComboBox2.SelectedIndex < 3 Then Exit Sub
         If ComboBox1.SelectedIndex < 2 And ComboBox2.SelectedIndex > 2 Then Exit Sub
         A = ComboBox1.Text
         B = ComboBox2.Text
@@ -265,7 +265,6 @@ line:
             End If
         End If
 
-        WNG(1) = 1
         GroupBox3.Text = "图形尺寸 (" & A & ")"
         Label10.Text = "(" & A & "/s^2)"
         Label9.Text = " (" & B & "/" & A & "^3)"
@@ -281,7 +280,7 @@ line:
     Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged
         ' This is the same logic as ComboBox1_SelectedIndexChanged, and both handlers must be
         ' changed together.
-        If ComboBox1.SelectedIndex > 1 And ComboBox2.SelectedIndex < 2 Then Exit Sub
+        If ComboBox1.SelectedIndex > 1 And ComboBox2.SelectedIndex < 3 Then Exit Sub
         If ComboBox1.SelectedIndex < 2 And ComboBox2.SelectedIndex > 2 Then Exit Sub
         A = ComboBox1.Text
         B = ComboBox2.Text
@@ -340,7 +339,6 @@ line:
             End If
         End If
 
-        WNG(1) = 1
         GroupBox3.Text = "图形尺寸 (" & A & ")"
         Label10.Text = "(" & A & "/s^2)"
         Label9.Text = " (" & B & "/" & A & "^3)"
