@@ -266,6 +266,7 @@ FileErr:
         ' about that row.
         Do While Temp2 <= Bracing(0, 1) * (Bracing(0, 0) - InternalData(J, 0)) * PartialF1(7) * WallLine(0, 12)
             J = J + 1
+            Temp2 = 0
             For I = 0 To J
                 Temp2 = Temp2 + InternalData(I, 20) * InterDepth * WallLine(0, 7) * (InternalData(I, 0) - InternalData(J, 0))
             Next I
