@@ -98,7 +98,7 @@ Partial Module Shoring
                     Case 1
                         If DownslopeFS < 1 Then
                             MsgBox("Downslope FS cannot be less then 1")
-                            Exit Sub
+                            GoTo 300
                         End If
                         ' With SumForce 500, DownslopeFS 1.25, PartialF(11) 1 and AChecked 300,
                         ' SupportForce is 100.
@@ -144,7 +144,7 @@ Partial Module Shoring
             Case 1
                 If DownslopeFS < 1 Then
                     MsgBox("Downslope FS cannot be less then 1")
-                    Exit Sub
+                    GoTo 300
                 End If
                 SupportForce = SumForce / DownslopeFS * PartialF(11) - AChecked
                 If SupportForce <= 0 Then
@@ -159,7 +159,7 @@ Partial Module Shoring
                 If HForce <= 0 Then
                     HForce = 0
                     MsgBox("Resisting pile is not needed")
-                    Exit Sub
+                    GoTo 300
                 End If
             Case 2
                 HForce = UpslopeFS * PILFOR(Index1, 0) / PartialF(11) - PILFOR(Index1, 1)
@@ -167,7 +167,7 @@ Partial Module Shoring
                 If HForce <= 0 Then
                     HForce = 0
                     MsgBox("Resisting pile is not needed")
-                    Exit Sub
+                    GoTo 300
                 End If
         End Select
         'Locate pile location
@@ -276,7 +276,7 @@ Partial Module Shoring
             Else
                 MomenttoBottomAndFX2(1)
             End If
-            If Flag2 = True Then Exit Sub
+            If Flag2 = True Then GoTo 300
             'Calculate lateral pressure caused by tieback
             LateralPressure6()
             'Find lateral pressure & moment (not iterantive)
@@ -327,7 +327,7 @@ Partial Module Shoring
             ' not round small values to zero.
             newRow(37) = Format(InternalData(j, 37), "Scientific")
             newRow(42) = Format(InternalData(j, 42), "Scientific")
-            newRow(44) = Format(WallLine(0, 1) + TempValue * j, "#.#0")
+            newRow(44) = Format(WallLine(0, 1) + InterDepth * j, "#.#0")
             dsTemp.Tables(dbName2).Rows.Add(newRow)
         Next j
         '*****************************
@@ -370,6 +370,8 @@ Partial Module Shoring
         Arrange()
 100:
         Resume Next
+300:
+        Shore.Cursor = Cursors.Arrow
         VSMain.ProgressBar1.Value = 0
         VSMain.ProgressBar1.Visible = False
 
