@@ -49,7 +49,10 @@ Partial Module Shoring
 		Dredge = Cj1 - FrontSoil(0, 1)
 		
 		' With no excavation the sub returns before any result or database row is touched.
-		If Dredge = 0 Then Exit Sub
+		If Dredge = 0 Then
+			Shore.Cursor = System.Windows.Forms.Cursors.Arrow
+			Exit Sub
+		End If
 		
 		NWater = 0
 		Control2(18) = 0
@@ -73,12 +76,12 @@ Partial Module Shoring
 				Next 
 			End If
 			
-			Temp1 = SoilProp(CInt((CDbl(FrontSoil(Control2(18) - 1, 2)) - 1)), 12)
+			Temp1 = SoilProp(CInt((CDbl(BackSoil(Control2(18) - 1, 2)) - 1)), 12)
 			' For example, column 13 = 20000, column 14 = 0.3 and InterDepth = 0.1 give 20000 /
 			' (0.1 × 0.91) ≈ 219780.
 			If Temp1 = 0 Then
-				Temp1 = 1 - SoilProp(CInt((CDbl(FrontSoil(Control2(18) - 1, 2)) - 1)), 14) ^ 2
-				Temp1 = SoilProp(CInt((CDbl(FrontSoil(Control2(18) - 1, 2)) - 1)), 13) / (InterDepth * Temp1)
+				Temp1 = 1 - SoilProp(CInt((CDbl(BackSoil(Control2(18) - 1, 2)) - 1)), 14) ^ 2
+				Temp1 = SoilProp(CInt((CDbl(BackSoil(Control2(18) - 1, 2)) - 1)), 13) / (InterDepth * Temp1)
 			End If
 			InternalData(i, 17) = Temp1 * WallLine(0, 11) * InterDepth
 		Next i
@@ -111,8 +114,8 @@ Partial Module Shoring
 			End If
 		Next i
 		
-		' This loop stops at 119, so node 120 gets no back-side stress from it.
-		For i = 0 To 119
+		' This loop runs to 120, so node 120 gets back-side stress like every other node.
+		For i = 0 To 120
 			D = CInt(CSng(InternalData(i, 1) - 1))
 			If InternalData(i, 2) = 0 Then
 				TempN = InternalData(i, 3)
