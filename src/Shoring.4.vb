@@ -205,7 +205,12 @@ Partial Module Shoring
             Else
                 MomenttoBottomAndFX2(1)
             End If
-            If Flag2 = True Then Exit Sub
+            If Flag2 = True Then
+                Shore.Cursor = Cursors.Arrow
+                VSMain.ProgressBar1.Value = 0
+                VSMain.ProgressBar1.Visible = False
+                Exit Sub
+            End If
             LateralPressure6()
             If Control3(3) = 1 Then Winkler2() Else ShearMoment()
         Else
@@ -257,7 +262,7 @@ Partial Module Shoring
             Next i
             Qrow.Item(37) = Format((InternalData(r, 37)), "Scientific")
             Qrow.Item(42) = Format(InternalData(r, 42), "Scientific")
-            Qrow.Item(44) = Format(WallLine(0, 1) + DeEGP * r, "#.#0")
+            Qrow.Item(44) = Format(WallLine(0, 1) + InterDepth * r, "#.#0")
             dsTemp.Tables(dbName2).Rows.Add(Qrow)
         Next
         frmAnalysis.Label20.Text = Format(Sd, "##")
@@ -300,7 +305,7 @@ eeror:
     ''' Among type 5 lines spanning height GSY, this picks the smallest x at that height. With none,
     ''' it uses the wall x.
     ''' </summary>
-    Sub XFinder(ByVal GSX As Single, ByVal GSY As Single)
+    Sub XFinder(ByRef GSX As Single, ByVal GSY As Single)
         Dim iXY1(20) As Integer, iXY2(20) As Object, c As Object, JJ As Integer, W As Integer, u As Object, v As Object, vx As Object, WW As Object, kk As Integer, i As Integer
         'Find the nearest crossection by taking the sum of the shortest distences
         For i = 0 To 20
@@ -443,6 +448,7 @@ eeror:
                 Next W
             End If
         End If
+        Height1 = (WallLine(0, 4) - WallLine(0, 2))
         For K = 0 To LineNumber
             If LineInfo(K, 0) = 4 Then
                 [iS] = LineInfo(K, 5)
@@ -450,9 +456,8 @@ eeror:
                 If WallLine(0, 3) < LineInfo(K, 3) Then
                     z0 = LineInfo(K, 3) - LineInfo(K, 1)  'Width
                     z = LineInfo(K, 1) - WallLine(0, 3)  ' Distance from wall
-                    ' Height1 holds the wall height only when the tilted-backfill branch was
-                    ' skipped. When that branch ran, it holds z*Tan(B1), so these width and
-                    ' distance thresholds use that value instead.
+                    ' Height1 holds the wall height here, reset after the tilted-backfill branch,
+                    ' so these width and distance thresholds use the wall height.
                     If z0 > Height1 / 2 Or z < Height1 / 20 Then
                         For W = 0 To 120
                             If LineInfo(K, 2) >= InternalData(W, 0) Then InternalData(W, 22) += m1 * InternalData(W, 6)
