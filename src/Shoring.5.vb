@@ -28,12 +28,14 @@ Partial Module Shoring
                         If InternalData(j, 10) = 0 Then Dw2 = InternalData(j, 0)
                         InternalData(j, 23) = WNG(0) * (Dw1 - InternalData(j, 0)) * InternalData(j, 2) - WNG(0) * (Dw2 - InternalData(j, 0)) * InternalData(j, 10)
                         Tdw1 = InternalData(j, 23)
+                        Dw = Tdw1
                     Else
-                        ' Below the front soil level each row takes the row above minus
+                        ' Below the front soil level each row takes the row above, before factoring, minus
                         ' Tdw1/Count2, where Tdw1 is the last value above that level before
                         ' factoring. With both factors at 1, Tdw1 = 20 and Count2 = 4 give 15, 10,
                         ' 5, 0.
-                        InternalData(j, 23) = InternalData(j - 1, 23) - Tdw1 / Count2
+                        Dw = Dw - Tdw1 / Count2
+                        InternalData(j, 23) = Dw
                     End If
             End Select
             InternalData(j, 23) = InternalData(j, 23) * PartialF1(2)
@@ -103,11 +105,11 @@ Partial Module Shoring
         InternalData(0, 31) = 0
         For j = 1 To 120
             ' Forces are summed by rectangles. Moments use each interval's trapezoid average times
-            ' dx, its depth below the top plus half a step. If no row pushes the ratio past
+            ' dx, the depth of its midpoint below the top. If no row pushes the ratio past
             ' PartialF1(7), nRow keeps its previous value.
             MaxB = MaxB + InternalData(j, 28) * InterDepth
             MaxF = MaxF + InternalData(j, 26) * InterDepth
-            dx = InternalData(0, 0) - InternalData(j, 0) + Interx
+            dx = InternalData(0, 0) - InternalData(j, 0) - Interx
             InternalData(j, 31) = dx * Interx * (InternalData(j, 30) + InternalData(j - 1, 30)) + InternalData(j - 1, 31)
             SumY = SumY + dx * Interx * (InternalData(j, 26) + InternalData(j - 1, 26))
             SumX = SumX + dx * Interx * (InternalData(j, 28) + InternalData(j - 1, 28))
@@ -275,8 +277,8 @@ Partial Module Shoring
         If Embedment < 0.7 * Dredge Then Embedment = 0.7 * Dredge
         mrow = (Embedment + Dredge) / InterDepth
         For i = nrow + 1 To mrow
-            MaxB = MaxB + InternalData(i, 28)
-            MaxF = MaxF + InternalData(i, 26)
+            MaxB = MaxB + InternalData(i, 28) * InterDepth
+            MaxF = MaxF + InternalData(i, 26) * InterDepth
         Next i
         FSembx = Abs(MaxF / MaxB)
         For i = mrow To 0 Step -1
@@ -293,8 +295,8 @@ Partial Module Shoring
         Dim i As Integer
         Embedment = InternalData(mrow, 0) - Dredge
         For i = 0 To mrow
-            MaxB = MaxB + InternalData(i, 28)
-            MaxF = MaxF + InternalData(i, 26)
+            MaxB = MaxB + InternalData(i, 28) * InterDepth
+            MaxF = MaxF + InternalData(i, 26) * InterDepth
         Next i
         FSembx = Abs(MaxF / MaxB)
         WHeight = InternalData(0, 0) - InternalData(mrow, 0)
