@@ -202,7 +202,7 @@ Partial Module Shoring
             MaxF = MaxF + (InternalData(j, 26) + InternalData(j - 1, 26)) * Arm
 
             ' Lever arm from Bracing(0, 0) to the midpoint between rows j - 1 and j.
-            Jump = Bracing(0, 0) - InternalData(j, 0) + Arm
+            Jump = Bracing(0, 0) - InternalData(j, 0) - Arm
             InternalData(j, 31) = (Jump * Arm * (InternalData(j, 30) + InternalData(j - 1, 30))) + InternalData(j - 1, 31)
             'Calculate Moment to first bracing
             MomentReduce = MomentReduce + (Jump * Arm * (InternalData(j, 26) + InternalData(j - 1, 26)))
@@ -258,7 +258,7 @@ Partial Module Shoring
             MaxB = MaxB + (InternalData(j, 28) + InternalData(j - 1, 28)) * Arm
             MaxF = MaxF + (InternalData(j, 26) + InternalData(j - 1, 26)) * Arm
 
-            Beam = Bracing(0, 0) - InternalData(j, 0) + Arm
+            Beam = Bracing(0, 0) - InternalData(j, 0) - Arm
             InternalData(j, 31) = (Beam * Arm * (InternalData(j, 30) + InternalData(j - 1, 30))) + InternalData(j - 1, 31)
             'Calculate Moment to first bracing
             MomentReduce = MomentReduce + (Beam * Arm * (InternalData(j, 26) + InternalData(j - 1, 26)))
