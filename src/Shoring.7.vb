@@ -119,6 +119,13 @@ Partial Module Shoring
             dArea2 = dArea2 + InternalData(t, 30) * InterDepth
         Next t
         Bracing(NBracing - 1, 1) = Bracing(NBracing - 1, 1) + dArea2
+        InternalData(Bracing(NBracing - 1, 13), 33) = -Bracing(NBracing - 1, 1)
+        If BracingType = 1 Then
+            n = Bracing(NBracing - 1, 14)
+            Bracing(NBracing - 1, 2) = (Bracing(NBracing - 1, 1) * NailProp(n, 2) ^ 2) / 8
+        Else
+            Bracing(NBracing - 1, 2) = Bracing(NBracing - 1, 1) * WallLine(0, 12) ^ 2 / 8
+        End If
         mRow = kRow
         ' Needs Bracing to hold a row at index NBracing.
         Bracing(NBracing, 13) = mRow
@@ -208,7 +215,7 @@ Partial Module Shoring
             End If
         Next
 
-        InternalData(kRow, 33) = -Bracing(NBracing - 1, 1)
+        InternalData(kRow, 33) = -Bracing(NBracing, 1)
 
         If Multi > 1 Then
             '***  Top of relaxed soil
@@ -220,13 +227,13 @@ Partial Module Shoring
             ' until it exceeds the lowest brace force times PartialF1(7).
             dArea = 0
             t = kRow + 1
-            While dArea > -Bracing(NBracing - 1, 1)
+            While dArea > -Bracing(NBracing - 1, 1) AndAlso t <= 120
                 dArea = dArea + InternalData(t, 30) * InterDepth
                 t = t + 1
             End While
 
 
-            While dArea > -Bracing(NBracing - 1, 1) * PartialF1(7) '1.2
+            While dArea > -Bracing(NBracing - 1, 1) * PartialF1(7) AndAlso t <= 120 '1.2
                 dArea = dArea + InternalData(t, 30) * InterDepth
                 t = t + 1
             End While
@@ -305,7 +312,7 @@ Partial Module Shoring
         ' Ultimate capacity c·Nc + ½γ·B·Nγ + γ·D·Nq, with half the dredge depth as B and Hemb as
         ' D.
         FSh = Cf * Nc + 0.5 * Soilcf * incr * Nr + Soilcf * Hemb * Nq
-        FShv = FSh / InternalData(mRow - 1, 18)
+        FShv = FSh / InternalData(mRow, 18)
 
         ' Embedment grows by 10 % per pass (4 → 4.4 → 4.84) until the factor exceeds PartialF1(8).
         ' Only the Nq term changes with Hemb.
@@ -358,7 +365,7 @@ Partial Module Shoring
 
                 ''' Length of nail inside failure line
                 ''' In Bracing array:: column 4 ->Diameter column7- > bearing capacity
-                For k = 0 To NLayer
+                For k = 0 To NLayer - 2
 
                     xtemp = Failure1(k, 0)
                     ytemp = Failure1(k, 1)
@@ -448,6 +455,7 @@ Partial Module Shoring
             ' into consecutive Bracing rows.
             If k1 = 1 Then
             Else
+                Interscet = 0
                 If NailInfo(i, 1) > FrontSoil(0, 1) Then
                     U1 = NailInfo(i, 0)
                     W1 = NailInfo(i, 1)            '' Point the right end of tie-back (anchor)
@@ -504,23 +512,25 @@ Partial Module Shoring
 
                 End If
 
-                '*** assume the anchor point is intercept with failure line
-                k = NailInfo(i, 8)
-                ' Finds the type-8 line whose end meets the start of line k.
-                For j = 0 To Control(11) - 1
-                    If LineInfo(j, 0) = 8 And LineInfo(j, 3) = LineInfo(k, 1) And LineInfo(j, 4) = LineInfo(k, 2) Then
-                        Exit For
-                    End If
-                Next
+                If Interscet = 1 Then
+                    '*** assume the anchor point is intercept with failure line
+                    k = NailInfo(i, 8)
+                    ' Finds the type-8 line whose end meets the start of line k.
+                    For j = 0 To Control(11) - 1
+                        If LineInfo(j, 0) = 8 And LineInfo(j, 3) = LineInfo(k, 1) And LineInfo(j, 4) = LineInfo(k, 2) Then
+                            Exit For
+                        End If
+                    Next
 
-                ' Moves that end along the slope by the free length. Line k then starts there and
-                ' runs on for the bond length.
-                LineInfo(j, 3) = LineInfo(j, 1) + Bracing(N, 11) * Math.Cos(slope)
-                LineInfo(j, 4) = LineInfo(j, 2) + Bracing(N, 11) * Math.Sin(slope)
-                LineInfo(k, 1) = LineInfo(j, 3)
-                LineInfo(k, 2) = LineInfo(j, 4)
-                LineInfo(k, 3) = LineInfo(k, 1) + Bracing(N, 9) * Math.Cos(slope)
-                LineInfo(k, 4) = LineInfo(k, 2) + Bracing(N, 9) * Math.Sin(slope)
+                    ' Moves that end along the slope by the free length. Line k then starts there and
+                    ' runs on for the bond length.
+                    LineInfo(j, 3) = LineInfo(j, 1) + Bracing(N, 11) * Math.Cos(slope)
+                    LineInfo(j, 4) = LineInfo(j, 2) + Bracing(N, 11) * Math.Sin(slope)
+                    LineInfo(k, 1) = LineInfo(j, 3)
+                    LineInfo(k, 2) = LineInfo(j, 4)
+                    LineInfo(k, 3) = LineInfo(k, 1) + Bracing(N, 9) * Math.Cos(slope)
+                    LineInfo(k, 4) = LineInfo(k, 2) + Bracing(N, 9) * Math.Sin(slope)
+                End If
 
                 N = N + 1
 
@@ -555,7 +565,7 @@ Partial Module Shoring
 
         For Irow = 0 To j0 - 1
 
-            Shoring_Results.DataGridView2.Rows(Irow).Dispose()
+            Shoring_Results.DataGridView2.Rows.Clear()
 
         Next
 
