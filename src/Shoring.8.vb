@@ -66,7 +66,7 @@ Partial Module Shoring
         ' H has 21 slots, so at most 21 layers can be walked. The last layer is cut off at the
         ' front ground level FrontSoil(0, 1).
         Do Until RetainSoil(I, 1) <= WallLine(0, 2) Or I = NRetainline
-            If BackSoil(I + 1, 1) <= FrontSoil(0, 1) Or I + 1 = NRetainline Then
+            If RetainSoil(I + 1, 1) <= FrontSoil(0, 1) Or I + 1 = NRetainline Then
                 H(I) = RetainSoil(I, 1) - FrontSoil(0, 1)
             Else
                 H(I) = RetainSoil(I, 1) - RetainSoil(I + 1, 1)
@@ -402,6 +402,10 @@ Partial Module Shoring
         FSembm = 0
         FSembx = 0
         Do Until FSembm > PartialF1(7) And FSembx > PartialF1(6)
+            MaxF = 0
+            MaxB = 0
+            FF = 0
+            XX1 = 0
             For L = 1 To mRow
                 MaxB += InternalData(L, 28) * InterDepth
                 MaxF = MaxF + (InternalData(L, 26) * InterDepth) - (InternalData(L, 33))
