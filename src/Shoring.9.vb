@@ -133,7 +133,7 @@ L0:
                 .Rows(.NewRowIndex - 1).Cells(0).Value = Format(I + 1, "##")
                 .Rows(.NewRowIndex - 1).Cells(5).Value = Format(Bracing(I, 3) / Bracing(I, 1), "##0.0")
             End With
-            For J = 1 To 5
+            For J = 1 To 4
                 With Shoring_Results.DataGridView2
                     .Rows(.NewRowIndex - 1).Cells(J).Value = Format(Bracing(I, J - 1), "##0.0")
                 End With
@@ -199,6 +199,7 @@ L0:
                     NLR = 0
                 End If
             Next
+            NLR = 0
             For iy = 1 To Ny
                 If FlowCell(iy, ix, 0) > 0 Then
                     If NLR = 0 Then
@@ -209,6 +210,8 @@ L0:
                     Coords(NNODE, 0) = FXmin + dX_dY * (ix - N1) + dX_dY / 2 : Coords(NNODE, 1) = FYmin + dX_dY * (iy - Ycross + 1)
                     NNODE = NNODE + 1
                     NLR = 1
+                Else
+                    NLR = 0
                 End If
             Next
         Next
@@ -262,6 +265,7 @@ L0:
                         Else
                             ' These tests are not exclusive. The last one that matches sets
                             ' Crack_c.
+                            Crack_c = 0
                             If FlowCell(iy + 1, ix, 0) = 5 And FlowCell(iy, ix - 1, 0) = 0 Then Crack_c = 1
                             If FlowCell(iy + 1, ix, 0) = 0 And FlowCell(iy, ix - 1, 0) = 0 Then Crack_c = 2
                             If FlowCell(iy, ix + 1, 0) = 5 And FlowCell(iy - 1, ix, 0) = 0 Then Crack_c = 4
@@ -346,7 +350,7 @@ L0:
             If X0 > Wallx Then Exit Sub
             ' FrontSoil is String. The comparison converts it to a number, and text that is not
             ' numeric throws.
-            If Y0 >= FrontSoil(0, 1) And Y1 <= FrontSoil(0, 1) Then
+            If Y0 <= FrontSoil(0, 1) And Y1 >= FrontSoil(0, 1) Then
                 IEdge = IEdge + 1
                 Edge_Load(IEdge, 0) = Me_E
                 Edge_Load(IEdge, 1) = Ele_Node(Me_E, 9)
