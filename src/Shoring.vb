@@ -169,6 +169,8 @@ Partial Module Shoring
                     Intercept7(Ex1, Ey1, Ex2, Ey2, Check)
                     If Check = 1 Then
                         Bracing(NBracing, 0) = LineInfo(J, 2)
+                        Bracing(NBracing, 15) = 0
+                        Bracing(NBracing, 16) = 0
                         For K = 0 To NSupport - 1
                             ' Supports are matched to the list by elevation within 0.1. Columns 15
                             ' and 16 hold BracingList columns 1 and 2 divided by column 3.
