@@ -5,7 +5,7 @@ Partial Module SlopeStability
         Dim JSTART As Integer = 0
         Dim STR1 As String
         Dim ANGLE1, ANGLE2, Sum, A, B As Single
-        Dim Xmin, Ymin As Single
+        Dim Xmin, Ymin1 As Single
         Dim XMID, XCEN, YCEN As Single
         Dim INDEX1, INDEX2 As Integer
         Dim I, J, K, L, M, N, JD As Integer
@@ -161,7 +161,7 @@ Label313:
                     If IEXIT = 2 Then
                         IEXIT = 0
                         If I < NIPT Then GoTo Label130
-                        If I = NIPT Then GoTo Label140
+                        If I = NIPT Then SORT() : GoTo Label140
                     End If
                     L = L + 1
                     ' Slots 1 to 10 hold the best surfaces so far. Once they are full, slot 11
@@ -211,6 +211,7 @@ Label313:
                                     Next
                                     FSs(10) = FSs(11)
                                     SUMBS(10) = SUMBS(11)
+                                    VARI(10) = VARI(11)
                                     PILFOR(10, 1) = PILFOR(11, 1)
                                     PILFOR(10, 2) = PILFOR(11, 2)
                                     If ISPENC = 1 Then SPNTHT(10) = SPNTHT(11)
@@ -242,7 +243,7 @@ Label150:
             For K = 1 To 10
                 M = CInt(K / 2 * 2)
                 Xmin = SURFS(1, 1, K)
-                Ymin = SURFS(1, 2, K)
+                Ymin1 = SURFS(1, 2, K)
                 ANGLE1 = SURFS(2, 1, K)
                 ANGLE2 = SURFS(2, 2, K)
                 Sum = SURFS(3, 1, K)
@@ -250,10 +251,10 @@ Label150:
                 XMID = (ANGLE1 + Sum) / 2
                 B = (ANGLE2 + A) / 2
                 ' Centre of the circle through the first three surface points, with the local
-                ' names reused as coordinates: P1 = (Xmin, Ymin), P2 = (ANGLE1, ANGLE2), P3 =
+                ' names reused as coordinates: P1 = (Xmin, Ymin1), P2 = (ANGLE1, ANGLE2), P3 =
                 ' (Sum, A). For (0,0), (1,1), (2,0) this gives centre (1,0) and radius 1.
                 ' Collinear points make the denominator zero.
-                XCEN = ((Xmin ^ 2 - ANGLE1 ^ 2) * (A - ANGLE2) - (ANGLE1 ^ 2 - Sum ^ 2) * (ANGLE2 - Ymin) + (A - Ymin) * (ANGLE2 - Ymin) * (A - ANGLE2)) / (2 * ((Xmin - ANGLE1) * (A - ANGLE2) - (ANGLE1 - Sum) * (ANGLE2 - Ymin)))
+                XCEN = ((Xmin ^ 2 - ANGLE1 ^ 2) * (A - ANGLE2) - (ANGLE1 ^ 2 - Sum ^ 2) * (ANGLE2 - Ymin1) + (A - Ymin1) * (ANGLE2 - Ymin1) * (A - ANGLE2)) / (2 * ((Xmin - ANGLE1) * (A - ANGLE2) - (ANGLE1 - Sum) * (ANGLE2 - Ymin1)))
                 ' YCEN lies on the perpendicular bisector of P2-P3, through its midpoint
                 ' (XMID, B). If P2 and P3 are at the same height, this line divides by zero.
                 YCEN = (ANGLE1 - Sum) / (A - ANGLE2) * (XCEN - XMID) + B
