@@ -185,7 +185,7 @@ Partial Module SlopeStability
                 If IEXIT = 2 Then
                     IEXIT = 0
                     If K < NIPT Then GoTo 988
-                    If K = NIPT Then GoTo 995
+                    If K = NIPT Then SORT() : GoTo 995
                 End If
                 ML = ML + 1
                 ' MS stops at 11. Once ten slots are filled, every new trial lands in slot 11
@@ -234,6 +234,7 @@ Partial Module SlopeStability
                     PILFOR(10, 2) = PILFOR(11, 2)
                     If ISPENC = 1 Then SPNTHT(10) = SPNTHT(11)
                     If ISPENC = 1 And SLPANG = 0 Then FFSM(10) = FFSM(11)
+                    VARI(10) = VARI(11)
                     NSURFS(10) = NSURFS(11)
                     ' Slot 10 has changed, so JF = 0 forces a SORT before the next comparison.
                     JF = 0
@@ -443,7 +444,7 @@ Partial Module SlopeStability
                 If IEXIT = 2 Then
                     IEXIT = 0
                     If K < NIPT Then GoTo 988
-                    If K = NIPT Then GoTo 995
+                    If K = NIPT Then SORT() : GoTo 995
                 End If
                 ML = ML + 1
                 If MS < 11 Then MS = MS + 1
@@ -485,6 +486,7 @@ Partial Module SlopeStability
                     PILFOR(10, 2) = PILFOR(11, 2)
                     If ISPENC = 1 Then SPNTHT(10) = SPNTHT(11)
                     If ISPENC = 1 And SLPANG = 0 Then FFSM(10) = FFSM(11)
+                    VARI(10) = VARI(11)
                     NSURFS(10) = NSURFS(11)
                     JF = 0
                     GoTo 980

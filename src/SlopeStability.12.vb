@@ -141,6 +141,7 @@ Partial Module SlopeStability
                         Next L
                         FSs(10) = FSs(11)
                         SUMBS(10) = SUMBS(11)
+                        VARI(10) = VARI(11)
                         PILFOR(10, 1) = PILFOR(11, 1)
                         PILFOR(10, 2) = PILFOR(11, 2)
                         If ISPENC = 1 Then SPNTHT(10) = SPNTHT(11)
