@@ -181,7 +181,6 @@ Partial Module SlopeStability
                     If RFORCE(IP, X2) > MaxForce Then
                         MaxForce = RFORCE(IP, X2)
                         CREF(IP, 1) = XREINF(IP, X2)
-                        Exit Do
                     End If
                     X2 = X2 + 1
                 Loop Until X2 > 30
