@@ -3,8 +3,8 @@ Partial Module SlopeStability
 
 
     Public Sub tr_in_Writer()
-        ' Any failing statement is skipped and the next one runs, so if the log cannot be read,
-        ' imax, nrow, ncol and txmax stay at zero and tr_in.txt is still written.
+        ' Any failing statement is skipped and the next one runs, but if the count line cannot be
+        ' read from the log, an exception is raised and tr_in.txt is not written.
         On Error Resume Next
         ChDir(VSPath)
 
@@ -12,7 +12,8 @@ Partial Module SlopeStability
         Dim mystreamreader As New System.IO.StreamReader("TopoIndexLog-1.txt")
         Dim TempText As String
         Dim ncol, nrow, imax, txmax, zone, soil, i As Integer
-        Do While mystreamreader.Peek <> -1
+        Dim found As Boolean = False
+        Do While mystreamreader IsNot Nothing AndAlso mystreamreader.Peek <> -1
 
             TempText = mystreamreader.ReadLine()
             ' The header must match exactly, including the leading space. The next line holds the
@@ -24,11 +25,16 @@ Partial Module SlopeStability
                 nrow = Val(CString(1))
                 ncol = Val(CString(2))
                 txmax = Val(CString(3))
+                found = True
                 Exit Do
             End If
         Loop
         mystreamreader.Close()
         My.Computer.FileSystem.DeleteFile("TopoIndexLog-1.txt")
+        If Not found Then
+            On Error GoTo 0
+            Throw New System.IO.IOException("Data cell counts not found in TopoIndexLog.txt")
+        End If
 
         Dim TRIN As New System.IO.StreamWriter("tr_in.txt", False)
         TRIN.WriteLine("Name of project (up to 255 characters)")
