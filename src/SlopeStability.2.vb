@@ -419,15 +419,24 @@ Partial Module SlopeStability
                     I1 = I1 + 1
                     X1 = LineInfo(J, 3)
                     Y1 = LineInfo(J, 4)
+                    K = 0
                     For I = 0 To Control(0) - 1
                         ' Takes the first top line whose Y range or X range strictly contains the
-                        ' tie point. If none matches, K keeps its value from earlier in this
-                        ' method.
+                        ' tie point. If none matches, the ranges are checked again with their
+                        ' ends included.
                         If ((LineInfo(I, 2) < Y1 And LineInfo(I, 4) > Y1) Or (LineInfo(I, 1) < X1 And LineInfo(I, 3) > X1)) Then
                             K = I + 1
                             Exit For
                         End If
                     Next I
+                    If (K = 0) Then
+                        For I = 0 To Control(0) - 1
+                            If ((LineInfo(I, 2) <= Y1 And LineInfo(I, 4) >= Y1) Or (LineInfo(I, 1) <= X1 And LineInfo(I, 3) >= X1)) Then
+                                K = I + 1
+                                Exit For
+                            End If
+                        Next I
+                    End If
                     BN(I1) = K
                     XTIE(I1) = 0.0
                     YTIE(I1) = LineInfo(J, 4)
