@@ -85,6 +85,7 @@ Partial Module SlopeStability
 			End If
 		Next I
 
+		YB = YT
 		'COMPUTE HEIGHT OF PIEZOMETRIC SLOPE PORTION
 		For I = Control(1) To Control(1) + Control(2) - 1
 			If (X1 >= LineInfo(I, 1) And X1 <= LineInfo(I, 3)) Then
