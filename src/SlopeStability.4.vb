@@ -38,6 +38,7 @@ Partial Module SlopeStability
         Dim DEL_Renamed As Single, DEL_X As Single
         Dim SMAX As Single, SMIN As Single
         Dim L As Integer
+        Dim L0 As Integer
 
         Dim UPEXITIND As Single
         Dim SLPEXITIND As Single
@@ -128,7 +129,7 @@ Partial Module SlopeStability
 1008:   If (BPT <= SURF(1, 1)) Then GoTo 1009
         UPEXITIND = (YBPT - SURF(2, 2)) / (BPT - SURF(2, 1))
         If (UPEXITIND > SLEXIT) Then GoTo 1012
-        ANGS1 = (YBPT - SURF(1, 2)) / (BPT - SURF(1, 1))
+        ANGS1 = Math.Atan((YBPT - SURF(1, 2)) / (BPT - SURF(1, 1)))
         GoTo 2
 1012:   XCR = (SURF(2, 1) + BPT) / 2
         YCR = (SURF(2, 2) + YBPT) / 2
@@ -142,8 +143,10 @@ Partial Module SlopeStability
 1009:   SLCHD = SLCHD - TSURF / 2 - TOL
 
         NP1 = 0
+        L0 = L
 
 9:      DEL_X = PSI2 + (PSI1 - PSI2) * Random() ^ 2
+        L = L0
         If (MB = 1) Then
             ' TSURF-long chords that each turn by DEL_X lie on a circle of this radius. For
             ' example, TSURF = 2 and DEL_X = 0.2 give 1 / sin(0.1), about 10.02.
