@@ -65,7 +65,7 @@ Partial Module SlopeStability
                     INTSCT(XTIE(K), YTIE(K), X(i), YB(i), BNDS(J, 1), BNDS(J, 2), BNDS(J, 3), BNDS(J, 4), XINT, YINT, C)
                     GoTo 17
 15:                 INTSCT(X(i), YB(i), XTIE(K), YTIE(K), BNDS(J, 1), BNDS(J, 2), BNDS(J, 3), BNDS(J, 4), XINT, YINT, C)
-17:                 If C = 1 Then GoTo 312
+17:                 If C = 1 Then PRAD(i) = 0 : GoTo 312
 16:             Next J
 
                 ' DEV runs from 0 to PI. Slices right of the tie use the plain angle, and slices
@@ -196,9 +196,11 @@ Partial Module SlopeStability
             If RFORCE(I, J) > RFORCE(I, J + 1) Then RFORCE(I, J) = RFORCE(I, J + 1) : Exit For
         Next J
         Shoring.MinF = 0
-        J = 1
-        If RFORCE(I, IR) > Shoring.MinF Then J = IR
-        CREF(I, 1) = XREINF(I, J)
+        ICALL = 1
+        For J = 1 To 31
+            If RFORCE(I, J) > Shoring.MinF Then Shoring.MinF = RFORCE(I, J) : ICALL = J
+        Next J
+        CREF(I, 1) = XREINF(I, ICALL)
 75:
     End Sub
     Function Friction_Factor(ByVal IReinforce As Integer, ByVal FAngle As Single, ByVal Elevation As Single)
