@@ -190,13 +190,14 @@ line15:
                         DEPA(I) = SMSTA(I) / (FACTF(I) * (1.0 + DEPB(I) / FSTRY(L)))
                     End If
 
-                    If MBVF = 1 Then GoTo line60
                     If I = 1 Then
                         DEPC(I) = DEPA(I)
+                        If MBVF = 1 Then GoTo line60
                         DFS = GNEC(I) * DX(I) / 2
                     Else
                         DTHTA = YTHR(I - 1) - YBS(I)
                         DEPC(I) = DEPA(I) + DEPC(I - 1) * (Math.Cos(ALPHA(I) - ThetaA(I - 1)) * (1.0 + THT(I) * Math.Tan(ALPHA(I) - ThetaA(I - 1)) / FSTRY(L))) / (FACTF(I) * (1.0 + DEPB(I) / FSTRY(L)))
+                        If MBVF = 1 Then GoTo line60
                         If DEPC(I) = 0.0 Then GoTo line57
                         DFS = (DEPC(I - 1) * (FM(I - 1) * DTHTA + FNEC(I - 1) * DX(I) / 2) + DEPC(I) * FNEC(I) * DX(I) / 2) / (DEPC(I) * FM(I))
 line57:
