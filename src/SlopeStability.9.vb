@@ -185,6 +185,10 @@ Partial Module SlopeStability
                 NSURF = 31
                 EXECUT()
 
+                If FS = 999.0 Or MER = 2 Or FS < 0.001 Then
+                    GoTo L7213
+                End If
+
                 CTrial = CTrial + 1
 
                 ' MMM stops at 11. Once ten results are stored, slot 11 only holds the newest
@@ -232,6 +236,7 @@ Partial Module SlopeStability
                     Next M1
                     FSs(10) = FSs(11)
                     SUMBS(10) = SUMBS(11)
+                    VARI(10) = VARI(11)
                     PILFOR(10, 1) = PILFOR(11, 1)
                     PILFOR(10, 2) = PILFOR(11, 2)
                     If ISPENC <> 1 Then
@@ -513,7 +518,7 @@ L7213:      Next J
             Else
                 IEXIT = 0
                 If N < NIPT Then GoTo 500
-                If N = NIPT Then GoTo 4999
+                If N = NIPT Then SORT() : GoTo 4999
             End If
 
 5101:       M2 = M2 + 1
@@ -618,6 +623,7 @@ L7213:      Next J
                 Next M1
                 FSs(10) = FSs(11)
                 SUMBS(10) = SUMBS(11)
+                VARI(10) = VARI(11)
                 PILFOR(10, 1) = PILFOR(11, 1)
                 PILFOR(10, 2) = PILFOR(11, 2)
                 If ISPENC <> 1 Then
