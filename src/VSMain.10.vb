@@ -7,9 +7,9 @@ Partial Public Class VSMain
     ''' clicked Y and take the leftmost crossing.
     ''' </summary>
     Sub InitialPoints(ByVal IButton As Integer)
-        ' Up to 21 crossing lines (indices 0 to 20) can be collected per click.
-        Dim ILine(20) As Integer
-        Dim Ylevel(20), WW, XX1, YY1, XX2, YY2, Yvalue, Ylimit As Object
+        ' One slot per line (at least 21) so every crossing line can be collected per click.
+        Dim ILine(Math.Max(20, LineNumber)) As Integer
+        Dim Ylevel(Math.Max(20, LineNumber)), WW, XX1, YY1, XX2, YY2, Yvalue, Ylimit As Object
         Dim II, I, J, N1, N2 As Integer
         XX = PPX(PanelpX)
         YY = PPY(PanelpY)
@@ -34,9 +34,9 @@ Partial Public Class VSMain
                         YY1 = LineInfo(I, 2)
                         XX2 = LineInfo(I, 3)
                         YY2 = LineInfo(I, 4)
-                        ' The range test needs column 1 to hold the smaller X. A line stored right
-                        ' to left never matches here.
-                        If XX >= XX1 And XX <= XX2 Then
+                        ' The range test takes the line in either direction, so a line stored
+                        ' right to left matches too.
+                        If (XX >= XX1 And XX <= XX2) Or (XX <= XX1 And XX >= XX2) Then
                             ILine(N1) = I
                             ' Linear interpolation along the line. Line (0,0)-(10,5) with XX = 4
                             ' gives WW = 0.5 and Yvalue = 2.
@@ -47,6 +47,7 @@ Partial Public Class VSMain
                         End If
                     End If
                 Next I
+                If N1 = 0 Then Exit Sub
                 ' Sentinel below any real level, so the first crossing always replaces it.
                 Ylimit = -99999999999.0#
                 For J = 0 To N1 - 1
@@ -55,8 +56,8 @@ Partial Public Class VSMain
                         II = J
                     End If
                 Next
-                ' If no line spans XX, II stays 0 and Ylevel(0) is 0 from the reset above, so YY
-                ' becomes 0.
+                ' A click where no line spans XX has already left above, so II marks a real
+                ' crossing.
                 YY = CSng(Ylevel(II))
                 LineType = 0
                 ShapeX(Xn).Top = CInt(ScreenY(YY) - 3.5)
@@ -68,8 +69,8 @@ Partial Public Class VSMain
                         YY1 = LineInfo(I, 2)
                         XX2 = LineInfo(I, 3)
                         YY2 = LineInfo(I, 4)
-                        ' Same test with Y as the running axis: column 2 must hold the smaller Y.
-                        If YY >= YY1 And YY <= YY2 Then
+                        ' Same test with Y as the running axis, again in either direction.
+                        If (YY >= YY1 And YY <= YY2) Or (YY <= YY1 And YY >= YY2) Then
                             ILine(N1) = I
                             ' Line (0,0)-(10,5) with YY = 2 gives WW = 2 and an X of 4.
                             WW = (XX2 - XX1) / (YY2 - YY1)
@@ -79,6 +80,7 @@ Partial Public Class VSMain
                         End If
                     End If
                 Next I
+                If N1 = 0 Then Exit Sub
                 ' Picks the smallest X, the leftmost crossing at this height.
                 Ylimit = 99999999999.0#
                 For J = 0 To N1 - 1
@@ -137,6 +139,7 @@ Partial Public Class VSMain
             Y_2 = ScreenY(Fsurface(I + 1, 1))
             G.DrawLine(Pen_One, X_1, Y_1, X_2, Y_2)
         Next I
+        G.Dispose()
     End Sub
     Friend Sub MSE_LRFD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         LRFDMSE.ShowDialog()
