@@ -843,14 +843,19 @@ L0:
         Else
             Exit Sub
         End If
-        ' The buffer is allocated once with 2001 rows. The number of stages times Control(11) must
-        ' stay within that, or the copy below throws.
+        ' The buffer holds 2001 rows, the most a project file's stages are read back into, so a
+        ' stage that would not fit is refused below before it is counted.
         If RedimOn = True Then
 
         Else
             ReDim StageLineinfo(2000, 6)
 
             RedimOn = True
+        End If
+
+        If Control2(21) * Control(11) + Control(11) - 1 > UBound(StageLineinfo, 1) Then
+            MsgBox("No room for another stage.", MsgBoxStyle.OkOnly, "Stage")
+            Exit Sub
         End If
 
         ' Stage numbers start at 1, and the combo item for stage n sits at index n-1.
