@@ -136,11 +136,15 @@ Partial Public Class VSMain
         Graph1.DrawLine(Pen_One, X_1, Y_1, X_2, Y_2)
 
 
+        If Picture3.Image IsNot Nothing Then Picture3.Image.Dispose()
         Picture3.Image = BMP
+        If Picture4.Image IsNot Nothing Then Picture4.Image.Dispose()
         Picture4.Image = BMP1
 
 
 BadHandel:
+        If Graph IsNot Nothing Then Graph.Dispose()
+        If Graph1 IsNot Nothing Then Graph1.Dispose()
 
 
     End Sub
@@ -170,6 +174,7 @@ BadHandel:
                         '   Drawing the lines
                         '--------------------------------------------------------------------------------
                         If Fromcount() > 1 Then
+                            If Module1.Control(20) = 8 Then IFlow = 0
                             Exit Sub
                         End If
                         ' Undo state is recorded before SelectPoint2 changes any geometry, so undo
@@ -273,6 +278,7 @@ BadHandel:
                                 Material_Label4.Left = PanelpX + XS + 20
                                 Material_Label4.Top = PanelpY + YS
                             Else
+                                If Module1.Control(20) = 8 Then IFlow = 0
                                 Exit Sub
                             End If
                         End If
@@ -482,6 +488,7 @@ CircleSnap:
             Graph.DrawLine(Pen_One, X_1, Y_1, X_2, Y_2)
 
         Next I
+        Graph.Dispose()
 
     End Sub
 
@@ -510,6 +517,7 @@ CircleSnap:
             Y_2 = ScreenY(InterceptY(Fsurface(J, 0)))
             Graph.DrawLine(Pen_One, X_1, Y_1, X_2, Y_2)
         Next J
+        Graph.Dispose()
 
 
     End Sub
