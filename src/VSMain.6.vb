@@ -263,7 +263,7 @@ Partial Public Class VSMain
         For i = 0 To LineNumber
             ' Quick filter: a line is only measured when the click falls within its x range or its
             ' y range.
-            If (XX >= LineInfo(i, 1) And XX <= LineInfo(i, 3)) Or (YY >= LineInfo(i, 2) And YY <= LineInfo(i, 4)) Then
+            If (XX >= LineInfo(i, 1) And XX <= LineInfo(i, 3)) Or (XX <= LineInfo(i, 1) And XX >= LineInfo(i, 3)) Or (YY >= LineInfo(i, 2) And YY <= LineInfo(i, 4)) Or (YY <= LineInfo(i, 2) And YY >= LineInfo(i, 4)) Then
                 If LineInfo(i, 0) > 0 Then
 
 
@@ -339,7 +339,7 @@ Partial Public Class VSMain
             If X1 <> X2 Then
                 D = (Y2 - Y1) / (X2 - X1)
                 A = D * (X3 - X1) + Y1
-                If X3 >= X1 And X3 <= X2 And (A >= Y3 And A <= Y4) Then
+                If ((X3 >= X1 And X3 <= X2) Or (X3 <= X1 And X3 >= X2)) And (A >= Y3 And A <= Y4) Then
                     If (A >= Y1 And A <= Y2) Or (A <= Y1 And A >= Y2) Then
                         SelectedLines(NSelected, 0) = i
                         SelectedLines(NSelected, 1) = LineInfo(i, 0)
@@ -350,7 +350,7 @@ Partial Public Class VSMain
                     End If
                 End If
                 A = D * (X4 - X1) + Y1
-                If X4 >= X1 And X4 <= X2 And (A >= Y3 And A <= Y4) Then
+                If ((X4 >= X1 And X4 <= X2) Or (X4 <= X1 And X4 >= X2)) And (A >= Y3 And A <= Y4) Then
                     If (A >= Y1 And A <= Y2) Or (A <= Y1 And A >= Y2) Then
                         SelectedLines(NSelected, 0) = i
                         SelectedLines(NSelected, 1) = LineInfo(i, 0)
