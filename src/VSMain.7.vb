@@ -14,8 +14,8 @@ Partial Public Class VSMain
 
     Sub MaterialAssign1()
         'Assign soil type of the label to the line above the point and the lines connected to it
-        Dim ZK(20) As Integer
-        Dim ZV(20) As Object
+        Dim ZK(If(LineNumber > 20, LineNumber, 20)) As Integer
+        Dim ZV(If(LineNumber > 20, LineNumber, 20)) As Object
         Dim N, L, K, K1, IN_Renamed As Integer
         Dim ZNOW, ZMIN, Z As Object
         Dim X3, Y3, X4, Y4 As Object
@@ -49,6 +49,7 @@ Partial Public Class VSMain
             End If
         Next L
         ZMIN = 999999999.0#
+        K1 = -1
         For K = 0 To N - 1
             ' The smallest non-negative gap wins, which is the nearest line at or above the point.
             ' With equal gaps, the later line is kept.
@@ -57,6 +58,7 @@ Partial Public Class VSMain
                 K1 = ZK(K)
             End If
         Next K
+        If K1 < 0 Then Exit Sub
 
         CType(GeoLine(K1), Shape).BorderColor = Label5.BackColor
         LineInfo(K1, 5) = Val(Label5.Text)
@@ -457,12 +459,12 @@ InsideLevee:
     ''' <summary>
     ''' Traces the same closed walk as MaterialAssign3 into CompareXPoint and CompareYPoint without
     ''' changing any soil. It uses tol 0.0001, no column 6 filter, and wraps on below zero in both
-    ''' branches. PolygonPoints1 ends as the point count: 0 when no type 1 line spans XX, and -1 on
-    ''' a dead end or after more than 100 points.
+    ''' branches. PolygonPoints1 ends as the point count: 0 when no type 1 line spans XX at or above
+    ''' the point, and -1 on a dead end or after more than 100 points.
     ''' </summary>
     Sub PolyCheck()
-        Dim ZK(20) As Integer
-        Dim ZV(20) As Object
+        Dim ZK(If(Control(11) > 20, Control(11), 20)) As Integer
+        Dim ZV(If(Control(11) > 20, Control(11), 20)) As Object
         Dim ZNOW, Ldir, Ldir1, Zmin As Single
         Dim L, N, IN_Renamed, K1, K As Integer
         Dim XO, YO, XA, YA As Single
@@ -496,6 +498,7 @@ InsideLevee:
             End If
         Next L
         Zmin = 1000000000.0
+        IN_Renamed = -1
         For K = 0 To N - 1
             If ZV(K) >= 0 And ZV(K) <= Zmin Then
                 Zmin = ZV(K)
@@ -503,7 +506,7 @@ InsideLevee:
             End If
         Next K
 
-        If N = 0 Then Exit Sub
+        If N = 0 Or IN_Renamed < 0 Then Exit Sub
         K1 = IN_Renamed
 
         CompareXPoint(PolygonPoints1) = LineInfo(K1, 1)
