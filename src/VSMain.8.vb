@@ -393,9 +393,10 @@ Partial Public Class VSMain
                 ' BC is the perpendicular slope, -1 / slope. Y_2 differs from Y_1 here because MT
                 ' = 3 excludes that case.
                 BC = (X_1 - X_2) / (Y_2 - Y_1)
-                ' Atan(-1 / BC) is the line's own angle, in the range -PI/2 to PI/2. The head at
-                ' end 1 therefore points toward increasing x.
+                ' Atan(-1 / BC) is the line's own angle, in the range -PI/2 to PI/2. Adding PI when
+                ' X_1 > X_2 makes the head at end 1 point toward end 2.
                 AAR = Atan(-1 / BC)
+                If X_1 > X_2 Then AAR = AAR + PI
 
                 A1 = BC * BC
                 TX = LineAngel * LineAngel
@@ -439,8 +440,9 @@ Partial Public Class VSMain
                 X11 = X_2
                 Y11 = Y_2
                 ' Since Sin(a + PI/2) = Cos(a), subtracting below sends the head at end 2 toward
-                ' decreasing x.
+                ' end 1, once PI is added when X_1 > X_2.
                 AAR = Atan(BC) + PI / 2
+                If X_1 > X_2 Then AAR = AAR + PI
 
                 L1 = AAR + 0.05
                 A1 = LineAngel * Sin(L1)
@@ -469,6 +471,7 @@ Partial Public Class VSMain
         solid_brush = New System.Drawing.SolidBrush(Color.Black)
         string_format = New StringFormat
         aGraphics.DrawString(Text_To_Draw, chosen_font, solid_brush, TX, TY, string_format)
+        aGraphics.Dispose()
 
 
         ' While tracing, the dimension stays in thmb and the panel image is not replaced.
