@@ -174,10 +174,10 @@ Public Class WProfile
 
         If WallType = 10 Then
             s2 = 0
-            For bk = 0 To i
-                s2 = s2 + WallProp(Addition(bk), 5)
+            For bk = 0 To i - 1
+                s2 = s2 + WallProp(Addition(40 + bk), 5)
             Next
-            WallBatter = s2 / i
+            If i > 0 Then WallBatter = s2 / i Else WallBatter = 0
         Else
             WallBatter = WallProp(WallType - 1, 5)
         End If
@@ -233,9 +233,9 @@ Public Class WProfile
         If WallType = 10 Then
             WallHeight = CSng(Label21.Text)
         Else
-            i = CInt(WallHeight / WallProp(WallType - 1, 0))
+            i = CInt(Int(WallHeight / WallProp(WallType - 1, 0)))
             h = WallHeight / WallProp(WallType - 1, 0)
-            If (h - i) > WallProp(WallType - 1, 0) / 2 Then
+            If (h - i) >= 0.5 Then
                 WallHeight = (i + 1) * WallProp(WallType - 1, 0)
             Else
                 WallHeight = i * WallProp(WallType - 1, 0)
@@ -571,7 +571,7 @@ Public Class WProfile
             LineInfo(LineNumber, 5) = GridType
             J = J + H0
             LineNumber = LineNumber + 1
-        Loop Until J > Y1
+        Loop Until J > Y1 Or H0 <= 0
 L0:
 
 
