@@ -270,6 +270,28 @@ Public Class FemTests
             Assert.InRange(Val(r(1)), 10.0, 20.0)
             Assert.True(Val(r(3)) < 0)
         Next
+        ' The displacements listed are the means of the element's two nodes, x and y.
+        Dim first = Enumerable.Range(1, NELEP).First(Function(e) LNODP(e, 3) = pile)
+        Dim n1 = LNODP(first, 1), n2 = LNODP(first, 2)
+        Assert.Equal(Format((CDbl(TDISP((n1 - 1) * 2 + 2)) + CDbl(TDISP((n2 - 1) * 2 + 2))) * 0.5, "Scientific"), rows(1)(3))
+        Assert.Equal(Format((CDbl(TDISP((n1 - 1) * 2 + 1)) + CDbl(TDISP((n2 - 1) * 2 + 1))) * 0.5, "Scientific"), rows(1)(2))
+    End Sub
+
+    <Fact>
+    Public Sub AddingAStageBeyondTheStoreIsRefused()
+        ProjectFileTests.ReadSample("fem_block.slp")
+        Delete_All_Stages()
+        ' 300 lines, the most a model holds: the store's 2001 rows take six such stages.
+        Control(11) = 300
+        Messages.Clear()
+        ' Each pick of the stage menu's first item adds the next stage.
+        For i = 1 To 7
+            Main.ToolStripComboBox6.SelectedIndex = -1
+            Main.ToolStripComboBox6.SelectedIndex = 0
+        Next
+        Assert.Equal(6, Control2(21))
+        Assert.Equal(6, Main.ToolStripComboBox5.Items.Count)
+        Assert.Contains("No room for another stage.", Messages)
     End Sub
 
     ' Pile-top force of the arching method: σs = 72.21 kPa on the soil between caps (triangular

@@ -84,6 +84,8 @@ Public Class ProjectFileTests
                                    ElseIf TypeOf f Is Setting Then
                                        shown += 1
                                        CType(f, Setting).settingText0.Text = "Title " & shown
+                                       CType(f, Setting).ComboBox1.SelectedIndex = 2
+                                       CType(f, Setting).ComboBox2.SelectedIndex = 3
                                        CType(f, Setting).Settingbtn0.PerformClick()
                                    End If
                                Next
@@ -93,6 +95,9 @@ Public Class ProjectFileTests
         t.Stop()
         Assert.Equal(1, shown)
         Assert.Equal("Title 1", JobID(0))
+        ' Feet and pounds bring their gravity, 32.2 ft/s².
+        Assert.Equal({"ft", "lb"}, {Units(0), Units(1)})
+        Assert.Equal(32.2!, WNG(1))
     End Sub
 
     <Theory>

@@ -247,6 +247,11 @@ Public Class ReinforcementTests
         Assert.Empty(Messages)
         Assert.True(Val(facing.Label63.Text) > 0)
         Assert.True(Val(facing.Label111.Text) > 0)
+        ' In metric the factored punching capacities (φ 1) show the nominal ones in kN.
+        Assert.Equal(facing.Label113.Text, facing.Label112.Text)
+        Assert.Equal(facing.Label121.Text, facing.Label120.Text)
+        ' The studs' capacity in kN over their area in mm² is their 400 MPa grade.
+        Assert.InRange(Val(facing.Label130.Text) / Val(facing.Label131.Text), 0.39, 0.41)
     End Sub
 
     ' Pile without downslope support: the pile takes what the upslope part needs for FS 1.5, so

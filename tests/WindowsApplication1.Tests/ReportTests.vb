@@ -4,13 +4,14 @@ Imports WindowsApplication1.Module1
 
 Public Class ReportTests
     ''' <summary>
-    ''' The report database the start opens from the program folder, and sample1 read into the model.
+    ''' The report database the start opens from the program folder, and sample1 (or the named
+    ''' sample) read into the model.
     ''' </summary>
-    Private Shared Sub OpenSample()
+    Private Shared Sub OpenSample(Optional ByVal name As String = "sample1.slp")
         VSPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "\"
         If dsTemp.Tables(dbName2) Is Nothing Then DataConnection2()
         DrawingTests.OpenMainWindow()
-        ProjectFileTests.ReadSample("sample1.slp")
+        ProjectFileTests.ReadSample(name)
         TrialOn = False
         Arrange()
     End Sub
@@ -48,6 +49,39 @@ Public Class ReportTests
                                       ' The line numbers and the columns no line uses stay hidden.
                                       Assert.Equal({"P2", "P3", "P4", "P5", "P6", "P7", "P8", "P9"}, report.DataGridView1.Columns.Cast(Of Windows.Forms.DataGridViewColumn)().Where(Function(c) c.Visible).Select(Function(c) c.DataPropertyName))
                                   End Sub)
+    End Sub
+
+    ' After a search of circles through (30, 4) on sample4_materials.slp with one geogrid laid 19
+    ' high, each surface is listed under its own header: the sliding force beside its label, its
+    ' own points, and the geogrid force stored for it.
+    <Fact>
+    Public Sub SlopeReportListsEachSurfaceWithItsOwnResults()
+        OpenSample("sample4_materials.slp")
+        LineInfo(12, 0) = 3 : LineInfo(12, 1) = 38 : LineInfo(12, 2) = 19 : LineInfo(12, 3) = 62 : LineInfo(12, 4) = 19 : LineInfo(12, 5) = 1
+        LineNumber = 13
+        Dim analysis = WindowsApplication1.My.MyProject.Forms.frmAnalysis
+        analysis.Show()
+        analysis.ComboBox1.SelectedIndex = 0
+        analysis.ComboBox2.SelectedIndex = 0
+        analysis.CheckBox1.Checked = True
+        analysis.TextBox12.Text = "30"
+        analysis.TextBox5.Text = "4"
+        ProjectFileTests.AnswerDialogs("", AddressOf analysis.Button1.PerformClick)
+        analysis.Close()
+        Reports.SlopeReportDataBaseFill()
+        Dim stored As New DataSet()
+        daTemp.Fill(stored, dbName2)
+        Dim rows = stored.Tables(dbName2).Rows.Cast(Of DataRow)().ToList()
+        Dim heads = Enumerable.Range(0, rows.Count).Where(Function(i) rows(i)(1).Equals("破坏面由")).ToList()
+        Assert.Equal(6, heads.Count)
+        Assert.Equal("水平滑动力", rows(heads(0))(6))
+        Assert.Equal(Format(SUMBS(0), "#"), rows(heads(0))(8))
+        Dim first = rows.FindIndex(heads(0), Function(r) r(4).Equals("X 坐标")) + 2
+        Assert.Equal(Enumerable.Range(0, NTenPoint(0)).Select(Function(i) Format(SURFC(i, 0, 0), "#0.0#") & "," & Format(SURFC(i, 1, 0), "#0.0#")),
+                     rows.Skip(first).Take(NTenPoint(0)).Select(Function(r) CStr(r(4)) & "," & CStr(r(6))))
+        Assert.True(GridRein(0, 0, 2) > 0)
+        Dim layer = rows.FindIndex(heads(1), Function(r) r(2).Equals("土工织物高度")) + 2
+        Assert.Equal(Format(GridRein(1, 0, 2), "##0.0"), rows(layer)(4))
     End Sub
 
     <Fact>

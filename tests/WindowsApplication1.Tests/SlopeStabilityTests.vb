@@ -18,8 +18,8 @@ Public Class SlopeStabilityTests
     ''' What the program's start and open do for a project: the random numbers file, the drawing
     ''' shapes, the scale; then the analysis window shown with the surface type and method items chosen.
     ''' </summary>
-    Private Sub OpenWindow(ByVal surfaceType As Integer, Optional ByVal method As Integer = 0)
-        ProjectFileTests.ReadSample("sample3_closed.slp")
+    Private Sub OpenWindow(ByVal surfaceType As Integer, Optional ByVal method As Integer = 0, Optional ByVal sample As String = "sample3_closed.slp")
+        ProjectFileTests.ReadSample(sample)
         TrialOn = False
         VSPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "\"
         RandomInitial()
@@ -197,6 +197,31 @@ Public Class SlopeStabilityTests
         End Using
         Assert.True(Red > 50)
         Assert.Equal(CSng(PrX0), CSng(PrX(X0)), 3)
+    End Sub
+
+    ' A geogrid of sample4_materials.slp (the closed sample with a geogrid section), its front
+    ' strength factor 0.5, laid 19 high from the slope face back and crossed by the critical
+    ' circle: its maximum force is placed where the force along it peaks, not at its front.
+    <Fact>
+    Public Sub GeogridMaximumForceIsPlacedWhereTheForcePeaks()
+        OpenWindow(0, sample:="sample4_materials.slp")
+        GridProp(0, 3) = 0.5
+        LineInfo(12, 0) = 3 : LineInfo(12, 1) = 38 : LineInfo(12, 2) = 19 : LineInfo(12, 3) = 62 : LineInfo(12, 4) = 19 : LineInfo(12, 5) = 1
+        Control(11) = 13
+        LineNumber = 13
+        Window.CheckBox1.Checked = True
+        Window.TextBox12.Text = "30"
+        Window.TextBox5.Text = "4"
+        Run()
+        Dim place = GridRein(0, 0, 0), tension = GridRein(0, 0, 2)
+        ' The added grid moved the surcharge to line 12, past the next sample's lines: cleared as a
+        ' new project clears the model.
+        Initialization()
+        Dim field = Function(name As String) CType(GetType(SlopeStability).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), Single(,))
+        Dim force = field("RFORCE"), x = field("XREINF")
+        Dim peak = Enumerable.Range(1, 30).OrderByDescending(Function(j) force(1, j)).ThenBy(Function(j) j).First()
+        Assert.True(tension > 0)
+        Assert.Equal(x(1, peak), place)
     End Sub
 
     ' The points of sample2_specified.slp.

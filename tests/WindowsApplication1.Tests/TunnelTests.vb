@@ -154,6 +154,11 @@ Public Class TunnelTests
                 Dim Rows As DataGridViewRowCollection = Find(Of DataGridView)(frm, "DataGridView1").Rows
                 Dim M0 As Double = Rows(0).Cells(4).Value, M90 As Double = Rows(12).Cells(4).Value
                 Assert.InRange(Math.Abs(CDbl(Rows(6).Cells(3).Value)), 0.98 * Math.Abs(M0 - M90) / 3, 1.02 * Math.Abs(M0 - M90) / 3)
+                ' Shear goes with sin 2θ: at 135° and 315° it is opposite to that at 45°, at 225° the same.
+                Dim V45 As Double = Rows(6).Cells(3).Value
+                Assert.Equal(-V45, CDbl(Rows(18).Cells(3).Value))
+                Assert.Equal(V45, CDbl(Rows(30).Cells(3).Value))
+                Assert.Equal(-V45, CDbl(Rows(42).Cells(3).Value))
             Finally
                 CloseForms()
             End Try

@@ -239,4 +239,24 @@ Public Class WallTests
         Assert.Contains(Enumerable.Range(0, Control(11)), Function(i) LineInfo(i, 0) = 1 And LineInfo(i, 1) = 4 And LineInfo(i, 2) = 5 And LineInfo(i, 3) = 36 And LineInfo(i, 5) = 3)
     End Sub
 
+    ''' <summary>
+    ''' One layer, its top at 14 above the toe (15, 8): the right edge runs from 14 down to the
+    ''' bottom boundary at 3.5 in that layer's soil (2).
+    ''' </summary>
+    <Fact>
+    Public Sub QuickSlopeBuildsASingleLayerSlope()
+        OpenWall()
+        Array.Clear(LineInfo, 0, LineInfo.Length)
+        LineNumber = 0 : Control(11) = 0 : Control2(0) = 0
+        Forms.QuickSlope = Nothing
+        Dim w = Forms.QuickSlope
+        AddHandler w.Shown, Sub()
+                                w._Text1_0.Text = "15" : w._Text1_1.Text = "8" : w._Text1_2.Text = "45"
+                                w.DataGridView1.Rows.Add(14, "Retained")
+                                w.ComClose.PerformClick()
+                            End Sub
+        w.ShowDialog()
+        Assert.Contains(Enumerable.Range(0, Control(11)), Function(i) LineInfo(i, 0) = 27 And LineInfo(i, 1) = 36 And LineInfo(i, 2) = 14 And LineInfo(i, 4) = 3.5 And LineInfo(i, 5) = 2)
+    End Sub
+
 End Class
