@@ -84,6 +84,18 @@ Partial Module Shoring
             Bracing(NBracing - 2, 1) = Bracing(NBracing - 2, 1) + dArea2 - dArea / dp
         End If
 
+        '*******************************************************************************
+        '***  when the tip of wall elevation is above bracing level, bracing force maybe
+        '***  heavy so that the cantilever of wall will produce defection =2.2-2.3)
+        '***  Where does maximum defection occur?
+
+        kRow = (Math.Abs(WallLine(0, 2) - WallLine(0, 4)) / InterDepth)
+        ' Load on the wall between dredge and the tip rows is carried by the lowest brace.
+        dArea2 = 0
+        For t = mRow To kRow
+            dArea2 = dArea2 + InternalData(t, 30) * InterDepth
+        Next t
+        Bracing(NBracing - 1, 1) = Bracing(NBracing - 1, 1) + dArea2
         '******************************************************************************
         '***  compute bracing force
         t = 0
@@ -107,25 +119,6 @@ Partial Module Shoring
             End If
 
         Next
-        '*******************************************************************************
-        '***  when the tip of wall elevation is above bracing level, bracing force maybe
-        '***  heavy so that the cantilever of wall will produce defection =2.2-2.3)
-        '***  Where does maximum defection occur?
-
-        kRow = (Math.Abs(WallLine(0, 2) - WallLine(0, 4)) / InterDepth)
-        ' Load on the wall between dredge and the tip rows is carried by the lowest brace.
-        dArea2 = 0
-        For t = mRow To kRow
-            dArea2 = dArea2 + InternalData(t, 30) * InterDepth
-        Next t
-        Bracing(NBracing - 1, 1) = Bracing(NBracing - 1, 1) + dArea2
-        InternalData(Bracing(NBracing - 1, 13), 33) = -Bracing(NBracing - 1, 1)
-        If BracingType = 1 Then
-            n = Bracing(NBracing - 1, 14)
-            Bracing(NBracing - 1, 2) = (Bracing(NBracing - 1, 1) * NailProp(n, 2) ^ 2) / 8
-        Else
-            Bracing(NBracing - 1, 2) = Bracing(NBracing - 1, 1) * WallLine(0, 12) ^ 2 / 8
-        End If
         mRow = kRow
         ' Needs Bracing to hold a row at index NBracing.
         Bracing(NBracing, 13) = mRow
