@@ -110,8 +110,7 @@ Partial Module FEMModule
 
         VSMain.ProgressBar1.Value = 90
         ' Each result range is scaled to half the wall height. Example: wall from 10 to 0 with a
-        ' moment range of 200 gives t1 = 5 / 200 = 0.025. A zero range gives a zero
-        ' scale.
+        ' moment range of 200 gives t1 = 5 / 200 = 0.025. A zero range gives a zero scale.
         temp1 = (InternalData(0, 0) - InternalData(mRow, 0)) * 0.5
         t1 = If(MaxM = MinM, 0.0, temp1 / (MaxM - MinM))
         t2 = If(MaxF = MinF, 0.0, temp1 / (MaxF - MinF))

@@ -418,12 +418,12 @@ Partial Module FEMModule
         Next
 
         If IF1 = 0 Then
-            ' With no factor 0 freeze point there, G ends on the end node of element I-1, so the last
-            ' foundation and main elements share one node.
+            ' With no factor 0 freeze point there, G ends on the end node of element I-1, so the
+            ' last foundation and main elements share one node.
             ElementInfo(G, 8) = ElementInfo(I - 1, 8) : L = L - 1
         Else
-            ' With a factor 0 freeze point there, G gets its own node that shares the translations and adds
-            ' one new rotation equation.
+            ' With a factor 0 freeze point there, G gets its own node that shares the translations
+            ' and adds one new rotation equation.
             ElementInfo(G, 8) = L + 1
             X(L + 1) = ElementInfo(G, 3) : Y(L + 1) = ElementInfo(G, 4)
             JN(1, L + 1) = JN(1, ElementInfo(I - 1, 8)) : JN(2, L + 1) = JN(2, ElementInfo(I - 1, 8))

@@ -468,7 +468,8 @@ nophaseplane:
         On Error GoTo 0
     End Sub
     Sub SaveFilePro()
-        ' Any error ends the save with Saved left as it was, and a message is shown when the file is missing.
+        ' Any error ends the save with Saved left as it was, and a message is shown when the file
+        ' is missing.
         On Error GoTo savepasswrong
         Call Key_Reader()
         Call Key_Assign()

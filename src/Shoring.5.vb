@@ -30,10 +30,10 @@ Partial Module Shoring
                         Tdw1 = InternalData(j, 23)
                         Dw = Tdw1
                     Else
-                        ' Below the front soil level each row takes the row above, before factoring, minus
-                        ' Tdw1/Count2, where Tdw1 is the last value above that level before
-                        ' factoring. With both factors at 1, Tdw1 = 20 and Count2 = 4 give 15, 10,
-                        ' 5, 0.
+                        ' Below the front soil level each row takes the row above, before
+                        ' factoring, minus Tdw1/Count2, where Tdw1 is the last value above that
+                        ' level before factoring. With both factors at 1, Tdw1 = 20 and Count2 = 4
+                        ' give 15, 10, 5, 0.
                         Dw = Dw - Tdw1 / Count2
                         InternalData(j, 23) = Dw
                     End If

@@ -14,8 +14,8 @@ Partial Public Class VSMain
 
     Sub MaterialAssign1()
         'Assign soil type of the label to the line above the point and the lines connected to it
-        Dim ZK(If(LineNumber > 20, LineNumber, 20)) As Integer
-        Dim ZV(If(LineNumber > 20, LineNumber, 20)) As Object
+        Dim ZK(Math.Max(20, LineNumber)) As Integer
+        Dim ZV(Math.Max(20, LineNumber)) As Object
         Dim N, L, K, K1, IN_Renamed As Integer
         Dim ZNOW, ZMIN, Z As Object
         Dim X3, Y3, X4, Y4 As Object
@@ -463,8 +463,8 @@ InsideLevee:
     ''' the point, and -1 on a dead end or after more than 100 points.
     ''' </summary>
     Sub PolyCheck()
-        Dim ZK(If(Control(11) > 20, Control(11), 20)) As Integer
-        Dim ZV(If(Control(11) > 20, Control(11), 20)) As Object
+        Dim ZK(Math.Max(20, Control(11))) As Integer
+        Dim ZV(Math.Max(20, Control(11))) As Object
         Dim ZNOW, Ldir, Ldir1, Zmin As Single
         Dim L, N, IN_Renamed, K1, K As Integer
         Dim XO, YO, XA, YA As Single
