@@ -58,15 +58,16 @@ Public Class ReinforcementTests
     End Function
 
     ''' <summary>The analysis window on circles through the fixed point (30, 4), Bishop.</summary>
-    Private Sub OpenWindow()
-        Window = Forms.frmAnalysis
-        Window.Show()
-        Window.ComboBox1.SelectedIndex = 0
-        Window.ComboBox2.SelectedIndex = 0
-        Window.CheckBox1.Checked = True
-        Window.TextBox12.Text = "30"
-        Window.TextBox5.Text = "4"
-    End Sub
+    Friend Shared Function OpenWindow() As frmAnalysis
+        Dim analysis = Forms.frmAnalysis
+        analysis.Show()
+        analysis.ComboBox1.SelectedIndex = 0
+        analysis.ComboBox2.SelectedIndex = 0
+        analysis.CheckBox1.Checked = True
+        analysis.TextBox12.Text = "30"
+        analysis.TextBox5.Text = "4"
+        Return analysis
+    End Function
 
     Private Sub Run()
         Messages.Clear()
@@ -78,7 +79,7 @@ Public Class ReinforcementTests
         OpenModel()
         Generate(Forms.GridArray, "11", "19", "2", "24")
         Generate(Forms.NailArray, "14", "17", "3", "15", "0", "20")
-        OpenWindow()
+        Window = OpenWindow()
         Run()
     End Sub
 
@@ -188,7 +189,7 @@ Public Class ReinforcementTests
         AnswerYes = True
         OpenModel()
         Generate(Forms.NailArray, "11", "19", "2", "15", "3", "9")
-        OpenWindow()
+        Window = OpenWindow()
         Window.CheckBox1.Checked = False
         Run()
         Assert.Contains("Do you want to use FHWA method?", Messages)
@@ -262,7 +263,7 @@ Public Class ReinforcementTests
         NModule(2) = 1
         If dsLRFD.Tables(dbName) Is Nothing Then SysFileName = VSPath & "VS5PF.dll" : DataConnection()
         Generate(Forms.PileArray, "15", "30", "2", "12", "1")
-        OpenWindow()
+        Window = OpenWindow()
         Window.CheckBox3.Checked = True
         Window.TextBox6.Text = "1.5"
         Window.TextBox7.Text = "1.2"
@@ -285,7 +286,7 @@ Public Class ReinforcementTests
         NModule(2) = 1
         If dsLRFD.Tables(dbName) Is Nothing Then SysFileName = VSPath & "VS5PF.dll" : DataConnection()
         Generate(Forms.PileArray, "15", "30", "2", "12", "1")
-        OpenWindow()
+        Window = OpenWindow()
         Window.CheckBox3.Checked = True
         Window.CheckBox4.Checked = True
         Window.TextBox6.Text = "1.5"

@@ -59,13 +59,7 @@ Public Class ReportTests
         OpenSample("sample4_materials.slp")
         LineInfo(12, 0) = 3 : LineInfo(12, 1) = 38 : LineInfo(12, 2) = 19 : LineInfo(12, 3) = 62 : LineInfo(12, 4) = 19 : LineInfo(12, 5) = 1
         LineNumber = 13
-        Dim analysis = WindowsApplication1.My.MyProject.Forms.frmAnalysis
-        analysis.Show()
-        analysis.ComboBox1.SelectedIndex = 0
-        analysis.ComboBox2.SelectedIndex = 0
-        analysis.CheckBox1.Checked = True
-        analysis.TextBox12.Text = "30"
-        analysis.TextBox5.Text = "4"
+        Dim analysis = ReinforcementTests.OpenWindow()
         ProjectFileTests.AnswerDialogs("", AddressOf analysis.Button1.PerformClick)
         analysis.Close()
         Reports.SlopeReportDataBaseFill()

@@ -219,8 +219,8 @@ Public Class WallTests
         Assert.Equal(3, Control(3))
     End Sub
 
-    <Fact>
-    Public Sub QuickSlopeBuildsTheSlope()
+    ''' <summary>Quick Slope on an empty model: toe (15, 8), 45°, the given layer rows.</summary>
+    Private Shared Sub BuildQuickSlope(ParamArray layers As Object()())
         OpenWall()
         Array.Clear(LineInfo, 0, LineInfo.Length)
         LineNumber = 0 : Control(11) = 0 : Control2(0) = 0
@@ -228,11 +228,17 @@ Public Class WallTests
         Dim w = Forms.QuickSlope
         AddHandler w.Shown, Sub()
                                 w._Text1_0.Text = "15" : w._Text1_1.Text = "8" : w._Text1_2.Text = "45"
-                                w.DataGridView1.Rows.Add(14, "Retained")
-                                w.DataGridView1.Rows.Add(5, "Foundation")
+                                For Each layer In layers
+                                    w.DataGridView1.Rows.Add(layer)
+                                Next
                                 w.ComClose.PerformClick()
                             End Sub
         w.ShowDialog()
+    End Sub
+
+    <Fact>
+    Public Sub QuickSlopeBuildsTheSlope()
+        BuildQuickSlope({14, "Retained"}, {5, "Foundation"})
         ' The face rises at 45° from the toe (15, 8) to the crest (21, 14), in the upper soil (2);
         ' the pit floor and the lower layer run to the 10% margins of the 0..40 extent.
         Assert.Contains(Enumerable.Range(0, Control(11)), Function(i) LineInfo(i, 0) = 1 And LineInfo(i, 1) = 15 And LineInfo(i, 2) = 8 And Math.Round(LineInfo(i, 3), 3) = 21 And LineInfo(i, 4) = 14 And LineInfo(i, 5) = 2)
@@ -245,17 +251,7 @@ Public Class WallTests
     ''' </summary>
     <Fact>
     Public Sub QuickSlopeBuildsASingleLayerSlope()
-        OpenWall()
-        Array.Clear(LineInfo, 0, LineInfo.Length)
-        LineNumber = 0 : Control(11) = 0 : Control2(0) = 0
-        Forms.QuickSlope = Nothing
-        Dim w = Forms.QuickSlope
-        AddHandler w.Shown, Sub()
-                                w._Text1_0.Text = "15" : w._Text1_1.Text = "8" : w._Text1_2.Text = "45"
-                                w.DataGridView1.Rows.Add(14, "Retained")
-                                w.ComClose.PerformClick()
-                            End Sub
-        w.ShowDialog()
+        BuildQuickSlope({14, "Retained"})
         Assert.Contains(Enumerable.Range(0, Control(11)), Function(i) LineInfo(i, 0) = 27 And LineInfo(i, 1) = 36 And LineInfo(i, 2) = 14 And LineInfo(i, 4) = 3.5 And LineInfo(i, 5) = 2)
     End Sub
 
