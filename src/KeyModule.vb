@@ -31,11 +31,11 @@ Module KeyModule
         DownloadedFile = VSPath + "IupdateC.txt"
         File.Delete(DownloadedFile)
 
-        Dim URL As String = "http://updates.example//ftp/Updates/ICNR/IupdateC.txt"
+        Dim URL As String = "https://updates.example//ftp/Updates/ICNR/IupdateC.txt"
 
         DeleteUrlCacheEntry(URL)
 
-        DownloadFile("http://updates.example//ftp/Updates/ICNR/IupdateC.txt", DownloadedFile)
+        DownloadFile("https://updates.example//ftp/Updates/ICNR/IupdateC.txt", DownloadedFile)
         Ireader = New StreamReader(DownloadedFile)
         ProgramList = ""
         LineContent = Ireader.ReadLine

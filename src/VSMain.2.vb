@@ -21,7 +21,7 @@ Partial Public Class VSMain
             path = "C:\Users\" & GetUserName() & "\Downloads\" & System.IO.Path.GetFileName(UpdateFileName)
 
             System.IO.File.Delete(path)
-            Dim movepath As String = "http://www.downloads.example//ftp/Updates/ICNR/" & UpdateFileName
+            Dim movepath As String = "https://www.downloads.example//ftp/Updates/ICNR/" & UpdateFileName
 
             KeyModule.DeleteUrlCacheEntry(movepath)
             KeyModule.DownloadFile(movepath, path)
