@@ -1,5 +1,5 @@
 Partial Module Shoring
-    Public Sub Intercept7(ByVal XX1 As Single, ByVal XX2 As Single, ByVal YY1 As Single, ByVal YY2 As Single, ByRef INTC As Integer)
+    Public Sub Intercept7(ByRef XX1 As Single, ByVal XX2 As Single, ByRef YY1 As Single, ByVal YY2 As Single, ByRef INTC As Integer)
         'This routine is to find the X and Y of the intercept point of two lines'
         'where U1,W1,U2,W2----Line one
         'XX1,YY1,XX2,YY2-----Line two
