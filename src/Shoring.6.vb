@@ -299,9 +299,9 @@ Partial Module Shoring
         Dim ByArray(20) As Single
         Dim Unit As Single, sum As Single, ratio As Single
         sum = 0 : i = 0
-        While Not (BackSoil(i, 1) <= FrontSoil(0, 1) Or i = NBackline)
+        While Not (CDbl(BackSoil(i, 1)) <= CDbl(FrontSoil(0, 1)) Or i = NBackline)
             ' The last counted layer is cut at front soil level.
-            If BackSoil(i + 1, 1) <= FrontSoil(0, 1) Or i + 1 = NBackline Then
+            If CDbl(BackSoil(i + 1, 1)) <= CDbl(FrontSoil(0, 1)) Or i + 1 = NBackline Then
                 ByArray(i) = BackSoil(i, 1) - FrontSoil(0, 1)
             Else
                 ByArray(i) = BackSoil(i, 1) - BackSoil(i + 1, 1)

@@ -359,7 +359,7 @@ Partial Module Shoring
         '**************
         Dim I As Integer, TH As Single
         For I = 0 To NBackline - 1
-            If BackSoil(I, 1) <= FrontSoil(0, 1) Then Exit For
+            If CDbl(BackSoil(I, 1)) <= CDbl(FrontSoil(0, 1)) Then Exit For
             TH += BackSoil(I, 9)
         Next
         TH = TH / I

@@ -40,7 +40,7 @@ Public Class ShoringTests
     Public Sub Dispose() Implements IDisposable.Dispose
         Answer.Stop()
         Shoring.NStage = 0 : Shoring.NSupport = 0 : Shoring.NSoilLayer = 0 : Shoring.StageON = False
-        Shoring.BracingType = 0
+        Shoring.BracingType = 0 : Shoring.NPressure = 0
         For Each f In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form).Where(Function(w) TypeOf w Is Shore Or TypeOf w Is Shoring_Results Or TypeOf w Is StageSetup).ToList()
             f.Close()
         Next
@@ -151,15 +151,14 @@ Public Class ShoringTests
         Assert.Empty(System.Windows.Forms.Application.OpenForms.OfType(Of Shore))
     End Sub
 
-    ' The dig to 13 held by a tie-back from the upper support at (20, 18) down to (35, 13), with the
-    ' clay top moved to 10 so that only the sand (30°) sets the failure plane: it rises from (20, 13)
-    ' at tan(0.785 - 0.2618) = 0.5768 to the wall top, so it cuts the tie-back at X = 20 + 5 × 0.5768
-    ' / (1 + 0.5768 / 3) = 22.419, Y = 17.194. The free length from the head is then 2.550 and the
-    ' bond length beyond the cut 13.262 (of 15.811).
+    ' The dig to 13 held by a tie-back from the upper support at (20, 18) down to (35, 13). Only the
+    ' sand (30°) above the dig sets the failure plane, not the clay below it (top 8): the plane rises
+    ' from (20, 13) at tan(0.785 - 0.2618) = 0.5768 to the wall top, so it cuts the tie-back at X =
+    ' 20 + 5 × 0.5768 / (1 + 0.5768 / 3) = 22.419, Y = 17.194. The free length from the head is then
+    ' 2.550 and the bond length beyond the cut 13.262 (of 15.811).
     <Fact>
     Public Sub TiebackIsCutWhereTheFailurePlaneCrossesIt()
         ReadProject()
-        LineInfo(2, 2) = 10 : LineInfo(2, 4) = 10
         Control(9) = 1 : Control(11) = 7 : LineNumber = 7 : Control(14) = 1
         LineInfo(6, 0) = 9 : LineInfo(6, 1) = 20 : LineInfo(6, 2) = 18 : LineInfo(6, 3) = 35 : LineInfo(6, 4) = 13 : LineInfo(6, 5) = 1
         NailName(0) = "Anchor" : NailProp(0, 0) = 0.1 : NailProp(0, 1) = 100 : NailProp(0, 2) = 1 : NailProp(0, 4) = 500
@@ -167,6 +166,17 @@ Public Class ShoringTests
         Assert.Equal(2, Shoring.ShoringCase)
         Assert.Equal(2.55, Shoring.Bracing(0, 11), 2)
         Assert.Equal(13.26, Shoring.Bracing(0, 9), 2)
+        Assert.Empty(Messages)
+    End Sub
+
+    ' With the program's own pressure, the struts' envelope takes the soil above the dig (to 12)
+    ' only: the sand's unit weight of 18, not the clay below it (top 8).
+    <Fact>
+    Public Sub ProgramPressureAveragesTheSoilAboveTheDig()
+        ReadProject()
+        Shoring.NPressure = 2
+        RunStage(2)
+        Assert.Equal(18.0!, SRWModule.Gamai, 3)
         Assert.Empty(Messages)
     End Sub
 End Class
