@@ -285,10 +285,10 @@ Partial Module FEMModule
                 If ElementInfo(I - 1, 0) = 10 Then
                     XF = ElementForces(NE * iCom + I, IForce - 1) / X_All * MScale
                     YF = ElementForces(NE * iCom + I, IForce + 2) / X_All * MScale
-                    Fsurface(2 * J, 0) = ElementInfo(I - 1, 1) + XF * ElementInfo(I, 10)
-                    Fsurface(2 * J, 1) = ElementInfo(I - 1, 2) - XF * ElementInfo(I, 9)
-                    Fsurface(2 * (J + 1), 0) = ElementInfo(I - 1, 3) - YF * ElementInfo(I, 10)
-                    Fsurface(2 * (J + 1), 1) = ElementInfo(I - 1, 4) + Mr * ElementInfo(I, 9)
+                    Fsurface(2 * J, 0) = ElementInfo(I - 1, 1) + XF * ElementInfo(I - 1, 9)
+                    Fsurface(2 * J, 1) = ElementInfo(I - 1, 2) - XF * ElementInfo(I - 1, 10)
+                    Fsurface(2 * (J + 1), 0) = ElementInfo(I - 1, 3) - YF * ElementInfo(I - 1, 9)
+                    Fsurface(2 * (J + 1), 1) = ElementInfo(I - 1, 4) + YF * ElementInfo(I - 1, 10)
                     J = J + 1
                 End If
             Next I

@@ -208,4 +208,32 @@ Public Class TunnelTests
         Assert.True(Factor.ContainsKey("C30"))
         Assert.False(Factor.ContainsKey("Spare"))
     End Sub
+
+    ''' <summary>
+    ''' TunnelForceDraw2 draws the frame method's diagram as one line through the offset first end
+    ''' of each lining element (even Fsurface rows) and the offset second end of the last; each
+    ''' offset is square to its own element.
+    ''' </summary>
+    <Fact>
+    Public Sub FrameDiagramOfTunnelForceDraw2IsSquareToTheLining()
+        LoadModel()
+        Lining_Generator(1)
+        Addition(1) = 1 : Addition(2) = 0.001 : Addition(3) = 0.001
+        RunCalculation(1, {"V", P, P, 0, 0, 1}, {"H", P / 2, P / 2, 0, 0, 1})
+        Try
+            Dim Along = Function(R As Integer, I As Integer, C As Integer) (Fsurface(R, 0) - ElementInfo(I, C)) * ElementInfo(I, 10) + (Fsurface(R, 1) - ElementInfo(I, C + 1)) * ElementInfo(I, 9)
+            Dim J, Last As Integer
+            IForce = 1 : iCom = 0
+            TunnelForceDraw2(1)
+            For I As Integer = 0 To NE - 1
+                If ElementInfo(I, 0) = 10 Then
+                    Assert.Equal(0.0, Along(2 * J, I, 1), 3)
+                    J += 1 : Last = I
+                End If
+            Next
+            Assert.Equal(0.0, Along(2 * J, Last, 3), 3)
+        Finally
+            CloseForms()
+        End Try
+    End Sub
 End Class
