@@ -165,7 +165,7 @@ Partial Module SlopeStability
     Sub BLKSUF()
         Dim IQ As Integer
         Dim S As String
-        Dim Xs(80, 2) As Single
+        Dim Xs(100, 2) As Single
         Dim THET As Single
         Dim N, M, L, IY, J, I, I6, M1, IL, IZ As Integer
         Dim X, Y, XE, YE As Single

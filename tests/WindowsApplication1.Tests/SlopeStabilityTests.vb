@@ -122,6 +122,18 @@ Public Class SlopeStabilityTests
         Assert.Equal(Format(FSs(0), DecimalNumber), Window.FSLabel(0).Text)
     End Sub
 
+    ' A short deep block (step about 0.1, segment length / 19) needs over 80 points to climb 5 to
+    ' the ground on the left; the search keeps them all and finds its surfaces.
+    <Fact>
+    Public Sub BlockWithALongLeftExtensionFindsItsSurfaces()
+        OpenWindow(2, 1)
+        Window.TextBox8.Text = "20"
+        Window.DataGridView1.Rows.Add("22", "5", "24", "5", "0.2")
+        Run()
+        Assert.True(Nsurface > 0)
+        Assert.Equal(3.0049, FSs(0), 3)
+    End Sub
+
     <Fact>
     Public Sub EmptySearchRangeGivesTheProgramsMessage()
         OpenWindow(0)
