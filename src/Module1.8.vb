@@ -71,9 +71,9 @@ Partial Module Module1
                 Slope = (Y2 - Y1) / (X2 - X1)
                 'Test for X1 and X2
                 Y3 = Slope * (XE - X1) + Y1
-                ' This edge test matches only when X1 <= X2. Lines stored right to left are caught
-                ' by the level and endpoint tests instead.
-                If XE >= X1 And XE <= X2 And Y3 >= YA And Y3 <= YC Then
+                ' The edge tests take either end order, as a force keeps its direction when
+                ' redrawn and can be stored right to left.
+                If (XE >= X1 And XE <= X2 Or (XE <= X1 And XE >= X2)) And Y3 >= YA And Y3 <= YC Then
                     If (Y3 >= Y1 And Y3 <= Y2) Or (Y3 <= Y1 And Y3 >= Y2) Then
                         SelectedLines(N, 0) = I
                         N = N + 1
@@ -84,7 +84,7 @@ Partial Module Module1
                 End If
 
                 Y3 = Slope * (XX1 - X1) + Y1
-                If XX1 >= X1 And XX1 <= X2 And Y3 >= YA And Y3 <= YC Then
+                If (XX1 >= X1 And XX1 <= X2 Or (XX1 <= X1 And XX1 >= X2)) And Y3 >= YA And Y3 <= YC Then
                     If (Y3 >= Y1 And Y3 <= Y2) Or (Y3 <= Y1 And Y3 >= Y2) Then
                         SelectedLines(N, 0) = I
                         N = N + 1
@@ -350,7 +350,7 @@ gd:
                 Slope = (Y2 - Y1) / (X2 - X1)
                 'Test for X1 and X2
                 Y3 = Slope * (XE - X1) + Y1
-                If XE >= X1 And XE <= X2 And Y3 >= YA And Y3 <= YC Then
+                If (XE >= X1 And XE <= X2 Or (XE <= X1 And XE >= X2)) And Y3 >= YA And Y3 <= YC Then
                     If (Y3 >= Y1 And Y3 <= Y2) Or (Y3 <= Y1 And Y3 >= Y2) Then
                         SelectedLines(XE1, 0) = I
                         XE1 = XE1 + 1
@@ -359,7 +359,7 @@ gd:
                 End If
 
                 Y3 = Slope * (XX1 - X1) + Y1
-                If XX1 >= X1 And XX1 <= X2 And Y3 >= YA And Y3 <= YC Then
+                If (XX1 >= X1 And XX1 <= X2 Or (XX1 <= X1 And XX1 >= X2)) And Y3 >= YA And Y3 <= YC Then
                     If (Y3 >= Y1 And Y3 <= Y2) Or (Y3 <= Y1 And Y3 >= Y2) Then
                         SelectedLines(XE1, 0) = I
                         XE1 = XE1 + 1

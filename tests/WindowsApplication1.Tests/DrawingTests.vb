@@ -243,4 +243,26 @@ Public Class DrawingTests
         Mouse("PanelP_MouseDown", MouseButtons.Right, 60, 15)
         Assert.StartsWith("Upper sand  D= 18  C= ", label.Text)
     End Sub
+
+    ' A force keeps its direction when redrawn, so one whose lower end is dragged to the left is
+    ' stored right to left. Crossing only the window's left and right sides, it is still selected
+    ' by both group selections.
+    <Fact>
+    Public Sub LineStoredRightToLeftAcrossTheWindowIsSelected()
+        OpenMainWindow()
+        For i = 0 To 4 : LineInfo(0, i) = {26, 60, 60, 60, 50}(i) : Next
+        Control(11) = 1
+        Arrange()
+        LineType = 0
+        Mouse("PanelP_MouseDown", MouseButtons.Left, 60, 50)
+        Mouse("PanelP_MouseMove", MouseButtons.Left, 20, 50)
+        Mouse("PanelP_MouseUp", MouseButtons.Left, 20, 50)
+        LineType = 25 : NewSelection = True
+        Mouse("PanelP_MouseDown", MouseButtons.Left, 30, 49)
+        Mouse("PanelP_MouseUp", MouseButtons.Left, 50, 59)
+        Assert.Equal(1, NSelected)
+        ActiveOn = 0
+        ProjectFileTests.AnswerDialogs("", AddressOf GroupSelectPro)
+        Assert.Equal(0, Control(11))
+    End Sub
 End Class
