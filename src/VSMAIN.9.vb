@@ -10,9 +10,9 @@ Partial Public Class VSMain
         Dim temp1, temp2 As Single
         Dim TempShape As OvalShape
 
-        ' A call can use up to three slots (split remainder, new line, next start), and the check
-        ' only catches exactly 300.
-        If LineNumber = 300 Then
+        ' A call can use up to three slots (split remainder, new line, next start), so it is
+        ' refused unless LineNumber + 2 is still within the 300 of LineInfo and GeoLine.
+        If LineNumber + 2 > 300 Then
             MsgBox("Too many lines, please delete some.", , "Warning !")
             Exit Sub
         End If

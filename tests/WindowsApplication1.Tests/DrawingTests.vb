@@ -265,4 +265,22 @@ Public Class DrawingTests
         ProjectFileTests.AnswerDialogs("", AddressOf GroupSelectPro)
         Assert.Equal(0, Control(11))
     End Sub
+
+    ' Drawing is refused once a click could need more rows than LineInfo has: the line, the rest of
+    ' a line split by its end, and the next start.
+    <Fact>
+    Public Sub DrawingStopsBeforeTheLinesRunOut()
+        OpenMainWindow()
+        For j = 0 To 298
+            For i = 0 To 4 : LineInfo(j, i) = If(j = 0, {1, 10, 20, 50, 20}, {1, 60, j / 10, 70, j / 10})(i) : Next
+        Next
+        Control(11) = 299
+        Arrange()
+        LineType = 1 : LineStatus = 1
+        ProjectFileTests.AnswerDialogs("", Sub()
+                                               TypePoint("30 10")
+                                               TypePoint("30 20")
+                                           End Sub)
+        Assert.Equal(299, LineNumber)
+    End Sub
 End Class
