@@ -352,9 +352,9 @@ Partial Public Class VSMain
 InsideLevee:
             Next K
 
-            ' A walk that never returns to the first point within tol stops once it passes 100
-            ' points and reports -1 as the count.
-            If PolygonPoints0 > 100 Then
+            ' A walk that never returns to the first point within tol stops once PolyCurrent's 49
+            ' line slots are full (slots 49 and 50 hold the count and the soil) and reports -1.
+            If PolygonPoints0 > 48 Then
                 PolygonPoints0 = -1 '  'it didn't work.  This is needed if you 
                 ' click on a dead end and continue in both directions.
                 Exit Do

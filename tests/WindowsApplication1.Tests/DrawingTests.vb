@@ -283,4 +283,23 @@ Public Class DrawingTests
                                            End Sub)
         Assert.Equal(299, LineNumber)
     End Sub
+
+    ' A region's row holds 49 lines before its count and soil; a region walked along more lines is
+    ' not taken, instead of overwriting those slots and running past the row.
+    <Fact>
+    Public Sub SoilGoesOnlyIntoRegionsItsRowCanHold()
+        For Each n In {46, 55}
+            OpenMainWindow()
+            ' n lines along the top, then the bottom and the two sides.
+            Dim rows = Enumerable.Range(0, n).Select(Function(j) New Integer() {1, j, 10, j + 1, 10}).Concat({New Integer() {1, 0, 0, n, 0}, New Integer() {1, 0, 0, 0, 10}, New Integer() {1, n, 0, n, 10}}).ToArray()
+            For j = 0 To n + 2
+                For i = 0 To 4 : LineInfo(j, i) = rows(j)(i) : Next
+            Next
+            Control(11) = n + 3
+            Arrange()
+            LineType = 12 : SoilCurrent = 1
+            Mouse("PanelP_MouseUp", MouseButtons.Left, 20, 5)
+            Assert.Equal(If(n + 3 <= 49, 1, 0), Control2(0))
+        Next
+    End Sub
 End Class
