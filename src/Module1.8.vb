@@ -312,7 +312,7 @@ gd:
 
         '----------------------------------
         If NewSelection Then
-            ReDim SelectedLines(200, 1)
+            ReDim SelectedLines(300, 1)
             NSelected = 0
         End If
 

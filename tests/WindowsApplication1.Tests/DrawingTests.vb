@@ -302,4 +302,19 @@ Public Class DrawingTests
             Assert.Equal(If(n + 3 <= 49, 1, 0), Control2(0))
         Next
     End Sub
+
+    ' One window over a model of more than 201 lines lists every one of them.
+    <Fact>
+    Public Sub WindowOverAllOfALargeModelSelectsEveryLine()
+        OpenMainWindow()
+        For j = 0 To 249
+            For i = 0 To 4 : LineInfo(j, i) = {1, 60, 1 + j / 10, 70, 1 + j / 10}(i) : Next
+        Next
+        Control(11) = 250
+        Arrange()
+        LineType = 25 : NewSelection = True
+        Mouse("PanelP_MouseDown", MouseButtons.Left, 55, 0.5)
+        Mouse("PanelP_MouseUp", MouseButtons.Left, 75, 30)
+        Assert.Equal(250, NSelected)
+    End Sub
 End Class
