@@ -90,9 +90,9 @@ Partial Module FEM2D
 
 
                     End If
-                    ' The extents are signed. A line falling from left to right always takes this
-                    ' branch when SL3 > SL1.
-                    If SL3 - SL1 > SL4 - SL2 Then
+                    ' Lines wider than they are tall take this branch, whichever way they were
+                    ' drawn.
+                    If Math.Abs(SL3 - SL1) > Math.Abs(SL4 - SL2) Then
 
                         For ielem = ip To NELEM
                             xs = 0.0
@@ -103,7 +103,7 @@ Partial Module FEM2D
                                 xs = COORD(N1, 1)
                                 ys = COORD(N1, 2)
                                 'reject points outside the interval
-                                If xs >= SL1 And xs <= SL3 Then
+                                If xs >= Math.Min(SL1, SL3) And xs <= Math.Max(SL1, SL3) Then
                                     'Line of reference
                                     tD = SL4 - SL * (SL3 - xs)
 
@@ -251,7 +251,7 @@ Partial Module FEM2D
 
                     Else
                         ' For steep lines the node test is done in x at the node's y, because x
-                        ' changes little along the line. The y range test needs SL2 <= SL4.
+                        ' changes little along the line.
                         For ielem = ip To NELEM
 
                             xs = 0.0
@@ -261,7 +261,7 @@ Partial Module FEM2D
                                 xs = COORD(N1, 1)
                                 ys = COORD(N1, 2)
                                 'we reject poits outside the interval
-                                If ys >= SL2 And ys <= SL4 Then
+                                If ys >= Math.Min(SL2, SL4) And ys <= Math.Max(SL2, SL4) Then
 
                                     If SL > 10000000.0 Then
 
@@ -500,7 +500,7 @@ Partial Module FEM2D
                             xs = COORD(N1, 1)
                             ys = COORD(N1, 2)
                             'rechazamos puntos que estan dntro del intervalo
-                            If xs >= SL1 - 0.01 And xs <= SL3 + 0.01 Then
+                            If xs >= Math.Min(SL1, SL3) - 0.01 And xs <= Math.Max(SL1, SL3) + 0.01 Then
 
                                 ' The sentinel is assigned exactly above, so the equality test is
                                 ' exact. A vertical line keeps only nodes within its y range (plus
@@ -768,8 +768,8 @@ Partial Module FEM2D
     ''' <remarks></remarks>
     Sub DistributeLoad3(ByVal LoadCase As Integer)
 
-        ' Like DistributeLoad, but vertical lines are matched against SL4 only, with no x test.
-        ' Linear pressures are stored with their sign reversed and no side test is made.
+        ' Like DistributeLoad, but linear pressures are stored with their sign reversed and no
+        ' side test is made.
         Dim i, idi, side, k, ielem, KONT, J As Integer
         Dim angle, sinalfa, cosalfa As Double
         Dim N1, N2, N3, N4, N5, N6 As Integer
@@ -849,13 +849,17 @@ Partial Module FEM2D
                             xs = COORD(N1, 1)
                             ys = COORD(N1, 2)
                             'Here we reject the points outside of the interval
-                            If xs >= SL1 - 0.01 And xs <= SL3 + 0.01 Then
+                            If xs >= Math.Min(SL1, SL3) - 0.01 And xs <= Math.Max(SL1, SL3) + 0.01 Then
                                 'Find the intersection point
                                 If SL = 100000000.0 Then
 
-                                    ' For a vertical line, a node passes when its y is within 0.01
-                                    ' of SL4, after the x range test.
-                                    d = SL4 - ys
+                                    ' As in DistributeLoad, a vertical line keeps only nodes
+                                    ' within its y range (plus 0.01) and within 0.01 of its x.
+                                    If ys >= Math.Min(SL2, SL4) - 0.01 And ys <= Math.Max(SL2, SL4) + 0.01 Then
+                                        d = SL1 - xs
+                                    Else
+                                        d = 100.0
+                                    End If
                                 Else
                                     ' Punto que corta la linea
                                     tD = SL4 - SL * (SL3 - xs)
@@ -886,7 +890,11 @@ Partial Module FEM2D
                                         xe = COORD(N2, 1)
                                         ye = COORD(N2, 2)
                                         If SL = 100000000.0 Then
-                                            d = SL4 - ye
+                                            If ye >= Math.Min(SL2, SL4) - 0.01 And ye <= Math.Max(SL2, SL4) + 0.01 Then
+                                                d = SL1 - xe
+                                            Else
+                                                d = 100.0
+                                            End If
                                         Else 'It finds the point that cuts the line
                                             tD = SL4 - SL * (SL3 - xe)
                                             d = tD - ye
@@ -977,10 +985,16 @@ Partial Module FEM2D
                                             PRESS(NEDGE, KONT, 2) = PR2
                                         Else
                                             PRESS(NEDGE, KONT, 2) = 0.0
-                                            xs = COORD(N2, 1)
-                                            d = (xs - SL1) / (SL3 - SL1)
+                                            If SL = 100000000.0 Then
+                                                ys = COORD(N2, 2)
+                                                d = (ys - SL2) / (SL4 - SL2)
+                                            Else
+                                                xs = COORD(N2, 1)
+                                                d = (xs - SL1) / (SL3 - SL1)
+                                            End If
                                             P1 = PR1 + (PR2 - PR1) * d
-                                            ' The linear pressure is interpolated in x and stored
+                                            ' The linear pressure is interpolated in y along a
+                                            ' vertical line and in x along any other, and stored
                                             ' negated. PRESS(...,2) stays zero.
                                             PRESS(NEDGE, KONT, 1) = -P1
                                         End If

@@ -100,6 +100,17 @@ Public Class FemTests
         Return TDISP((top - 1) * 2 + 2)
     End Function
 
+    ''' <summary>
+    ''' Adds a type 4 line with a uniform pressure q (load 1) from (x1, y1) to (x2, y2), drawn in
+    ''' that order, to the model as the load dialog would.
+    ''' </summary>
+    Private Sub LoadLine(ByVal x1 As Double, ByVal y1 As Double, ByVal x2 As Double, ByVal y2 As Double, ByVal q As Double)
+        Dim n = Control(11)
+        LineInfo(n, 0) = 4 : LineInfo(n, 1) = x1 : LineInfo(n, 2) = y1 : LineInfo(n, 3) = x2 : LineInfo(n, 4) = y2 : LineInfo(n, 5) = 1
+        LoadInfo(0, 0) = 0 : LoadInfo(0, 1) = q : LoadInfo(0, 2) = 0
+        Control(11) = n + 1 : Control(4) = 1
+    End Sub
+
     ' Hand value for the block: one-dimensional compression under its own weight, settlement
     ' γH²/(2M) with M = E(1-ν)/((1+ν)(1-2ν)) = 13461.5, so 20 × 10² / 26923 = 0.07429 m.
     Private Const HandSettlement As Double = 0.07429
@@ -322,5 +333,40 @@ Public Class FemTests
         Embankment.Pile_Supported_Embankment()
         Assert.Contains("Cross section and modulus of the pile must be greater than zero.", Messages)
         Assert.False(Forms.frmEmb.Visible)
+    End Sub
+
+    ' A 200 kPa strip on the block's top from x = 25 to 35 settles it the same however the load
+    ' line was drawn.
+    <Fact>
+    Public Sub StripLoadDrawnRightToLeftSettlesTheBlockAsDrawnLeftToRight()
+        Dim settlement As New List(Of Double)
+        For Each start In {25, 35}
+            Mesh("fem_block.slp")
+            LoadLine(start, 10, 60 - start, 10, 200)
+            RunFem(0)
+            settlement.Add(TopSettlement())
+        Next
+        Assert.True(-settlement(0) > HandSettlement * 1.5)
+        Assert.Equal(settlement(0), settlement(1), 6)
+    End Sub
+
+    ' DistributeLoad3 and DistributeLoad4, the other two ways of putting a load line on the mesh,
+    ' find the same edges as the run's DistributeLoad, whichever way the line was drawn and when it
+    ' is vertical: the strip on the top and the block's left side, each drawn both ways.
+    <Fact>
+    Public Sub EveryLoadDistributerFindsReversedAndVerticalLines()
+        Mesh("fem_block.slp")
+        LoadLine(25, 10, 35, 10, 200)
+        Dim line = Control(11) - 1
+        For Each ends In {({25.0, 10, 35, 10}), ({35.0, 10, 25, 10}), ({0.0, 0, 0, 10}), ({0.0, 10, 0, 0})}
+            For k = 0 To 3 : LineInfo(line, k + 1) = ends(k) : Next
+            Dim found As New List(Of Integer)
+            For Each distribute In New Action(Of Integer)() {AddressOf DistributeLoad, AddressOf DistributeLoad3, AddressOf DistributeLoad4}
+                distribute(0)
+                found.Add(NEDGE)
+            Next
+            Assert.True(found(0) > 0)
+            Assert.Equal({found(0), found(0)}, {found(1), found(2)})
+        Next
     End Sub
 End Class
