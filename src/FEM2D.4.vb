@@ -83,12 +83,23 @@ Partial Module FEM2D
                             PR2 = LoadInfo(KPRES - 1, 1)
                         End If
                     Else
-                        ' Outside load case 0, only P1 is set. The loops below use KPRES, PR1 and
-                        ' PR2 as they stand.
+                        ' Outside load case 0 the line carries the stage's change of surcharge P1,
+                        ' uniform along it and in the form of the line's own load: split by the
+                        ' line angle as above, or as equal end pressures of a linear load.
+                        KPRES = LineInfo(ilinea, 5)
                         P1 = Stage(IStage, 3) - Stage(IStage - 1, 3)
                         'In this stage we only have external load
-
-
+                        If LoadInfo(KPRES - 1, 2) <> 0 Then
+                            PR1 = P1
+                            PR2 = P1
+                        ElseIf SL < 10000000.0 Then
+                            angle = Math.Atan(SL)
+                            PR1 = P1 * Math.Cos(angle)
+                            PR2 = P1 * Math.Sin(angle)
+                        Else
+                            PR1 = 0.0
+                            PR2 = P1
+                        End If
                     End If
                     ' Lines wider than they are tall take this branch, whichever way they were
                     ' drawn.
@@ -485,8 +496,23 @@ Partial Module FEM2D
                             PR2 = LoadInfo(KPRES - 1, 1)
                         End If
                     Else
+                        ' Outside load case 0 the line carries the stage's change of surcharge P1,
+                        ' uniform along it and in the form of the line's own load: split by the
+                        ' line angle as above, or as equal end pressures of a linear load.
+                        KPRES = LineInfo(ilinea, 5)
                         P1 = Stage(IStage, 3) - Stage(IStage - 1, 3)
                         'In this stage we only have external load
+                        If LoadInfo(KPRES - 1, 2) <> 0 Then
+                            PR1 = P1
+                            PR2 = P1
+                        ElseIf SL < 10000000.0 Then
+                            angle = Math.Atan(SL)
+                            PR1 = P1 * Math.Cos(angle)
+                            PR2 = P1 * Math.Sin(angle)
+                        Else
+                            PR1 = 0.0
+                            PR2 = P1
+                        End If
                     End If
                     For ielem = ip To NELEM
 
@@ -834,9 +860,23 @@ Partial Module FEM2D
                             PR2 = LoadInfo(KPRES - 1, 1)
                         End If
                     Else
+                        ' Outside load case 0 the line carries the stage's change of surcharge P1,
+                        ' uniform along it and in the form of the line's own load: split by the
+                        ' line angle as above, or as equal end pressures of a linear load.
+                        KPRES = LineInfo(ilinea, 5)
                         P1 = Stage(IStage, 3) - Stage(IStage - 1, 3)
                         'In this stage we only have external load
-
+                        If LoadInfo(KPRES - 1, 2) <> 0 Then
+                            PR1 = P1
+                            PR2 = P1
+                        ElseIf SL < 10000000.0 Then
+                            angle = Math.Atan(SL)
+                            PR1 = P1 * Math.Cos(angle)
+                            PR2 = P1 * Math.Sin(angle)
+                        Else
+                            PR1 = 0.0
+                            PR2 = P1
+                        End If
                     End If
 
                     For ielem = ip To NELEM

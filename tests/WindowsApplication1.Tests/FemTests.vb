@@ -369,4 +369,22 @@ Public Class FemTests
             Assert.Equal({found(0), found(0)}, {found(1), found(2)})
         Next
     End Sub
+
+    ' A later stage puts its change of surcharge (Stage column 3) on the load lines: 200 then 250
+    ' kPa gives 50 kPa down on the strip, in each of the three distributers.
+    <Fact>
+    Public Sub StageSurchargeChangeLoadsTheLoadLines()
+        Mesh("fem_block.slp")
+        LoadLine(25, 10, 35, 10, 200)
+        Shoring.IStage = 1 : Shoring.Stage(0, 3) = 200 : Shoring.Stage(1, 3) = 250
+        Try
+            For Each distribute In New Action(Of Integer)() {AddressOf DistributeLoad, AddressOf DistributeLoad3, AddressOf DistributeLoad4}
+                distribute(1)
+                Assert.True(NEDGE > 0)
+                Assert.Equal({50.0, 0.0}, {PRESS(NEDGE, 2, 1), PRESS(NEDGE, 2, 2)})
+            Next
+        Finally
+            Shoring.IStage = 0 : Shoring.Stage(0, 3) = 0 : Shoring.Stage(1, 3) = 0
+        End Try
+    End Sub
 End Class
