@@ -169,11 +169,12 @@ Partial Module FEM2D
                     ' affects just the angle. With SB zero the angle becomes +45 or -45 by the
                     ' sign of SC, or 0 when SC is also zero.
                     If SB = 0.0 Then SB = 0.000000000000000000001
-                    ' Atan(SC/SB) is twice the principal angle in radians, and 90/PI both halves
-                    ' it and turns it into degrees, so the result lies between -45 and 45.
+                    ' Atan2(SC, SB) is twice the angle of sigma I in radians, and 90/PI both
+                    ' halves it and turns it into degrees, so the result lies between -90 and 90;
+                    ' with sig22 above sig11 it is beyond 45 either way.
                     ' Example: sig11=10, sig22=4, sig12=3 gives SA=7, SB=3, SE=4.243, principal
                     ' stresses 11.243 and 2.757, and an angle of 22.5 degrees.
-                    PROPER(3) = Math.Atan(SC / SB) * 28.647889757 '90/PI
+                    PROPER(3) = Math.Atan2(SC, SB) * 28.647889757 '90/PI
                 End If
 
                 ' This must run before the sig22 update below. VSTRE slot 0 keeps the sig22 summed
@@ -371,7 +372,7 @@ Partial Module FEM2D
                         PROPER(1) = SA + SE
                         PROPER(2) = SA - SE
                         If SB = 0.0 Then SB = 0.000000000000000000001
-                        PROPER(3) = Math.Atan(SC / SB) * 28.647889757 '90/PI
+                        PROPER(3) = Math.Atan2(SC, SB) * 28.647889757 '90/PI
 
                         ' Slot 3 must be read before it is updated two lines below.
                         VSTRE(iEqNod, iGp, 0) = ASTRE(iEqNod, iGp, 3)
@@ -523,7 +524,7 @@ Partial Module FEM2D
                     PROPER(1) = SA + SE
                     PROPER(2) = SA - SE
                     If SB = 0.0 Then SB = 0.000000000000000000001
-                    PROPER(3) = Math.Atan(SC / SB) * 28.647889757 '90/PI
+                    PROPER(3) = Math.Atan2(SC, SB) * 28.647889757 '90/PI
                 End If
 
                 ' ASTRE slot 3 is not updated in this routine, so VSTRE slot 0 gets whatever an

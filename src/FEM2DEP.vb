@@ -779,9 +779,9 @@ NextLoad:
                 ' With s11 zero the angle becomes ±45 following the sign of s12, or 0 when s12 is
                 ' also zero.
                 If s11 = 0.0 Then s11 = 0.000000000000000000001
-                ' s11 = s12 gives atan(1) × 28.648 ≈ 22.5. Results lie strictly between −45 and
-                ' 45.
-                gft(3) = Math.Atan(s12 / s11) * 28.647889757
+                ' s11 = s12 gives atan2(1, 1) × 28.648 ≈ 22.5, the angle of gft(1). Results lie
+                ' between −90 and 90.
+                gft(3) = Math.Atan2(s12, s11) * 28.647889757
 
 
                 ASTRE(NELEM, n, 0) = GPCOD(1)

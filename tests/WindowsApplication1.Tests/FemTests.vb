@@ -387,4 +387,20 @@ Public Class FemTests
             Shoring.IStage = 0 : Shoring.Stage(0, 3) = 0 : Shoring.Stage(1, 3) = 0
         End Try
     End Sub
+
+    ' Under a 200 kPa strip some Gauss points have sig22 above sig11. At every point the stored
+    ' angle (slot 8) turns sig11, sig22 and sig12 into the major principal stress (slot 6).
+    <Fact>
+    Public Sub PrincipalAngleIsThatOfTheMajorStress()
+        Mesh("fem_block.slp")
+        LoadLine(25, 10, 35, 10, 200)
+        RunFem(0)
+        Dim points = From e In Enumerable.Range(1, NELEM) From g In Enumerable.Range(1, 7) Select e, g
+        Assert.Contains(points, Function(pt) ASTRE(pt.e, pt.g, 3) > ASTRE(pt.e, pt.g, 2) + 1)
+        For Each pt In points
+            Dim a = ASTRE(pt.e, pt.g, 8) * Math.PI / 180
+            Dim major = ASTRE(pt.e, pt.g, 2) * Math.Cos(a) ^ 2 + ASTRE(pt.e, pt.g, 3) * Math.Sin(a) ^ 2 + ASTRE(pt.e, pt.g, 4) * Math.Sin(2 * a)
+            Assert.True(Math.Abs(major - ASTRE(pt.e, pt.g, 6)) < 0.001 * (Math.Abs(ASTRE(pt.e, pt.g, 6)) + 1))
+        Next
+    End Sub
 End Class
