@@ -135,14 +135,14 @@ Partial Module FEM2D
                     Next i
 
                     Select Case FEMTYPE
-                        Case 1 'Plane Stress
+                        Case 1 'Plane Strain
 
-                            ' Plane stress sets the fourth component to TEMP (PROPS column 2)
-                            ' times sig11+sig22. Plane strain sets it to 0, and case 3 leaves what
-                            ' the loop above gave.
+                            ' Plane strain (as in MODPS) sets the fourth component to TEMP, the
+                            ' Poisson's ratio in PROPS column 2, times sig11+sig22. Plane stress
+                            ' sets it to 0, and case 3 leaves what the loop above gave.
                             STGP(4) = TEMP * (STGP(1) + STGP(2))
 
-                        Case 2 'Plane Strain
+                        Case 2 'Plane Stress
 
                             STGP(4) = 0.0
 
@@ -345,11 +345,11 @@ Partial Module FEM2D
                         Next i
 
                         Select Case FEMTYPE
-                            Case 1 'Plane Stress
+                            Case 1 'Plane Strain
 
                                 STGP(4) = TEMP * (STGP(1) + STGP(2))
 
-                            Case 2 'Plane Strain
+                            Case 2 'Plane Stress
 
                                 STGP(4) = 0.0
 
@@ -497,11 +497,11 @@ Partial Module FEM2D
                     Next i
 
                     Select Case FEMTYPE
-                        Case 1 'Plane Stress
+                        Case 1 'Plane Strain
 
                             STGP(4) = TEMP * (STGP(1) + STGP(2))
 
-                        Case 2 'Plane Strain
+                        Case 2 'Plane Stress
 
                             STGP(4) = 0.0
 
