@@ -690,10 +690,11 @@ Partial Module FEM2D
 
                                             ' A vertical line interpolates along y and any other
                                             ' line along x, so the divisor is never the zero
-                                            ' extent.
+                                            ' extent. The y ends are taken as drawn, as SL2 and SL4
+                                            ' may have been swapped, so PR1 stays at the start.
                                             If SL = 100000000.0 Then
                                                 ys = COORD(N2, 2)
-                                                d = (ys - SL2) / (SL4 - SL2)
+                                                d = (ys - LineInfo(ilinea, 2)) / (LineInfo(ilinea, 4) - LineInfo(ilinea, 2))
                                             Else
                                                 xs = COORD(N2, 1)
                                                 d = (xs - SL1) / (SL3 - SL1)

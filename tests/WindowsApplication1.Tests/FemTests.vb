@@ -403,4 +403,21 @@ Public Class FemTests
             Assert.True(Math.Abs(major - ASTRE(pt.e, pt.g, 6)) < 0.001 * (Math.Abs(ASTRE(pt.e, pt.g, 6)) + 1))
         Next
     End Sub
+
+    ' A linear load down the block's left side drawn from the top, 0 kPa there and 100 kPa at the
+    ' base: the pressure on each loaded node is 100 × (10 - y) / 10.
+    <Fact>
+    Public Sub LinearLoadDownAVerticalLineStartsAtItsFirstEnd()
+        DrawingTests.MakeShapes()
+        Mesh("fem_block.slp")
+        LoadLine(0, 10, 0, 0, 0)
+        LoadInfo(0, 0) = 0 : LoadInfo(0, 1) = 100 : LoadInfo(0, 2) = 1
+        RunFem(0)
+        Assert.True(NEDGE > 0)
+        For e = 1 To NEDGE
+            For k = 1 To 3
+                Assert.Equal(100 * (10 - COORD(NOPRS(e, k), 2)) / 10, Math.Abs(PRESS(e, k, 1)), 3)
+            Next
+        Next
+    End Sub
 End Class
