@@ -585,11 +585,11 @@ L0:
         ExResult(1).Text = Format(Ke, "0.00")
         ExResult(2).Text = Format(dKe, "0.00")
         Dim intemediates1, Gf, Ge As Single
-        intemediates1 = (Externaldata(42) * WFactors(WLRFD, 11) / Ph)
+        intemediates1 = (Externaldata(42) / Ph)
         ES(1) = intemediates1
         ExResult(3).Text = Format(Kai, "0.00")
         ExResult(4).Text = Format(Ph, "0.0")
-        ExResult(5).Text = Format(Externaldata(42) * WFactors(WLRFD, 11), "0.0")
+        ExResult(5).Text = Format(Externaldata(42), "0.0")
         ExResult(6).Text = Format(intemediates1, "0.00")
         Ge = (Mr / Mo)
         ES(0) = Ge
