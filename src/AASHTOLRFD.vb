@@ -695,7 +695,8 @@ L0:
         'Soil and Nail Weight
         Pev1 = (H_p * Gamai * LL1)
         'Back Soil
-        If WallLine(0, 40) = 0 Then
+        ' hb holds WallLine(0, 42) only when WallLine(0, 40) is 0, and is 0 otherwise.
+        If WallLine(0, 40) <> 0 Then
             Pev2 = 0
         Else
             Pev2 = (hb * Gamai * LL1)
