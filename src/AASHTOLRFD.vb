@@ -32,6 +32,7 @@ Module AASHTOLRFD
             Exit Sub
         End If
         Get_Ks()
+        If Not Flag2 Then Exit Sub
         EForces(WLRFD)
         ' Calculate External Stability factors
         External(WLRFD)
@@ -152,7 +153,7 @@ L0:
         ' With SeismicInfo(1) = 0.2, Kh = 1.25 × 0.2 = 0.25.
         Kh = (1.45 - M1) * M1
         ' This check keeps atan(Kh), which is used as Thita for Ke, no larger than Fir − Beta.
-        If Kh > Math.Tan(Fir - Beta) Then MsgBox("The Peak Acceleration is too high") : Exit Sub
+        If Kh > Math.Tan(Fir - Beta) Then MsgBox("The Peak Acceleration is too high") : Flag2 = False : Exit Sub
         Thita = Math.Atan(Kh)
         Ke = Kae(Beta)
         dKe = Ke - Ka
@@ -514,6 +515,7 @@ L0:
             Exit Sub
         End If
         Get_Ks()
+        If Not Flag2 Then Exit Sub
         EForces(WLRFD)
         ' Calculate External Stability factors
         External(WLRFD)
@@ -578,6 +580,7 @@ L0:
             Exit Sub
         End If
         Get_Ks()
+        If Not Flag2 Then Exit Sub
         EForcesR(WLRFD)
         ' Calculate External Stability factors
         External(WLRFD)
