@@ -622,7 +622,7 @@ Module SRWModule
         'Show SRWText1(18), SRWText1(19) - Slope soil unit weights
         SRWText1(18).Text = Format(Soilprop(Ib, 3), "0.0")
         SRWText1(19).Text = Format(Soilprop(Ib, 0), "0.0")
-        CId = Soilprop(Ib, 1)
+        Gamarsat = Soilprop(Ib, 1)
 
 
         'Find the front slope point 0.7 wall heights in front of the wall
@@ -2479,7 +2479,7 @@ L0:
                 Pwen = 0
             End If
 
-            QsPrN = Ps1hn + Ps2hn + Ps2hn
+            QsPrN = Ps1hn + Ps2hn + Ps3hn
             '2012-08-31
             PsvN = 0.5 * Kav * Gamar * (H_ext - En) ^ 2
             'The surcharge forces
