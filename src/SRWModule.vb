@@ -1773,7 +1773,7 @@ L0:
 
                 Wrb = (0.5 * h - Wu) * Gamai * H_p / 2
                 Arm1 = h + H_p / 3
-                Mbp = Wrp * Arm1
+                Mbp = Wrb * Arm1
             End If
             'Calculate Wip
             Wip = (0.5 * h - Wu) * h * Gamai
