@@ -33,16 +33,17 @@ Public Class WallTests
     End Sub
 
     ''' <summary>
-    ''' Opens SRW2 through MSE1, picks the method (Control2(13)) and LRFD, runs it and returns the
-    ''' external results ExResult(0..14).
+    ''' Opens SRW2 through MSE1, picks the method (Control2(13)) and LRFD, lets setup change the
+    ''' boxes, runs it and returns the external results ExResult(0..14).
     ''' </summary>
-    Private Shared Function RunMse(ByVal method As Integer, ByVal lrfd As Boolean) As String()
+    Private Shared Function RunMse(ByVal method As Integer, ByVal lrfd As Boolean, Optional ByVal setup As Action(Of SRW2) = Nothing) As String()
         Dim r(14) As String
         Forms.SRW2 = Nothing
         Dim w = Forms.SRW2
         AddHandler w.Shown, Sub()
                                 w.ComboBox2.SelectedIndex = method - 1
                                 w.CheckBox1.Checked = lrfd
+                                If setup IsNot Nothing Then setup(w)
                                 w.Button1.PerformClick()
                                 For i = 0 To 14
                                     r(i) = ExResult(i).Text
@@ -120,6 +121,109 @@ Public Class WallTests
         Dim r = RunMse(2, False)
         Assert.Equal("0.57", r(9))
         Assert.Equal("0.00", r(12))
+    End Sub
+
+    ''' <summary>
+    ''' A sliding resistance factor of 0.8 takes 0.8 of 329.7 = 263.8 in each of the family, and the
+    ''' ratio to 138 is 1.91.
+    ''' </summary>
+    <Theory>
+    <InlineData(1)>
+    <InlineData(3)>
+    <InlineData(4)>
+    Public Sub LrfdFactorsSlidingResistanceOnce(ByVal method As Integer)
+        OpenWall()
+        WindowsApplication1.AASHTOLRFD.WFactors(1, 11) = 0.8
+        Try
+            Dim r = RunMse(method, True)
+            Assert.Equal({"263.8", "1.91"}, {r(5), r(6)})
+        Finally
+            WindowsApplication1.AASHTOLRFD.WFactors(1, 11) = 1
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The ground behind the wall rises from the wall top (10.525, 11) to 12.5 over the 4.5 m of
+    ''' reinforcement and is level beyond, so the back slope breaks within the reinforced length.
+    ''' </summary>
+    Private Shared Sub OpenWallWithRisingCrest()
+        OpenWall()
+        For i = 0 To Control(11) - 1
+            If LineInfo(i, 0) = 1 And LineInfo(i, 1) = 10.525! And LineInfo(i, 2) = 11 Then LineInfo(i, 4) = 12.5
+            If LineInfo(i, 0) = 1 And LineInfo(i, 1) = 15.025! Then LineInfo(i, 2) = 12.5 : LineInfo(i, 4) = 12.5
+            If LineInfo(i, 0) = 1 And LineInfo(i, 1) = 14.5 And LineInfo(i, 4) = 11 Then LineInfo(i, 4) = 12.5
+            If LineInfo(i, 0) = 27 And LineInfo(i, 4) = 11 Then LineInfo(i, 4) = 12.5
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Railway code: the crest rises hb = 1.5 from the wall top (back slope 7.1°, Rankine Ka 0.341),
+    ''' so Ph over H_p = 7.5 is 209.5, and the 1.5 m of back soil, 19·1.5·4.5 = 128.3, weighs on the
+    ''' reinforced zone: (513 + 128.3 + 21.4 + 22.5)·tan 28° + 45 = 409.3.
+    ''' </summary>
+    <Fact>
+    Public Sub RailwayCountsTheBackSoil()
+        OpenWallWithRisingCrest()
+        Dim r = RunMse(3, False)
+        Assert.Equal({"209.5", "409.3"}, {r(4), r(5)})
+    End Sub
+
+    ''' <summary>
+    ''' NCMA, seismic (A 0.2, Kh 0.1): the slope breaks 1.5 up, above H_p = 0.34, so the slope soil
+    ''' over the inertia block, 2.7·19·0.34/2 = 8.7 at 6 + 0.34/3, adds Kh times its moment, 5.3, to
+    ''' the overturning moment.
+    ''' </summary>
+    <Fact>
+    Public Sub NcmaSeismicOverturningCountsTheSlopeSoil()
+        OpenWallWithRisingCrest()
+        Control(15) = 1 : SeismicInfo(1) = 0.2 : SeismicInfo(2) = 0
+        Try
+            Dim r = RunMse(2, False)
+            Assert.Equal({"408.5", "4.02"}, {r(7), r(9)})
+        Finally
+            Control(15) = 0 : SeismicInfo(1) = 0
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' NCMA with the water outside at 3 above the base: the two lower grids (0.4 and 2.4 up) take
+    ''' the retained soil under the water at its submerged weight 19 − 9.81; the top grid is dry.
+    ''' </summary>
+    <Fact>
+    Public Sub NcmaInternalSlidingUnderWater()
+        OpenWall()
+        RunMse(2, False, Sub(w) w.TextBox7.Text = "3")
+        Dim g = Forms.SRW2.DataGridView1
+        Assert.Equal({"8.61", "4.88", "3.76"}, {g.Rows(0).Cells(12).Value, g.Rows(1).Cells(12).Value, g.Rows(2).Cells(12).Value})
+    End Sub
+
+    ''' <summary>
+    ''' A peak acceleration of 0.4 gives Kh = 1.05·0.4 = 0.42, over tan(30° − 10°) on a 10° back
+    ''' slope: each of the family says so and shows no results.
+    ''' </summary>
+    <Theory>
+    <InlineData(1)>
+    <InlineData(3)>
+    <InlineData(4)>
+    Public Sub AashtoFamilyStopsWhenThePeakAccelerationIsTooHigh(ByVal method As Integer)
+        OpenWall()
+        Dim shown = 0
+        Dim t As New Windows.Forms.Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm").ToArray()
+                                   f.Close() : shown += 1
+                               Next
+                           End Sub
+        SeismicInfo(1) = 0.4
+        t.Start()
+        Try
+            Dim r = RunMse(method, False, Sub(w) w.TextBox16.Text = "10")
+            Assert.Equal({"", "", ""}, {r(0), r(4), r(6)})
+            Assert.Equal(1, shown)
+        Finally
+            t.Stop()
+            SeismicInfo(1) = 0
+        End Try
     End Sub
 
     <Fact>
