@@ -387,7 +387,7 @@ Partial Public Class VSMain
         X2 = GeoLine(LineNumber).X2
         Y2 = GeoLine(LineNumber).Y2
 
-        X1 -= X2
+        X1 = X2 - X1
         ' A vertical line would divide by zero, so its angle is set to π/2 directly.
         If X1 = 0 Then
             D = (Math.PI * 0.5)

@@ -170,6 +170,18 @@ Public Class DrawingTests
         Assert.Equal(New Single() {26, 30, 20, 30, 15}, Enumerable.Range(0, 5).Select(Function(i) LineInfo(0, i)).ToArray())
     End Sub
 
+    ' A sloped force gets the same arrowhead, pointing back along the line, when drawn as when
+    ' the drawing is redrawn.
+    <Fact>
+    Public Sub SlopedForceArrowIsDrawnAsRedrawn()
+        OpenMainWindow()
+        LineType = 26 : LineStatus = 1
+        TypePoint("30 20") : TypePoint("40 10")
+        Dim drawn = {ForceLeft(1).X1, ForceLeft(1).Y1, ForceRight(1).X1, ForceRight(1).Y1}
+        Arrange()
+        Assert.Equal({ForceLeft(1).X1, ForceLeft(1).Y1, ForceRight(1).X1, ForceRight(1).Y1}.Select(Function(v) Math.Round(v)), drawn.Select(Function(v) Math.Round(v)))
+    End Sub
+
     <Fact>
     Public Sub QuickBoundaryClosesAnOpenModel()
         OpenSample("sample1.slp")
