@@ -8,7 +8,7 @@ Partial Public Class VSMain
     Public Sub LineDraw(ByVal PX As Single, ByVal PY As Single)
         Dim I As Integer
         Dim temp1, temp2 As Single
-        Dim TempShape As OvalShape
+        Dim TempShape As OvalShape, Swapped As Boolean
 
         ' A call can use up to three slots (split remainder, new line, next start), so it is
         ' refused unless LineNumber + 2 is still within the 300 of LineInfo and GeoLine.
@@ -55,6 +55,7 @@ Partial Public Class VSMain
                 ' 3). For example, clicking (10,0) then (2,5) stores (2,5) to (10,0). SnapOn's
                 ' on-line test relies on this.
                 If XX < LineInfo(LineNumber, 1) Then
+                    Swapped = True
                     temp1 = LineInfo(LineNumber, 1)
                     temp2 = LineInfo(LineNumber, 2)
                     LineInfo(LineNumber, 1) = XX
@@ -112,9 +113,17 @@ Partial Public Class VSMain
                 If LineType = 26 Then
                     ' Runs after the swap, so this compares the right end with the left end.
                     ' Exiting here leaves LineStatus at 2 and LineNumber unchanged, so the next
-                    ' point redoes this line's second end.
+                    ' point redoes this line's second end: a swap is undone so the first point is
+                    ' the start again, and the refused end's marker is hidden.
                     If YY > LineInfo(LineNumber, 2) Then
                         MsgBox("Y1 must be greater than Y2")
+                        If Swapped Then
+                            LineInfo(LineNumber, 1) = XX
+                            LineInfo(LineNumber, 2) = YY
+                            GeoLine(LineNumber).X1 = GeoLine(LineNumber).X2
+                            GeoLine(LineNumber).Y1 = GeoLine(LineNumber).Y2
+                        End If
+                        EndShape2(LineNumber).Visible = False
                         Exit Sub
                     End If
                     Call CForceDraw()

@@ -168,6 +168,12 @@ Public Class DrawingTests
         TypePoint("30 15")
         Assert.Equal(1, Control2(16))
         Assert.Equal(New Single() {26, 30, 20, 30, 15}, Enumerable.Range(0, 5).Select(Function(i) LineInfo(0, i)).ToArray())
+        ' An end refused to the left keeps the first point as the start of the retried force, and
+        ' no marker stays at a refused end.
+        ProjectFileTests.AnswerDialogs("", Sub() TypePoint("20 10"))
+        Assert.False(EndShape2(1).Visible)
+        TypePoint("40 10")
+        Assert.Equal(New Single() {26, 30, 15, 40, 10}, Enumerable.Range(0, 5).Select(Function(i) LineInfo(1, i)).ToArray())
     End Sub
 
     ' A sloped force gets the same arrowhead, pointing back along the line, when drawn as when
