@@ -7,9 +7,9 @@ Partial Module FEMModule
     ''' table once at the end.
     ''' </summary>
     Public Sub TunnelReportDataBaseFill1()
-        ' Any statement that fails is skipped and the next one runs. A bad index or missing column
-        ' therefore leaves a row partly filled or leaves it out, and no error is reported.
-        On Error Resume Next
+        ' A failing statement raises its error to the caller, so Update at the end does not run
+        ' for an incomplete report.
+        On Error GoTo 0
         Dim StrTmp As String
         Dim cmdbr As OleDbCommandBuilder
         Dim dTheta As Double
