@@ -11,7 +11,7 @@ Partial Module FEMModule
 #Region "拱正坐标系支护内力与位移绘图"
     Public Sub TunnelDisplacementDraw1(ByVal DScale As Double)
         Dim Radio, X_All As Double
-        Dim I, JJ, RX, RY, RC, S As Int32
+        Dim I, JJ, S As Int32, RX, RY, RC As Double
         ''清图，画隧洞轮廓，计算图上点的坐标
         Call Clear()
         S = 0

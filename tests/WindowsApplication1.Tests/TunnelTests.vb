@@ -187,6 +187,26 @@ Public Class TunnelTests
         End Try
     End Sub
 
+    ' The closed form's displaced ring of the second combination is drawn about the tunnel's own
+    ' centre and radius, not whole-number ones: the crown only moves up and down (the second
+    ' combination's own nodes, not the first's) and the springline only sideways.
+    <Fact>
+    Public Sub ClosedFormDisplacedRingIsDrawnAroundTheTunnel()
+        LoadModel()
+        Addition(35) = 60.4 : Addition(36) = 6.3 : Addition(38) = 2.6
+        Lining_Generator(1)
+        RunCalculation(2, {"V", P, P, 0, 0, 1, 1.5}, {"H", P / 2, P / 2, 0, 0, 1, 1})
+        Try
+            iCom = 1
+            TunnelDisplacementDraw1(1)
+            Assert.Equal(60.4, Fsurface(12, 0), 4)
+            Assert.Equal(6.3, Fsurface(0, 1), 4)
+            Assert.Equal(6.3 + 2.6 + NodeDisplacement(NJ + 13, 1) / DMM(1, 0), Fsurface(12, 1), 4)
+        Finally
+            CloseForms()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ReportListsEachLoadWithItsOwnFactor()
         LoadModel()
