@@ -646,8 +646,8 @@ Partial Module FEM2D
         For I = 0 To 47
             X = CX + BR * Math.Cos(DT * I)
             Y = CY + BR * Math.Sin(DT * I)
-            DX = NodeDisplacement(NE * iCom + I + 1, 0)
-            DY = NodeDisplacement(NE * iCom + I + 1, 1)
+            DX = NodeDisplacement(NJ * iCom + I + 1, 0)
+            DY = NodeDisplacement(NJ * iCom + I + 1, 1)
 
             TotalLength = 9999999999.0#
             IFind = 0

@@ -207,6 +207,27 @@ Public Class TunnelTests
         End Try
     End Sub
 
+    ' The soil boundary takes the ring displacement of the combination being run: a boundary node
+    ' at ring point 0 gets node 1 of the second combination's block.
+    <Fact>
+    Public Sub SoilBoundaryTakesTheRingDisplacementOfItsCombination()
+        LoadModel()
+        Lining_Generator(1)
+        RunCalculation(2, {"V", P, P, 0, 0, 1, 1.5}, {"H", P / 2, P / 2, 0, 0, 1, 1})
+        Try
+            iCom = 1 : CX = 60 : CY = 6
+            FEM2D.NDOFN = 2 : FEM2D.Contraction = 0
+            ReDim FEM2D.COORD(1, 2), FEM2D.IFPRE(2), FEM2D.FIXED(2)
+            FEM2D.COORD(1, 1) = 63 : FEM2D.COORD(1, 2) = 6
+            FEM2D.NVPoint = 1 : FEM2D.VPoint(1) = 1
+            FEM2D.TunnelToSoil3()
+            Assert.Equal(NodeDisplacement(NJ + 1, 0), FEM2D.FIXED(1))
+            Assert.Equal(NodeDisplacement(NJ + 1, 1), FEM2D.FIXED(2))
+        Finally
+            CloseForms()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ReportListsEachLoadWithItsOwnFactor()
         LoadModel()
