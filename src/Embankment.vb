@@ -1311,8 +1311,8 @@ Module Embankment
                 LineN = LineN + 1
                 Drtemp = dsTemp.Tables(dbName2).NewRow
                 Drtemp.Item(0) = Format(LineN, "0000")
-                Drtemp.Item(4) = Format(LineInfo(NOW, 3), "#0.00")
-                Drtemp.Item(6) = Format(LineInfo(NOW, 4), "#0.00")
+                Drtemp.Item(4) = Format(LineInfo(NOW - 1, 3), "#0.00")
+                Drtemp.Item(6) = Format(LineInfo(NOW - 1, 4), "#0.00")
                 dsTemp.Tables(dbName2).Rows.Add(Drtemp)
             Next NPS
         End If

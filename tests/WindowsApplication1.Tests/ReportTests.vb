@@ -78,6 +78,22 @@ Public Class ReportTests
         Assert.Equal(Format(GridRein(1, 0, 2), "##0.0"), rows(layer)(4))
     End Sub
 
+    ' sample1's water table runs (0, 6), (40, 12), (80, 12); with the control line counting one
+    ' water table, the embankment report lists its three points, the last the end of its second
+    ' segment.
+    <Fact>
+    Public Sub EmbankmentReportListsTheWaterTableToItsEnd()
+        OpenSample()
+        Control(12) = 1
+        Embankment.EmbankmentReportDataBaseFill1()
+        Dim stored As New DataSet()
+        daTemp.Fill(stored, dbName2)
+        Dim rows = stored.Tables(dbName2).Rows.Cast(Of DataRow)().ToList()
+        Dim head = rows.FindIndex(Function(r) r(3).Equals("Ground Water"))
+        Assert.Equal("3", CStr(rows(head)(6)))
+        Assert.Equal({"0.00,6.00", "40.00,12.00", "80.00,12.00"}, rows.Skip(head + 2).Take(3).Select(Function(r) CStr(r(4)) & "," & CStr(r(6))))
+    End Sub
+
     <Fact>
     Public Sub WallReportBindsTheProjectAndSoilTablesTyped()
         OpenSample()
