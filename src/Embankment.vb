@@ -76,7 +76,7 @@ Module Embankment
         Dim Xtemp, TempY As Single
 
         ' Reduction weights for the reinforcement layers, applied in the order the layers are
-        ' found. First layer full, second 2/3, third 1/3.
+        ' found. First layer full, second 2/3, third 1/3; later layers add no strength.
         QQ(0) = 1.0!
         QQ(1) = 0.6666667!
         QQ(2) = 0.3333333!
@@ -200,7 +200,7 @@ Module Embankment
                 If Math.Abs(LineInfo(I, 2) - TempY) < TempU Then
                     J = LineInfo(I, 5)
                     ' NP2 indexes QQ, so the weights follow the order the lines are found.
-                    Strength_Grid = Strength_Grid + GridProp(J - 1, 0) * QQ(NP2)
+                    If NP2 < 3 Then Strength_Grid = Strength_Grid + GridProp(J - 1, 0) * QQ(NP2)
                     EA_Grid = EA_Grid + GridProp(J - 1, 0) * 2
                     NP2 = NP2 + 1
                 End If

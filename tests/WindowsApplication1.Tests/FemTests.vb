@@ -335,6 +335,31 @@ Public Class FemTests
         Assert.False(Forms.frmEmb.Visible)
     End Sub
 
+    ' Four geogrid layers (strength 200) within the 2.5 m arch height of the pile tops: the first
+    ' three count 1, 2/3 and 1/3, the fourth no more, so the strength over the 2.5 m spacing is
+    ' 2.5 × 200 × 2 = 1000, and the run goes on to the same pile-top force.
+    <Fact>
+    Public Sub EmbankmentWithFourGridLayersOverThePiles()
+        ProjectFileTests.ReadSample("embankment.slp")
+        ScaleFinder()
+        For Each level In {20.8!, 21.3!, 21.8!}
+            LineInfo(Control(11), 0) = 3 : LineInfo(Control(11), 1) = 0 : LineInfo(Control(11), 2) = level
+            LineInfo(Control(11), 3) = 40 : LineInfo(Control(11), 4) = level : LineInfo(Control(11), 5) = 1
+            Control(11) += 1
+        Next
+        Dim force As String = Nothing
+        OnForm = Function(f)
+                     If Not TypeOf f Is frmEmb Then Return False
+                     force = CStr(Forms.frmEmb.DataGridView1.Rows(4).Cells(2).Value)
+                     f.Close()
+                     Return True
+                 End Function
+        Control(20) = 16
+        Embankment.Pile_Supported_Embankment()
+        Assert.Equal(1000.0!, Embankment.Strength_Grid, 2)
+        Assert.Equal("445.59", force)
+    End Sub
+
     ' A 200 kPa strip on the block's top from x = 25 to 35 settles it the same however the load
     ' line was drawn.
     <Fact>
