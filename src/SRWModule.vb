@@ -1637,8 +1637,8 @@ L0:
         TS = Math.Tan(Arlfa_i)
 
         'Find the line which is cut by the failure plane
-        For JJ = WallLine(IMSEWall - 1, 6) + 1 To Control(0) - 1
-            ' Searching starts at index WallLine column 6 + 1; with no crossing FPoint keeps its
+        For JJ = WallLine(IMSEWall - 1, 0) + 1 To Control(0) - 1
+            ' Searching starts at index WallLine column 0 + 1; with no crossing FPoint keeps its
             ' old value.
             DD1 = LineInfo(JJ, 1)
             DD2 = LineInfo(JJ, 2)

@@ -198,6 +198,28 @@ Public Class WallTests
     End Sub
 
     ''' <summary>
+    ''' The same wall with the retained soil listed first, so the reinforced soil is soil 2 while
+    ''' the wall face is still line 1: the internal failure plane from the wall top (10.525, 11)
+    ''' meets the rising crest behind it at its start.
+    ''' </summary>
+    <Fact>
+    Public Sub NcmaFailurePlaneMeetsTheCrestBehindTheWall()
+        OpenWallWithRisingCrest()
+        For j = 0 To 19
+            Dim p = SoilProp(0, j) : SoilProp(0, j) = SoilProp(1, j) : SoilProp(1, j) = p
+        Next
+        Dim n = SoilName(0) : SoilName(0) = SoilName(1) : SoilName(1) = n
+        ' The soil labels give the lines their soils when MSE1 arranges them.
+        For i = 0 To Control2(0) - 1
+            LabelInfo(i, 3) = {0, 2, 1, 3}(CInt(LabelInfo(i, 3)))
+        Next
+        FPoint = 0
+        RunMse(2, False)
+        Assert.Equal(2, WallLine(0, 6))
+        Assert.Equal(10.525!, FPoint, 3)
+    End Sub
+
+    ''' <summary>
     ''' A peak acceleration of 0.4 gives Kh = 1.05·0.4 = 0.42, over tan(30° − 10°) on a 10° back
     ''' slope: each of the family says so and shows no results.
     ''' </summary>
