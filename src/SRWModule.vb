@@ -1749,7 +1749,7 @@ L0:
             Else
                 Wrb = Lp * Gamai * h1 / 2
             End If
-            If Fii < Fir Then
+            If Fii < Fif Then
                 RS = Cdsf * (qd * Lbq + Wri + Wrb + Psv + Pqdv) * Math.Tan(Fii)
             Else
                 RS = Cdsc * Cf * LL1 + Cdsf * (qd * Lbq + Wri + Wrb + Psv + Pqdv) * Math.Tan(Fif)
@@ -1785,7 +1785,7 @@ L0:
             AA = Psh + Pqdh + 0.5 * dPdynh
             BB = Psv + Pqdv + 0.5 * dPdynv
             ' Only half of the dynamic increments is added.
-            If Fii < Fir Then RS = Cdsf * (qd * Lbq + Wri + Wrb + (Psv + Pqdv + 0.5 * dPdynv)) * Math.Tan(Fii) _
+            If Fii < Fif Then RS = Cdsf * (qd * Lbq + Wri + Wrb + (Psv + Pqdv + 0.5 * dPdynv)) * Math.Tan(Fii) _
             Else RS = Cdsc * Cf * LL1 + Cdsf * (qd * Lbq + Wri + Wrb + (Psv + Pqdv + 0.5 * dPdynv)) * Math.Tan(Fif)
             'Water Weight
             Ww = h * Wu * Gamaw

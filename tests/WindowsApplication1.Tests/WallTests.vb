@@ -198,6 +198,25 @@ Public Class WallTests
     End Sub
 
     ''' <summary>
+    ''' NCMA with the retained soil at φ 36°, above the reinforced 34° and the foundation 28°: the
+    ''' base slides on the weaker foundation, 10·4.5 + tan 28° times the vertical load, 563.8
+    ''' statically (45 + 299.8) and 569.1 in the seismic run with A 0.2 (45 + 302.6).
+    ''' </summary>
+    <Theory>
+    <InlineData(0, "344.8")>
+    <InlineData(1, "347.6")>
+    Public Sub NcmaBaseSlidesOnTheWeakerFoundation(ByVal seismic As Integer, ByVal resistance As String)
+        OpenWall()
+        SoilProp(1, 3) = 36
+        Control(15) = seismic : SeismicInfo(1) = 0.2 * seismic : SeismicInfo(2) = 0
+        Try
+            Assert.Equal(resistance, RunMse(2, False)(5))
+        Finally
+            Control(15) = 0 : SeismicInfo(1) = 0
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The same wall with the retained soil listed first, so the reinforced soil is soil 2 while
     ''' the wall face is still line 1: the internal failure plane from the wall top (10.525, 11)
     ''' meets the rising crest behind it at its start.
