@@ -2506,8 +2506,8 @@ L0:
                 WipN = (0.5 * h - Wu) * (h - En) * Gamai
                 WwN2 = (h - En) * Wu * Gamaw
                 PirI = Kh * (WwN2 + WipN + Wrb)
-                ' Seismic friction uses Tan(Fir) plus facing shear.
-                Rsn = Cdsf * (Win + Wrb + qd * Lb + (PsvN + QH2N + 0.5 * PdynvN)) * Math.Tan(Fir) + Husn
+                ' Seismic friction uses Tan(Fii) plus facing shear, as the static case does.
+                Rsn = Cdsf * (Win + Wrb + qd * Lb + (PsvN + QH2N + 0.5 * PdynvN)) * Math.Tan(Fii) + Husn
                 Phn = QsPrN + QH1N + 0.5 * PdynhN + PirI
             Else
                 Rsn = Cdsf * (Win + Wrb + qd * Lb + PsvN + QH2N) * Math.Tan(Fii) + Husn

@@ -239,6 +239,24 @@ Public Class WallTests
     End Sub
 
     ''' <summary>
+    ''' NCMA seismic (A 0.2): each grid's sliding resistance is the reinforced soil's friction,
+    ''' tan 34°, as in the static run, plus the facing shear. Top grid: 95.8 over 17.2; with the
+    ''' retained soil's tan 30° it would be 83.9.
+    ''' </summary>
+    <Fact>
+    Public Sub NcmaSeismicInternalSlidingUsesTheReinforcedSoil()
+        OpenWall()
+        Control(15) = 1 : SeismicInfo(1) = 0.2 : SeismicInfo(2) = 0
+        Try
+            RunMse(2, False)
+            Dim g = Forms.SRW2.DataGridView1
+            Assert.Equal({"5.56", "3.49", "2.63"}, {g.Rows(0).Cells(12).Value, g.Rows(1).Cells(12).Value, g.Rows(2).Cells(12).Value})
+        Finally
+            Control(15) = 0 : SeismicInfo(1) = 0
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' A peak acceleration of 0.4 gives Kh = 1.05·0.4 = 0.42, over tan(30° − 10°) on a 10° back
     ''' slope: each of the family says so and shows no results.
     ''' </summary>
