@@ -676,8 +676,8 @@ L0:
                 l = l + 1
                 row = dsTemp.Tables(dbName2).NewRow()
                 row.Item(0) = Format(l, "0000")
-                row.Item(4) = Format(LineInfo(myLines, 3), "#0.00")
-                row.Item(6) = Format(LineInfo(myLines, 4), "#0.00")
+                row.Item(4) = Format(LineInfo(myLines - 1, 3), "#0.00")
+                row.Item(6) = Format(LineInfo(myLines - 1, 4), "#0.00")
                 dsTemp.Tables(dbName2).Rows.Add(row)
 
             Next i
@@ -1778,8 +1778,8 @@ L0:
                 l = l + 1
                 row = dsTemp.Tables(dbName2).NewRow()
                 row.Item(0) = Format(l, "0000")
-                row.Item(4) = Format(LineInfo(myLines, 3), "#0.00")
-                row.Item(6) = Format(LineInfo(myLines, 4), "#0.00")
+                row.Item(4) = Format(LineInfo(myLines - 1, 3), "#0.00")
+                row.Item(6) = Format(LineInfo(myLines - 1, 4), "#0.00")
                 dsTemp.Tables(dbName2).Rows.Add(row)
 
             Next i

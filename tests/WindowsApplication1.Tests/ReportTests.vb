@@ -79,19 +79,22 @@ Public Class ReportTests
     End Sub
 
     ' sample1's water table runs (0, 6), (40, 12), (80, 12); with the control line counting one
-    ' water table, the embankment report lists its three points, the last the end of its second
-    ' segment.
+    ' water table, the embankment and slope reports list its three points, the last the end of its
+    ' second segment.
     <Fact>
-    Public Sub EmbankmentReportListsTheWaterTableToItsEnd()
+    Public Sub ReportsListTheWaterTableToItsEnd()
         OpenSample()
         Control(12) = 1
-        Embankment.EmbankmentReportDataBaseFill1()
-        Dim stored As New DataSet()
-        daTemp.Fill(stored, dbName2)
-        Dim rows = stored.Tables(dbName2).Rows.Cast(Of DataRow)().ToList()
-        Dim head = rows.FindIndex(Function(r) r(3).Equals("Ground Water"))
-        Assert.Equal("3", CStr(rows(head)(6)))
-        Assert.Equal({"0.00,6.00", "40.00,12.00", "80.00,12.00"}, rows.Skip(head + 2).Take(3).Select(Function(r) CStr(r(4)) & "," & CStr(r(6))))
+        Dim points = {"0.00,6.00", "40.00,12.00", "80.00,12.00"}
+        For Each fill As Action In New Action() {AddressOf Embankment.EmbankmentReportDataBaseFill1, AddressOf Reports.SlopeReportDataBaseFill, AddressOf Reports.SlopeReportDataBaseFill1}
+            fill()
+            Dim stored As New DataSet()
+            daTemp.Fill(stored, dbName2)
+            Dim rows = stored.Tables(dbName2).Rows.Cast(Of DataRow)().ToList()
+            Dim head = rows.FindIndex(Function(r) r(3).Equals("Ground Water") Or r(5).Equals("地下水位有"))
+            Assert.Equal("3", CStr(rows(head)(6)))
+            Assert.Equal(points, rows.Skip(head + 2).Take(3).Select(Function(r) CStr(r(4)) & "," & CStr(r(6))))
+        Next
     End Sub
 
     <Fact>
