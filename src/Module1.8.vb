@@ -22,7 +22,7 @@ Partial Module Module1
         Dim ArrayR2 As Integer
         Dim ArrayC1 As Integer
         Dim XM1, YM1, T As Single
-        ReDim TArray(40, 2)
+        ReDim TArray(300, 2)
 
         '----------------------------------
         ReDim SelectedLines(300, 0)
@@ -211,7 +211,7 @@ gd:
                     ArrayR2 = 0
                     ' Each selected line is tagged 1 if its first endpoint is strictly inside the
                     ' rectangle, or 2 if only its second is. Otherwise it is tagged 3 and counted
-                    ' in ArrayC1. TArray has 41 rows, so more than 41 selected lines run past it.
+                    ' in ArrayC1. TArray has a row for each line the selection can hold.
                     ArrayC1 = 0
                     For I = 0 To N - 1
                         Tag1 = SelectedLines(I, 0)
@@ -436,7 +436,7 @@ gd:
         Dim XX1, YA, YC, XE As Single
         Dim XMean, Xe1, Ze1 As Single
         Dim YMean As Single
-        ReDim TArray(40, 2)
+        ReDim TArray(300, 2)
 
         ' The undo record is taken before every action, including the ones that only open a
         ' dialog.

@@ -335,4 +335,28 @@ Public Class DrawingTests
         Mouse("PanelP_MouseUp", MouseButtons.Left, 75, 30)
         Assert.Equal(250, NSelected)
     End Sub
+
+    ' A window over more than 41 line ends: connect and midpoint move every one of them to the mean.
+    <Fact>
+    Public Sub ConnectAndMidpointTakeMoreThan41Lines()
+        For Each midpoint In {False, True}
+            OpenMainWindow()
+            For j = 0 To 44
+                For i = 0 To 4 : LineInfo(j, i) = {1, 10, 10 + j / 10, 30, 10 + j / 10}(i) : Next
+            Next
+            Control(11) = 45
+            Arrange()
+            LineType = 25 : NewSelection = True
+            Mouse("PanelP_MouseDown", MouseButtons.Left, 25, 5)
+            Mouse("PanelP_MouseUp", MouseButtons.Left, 35, 20)
+            Assert.Equal(45, NSelected)
+            If midpoint Then
+                ActiveOn = 6 : LineActions()
+            Else
+                ActiveOn = 3 : ProjectFileTests.AnswerDialogs("", AddressOf GroupSelectPro)
+            End If
+            Assert.Equal(45, Control(11))
+            Assert.All(Enumerable.Range(0, 45), Sub(j) Assert.True(LineInfo(j, 3) = 30 And Math.Abs(LineInfo(j, 4) - 12.2) < 0.01))
+        Next
+    End Sub
 End Class
