@@ -277,10 +277,10 @@ gd:
                             Y1 = LineInfo(Tag1, 4)
                             LineInfo(Tag1, 3) = XM1
                             LineInfo(Tag1, 4) = YM1
-                            Control(11) = Control(11) + 1
                             ' N is overwritten here; the rest of this loop reads only TArray and
                             ' ArrayR2.
                             N = Control(11)
+                            Control(11) = Control(11) + 1
                             LineInfo(N, 0) = LineInfo(Tag1, 0)
                             LineInfo(N, 1) = XM1
                             LineInfo(N, 2) = YM1
@@ -582,10 +582,10 @@ gd:
                         Y1 = LineInfo(N1, 4)
                         LineInfo(N1, 3) = XMean
                         LineInfo(N1, 4) = YMean
-                        Control(11) = Control(11) + 1
                         ' Count is reused as the new row index; this loop is bounded by K, not
                         ' Count.
                         Count = Control(11)
+                        Control(11) = Control(11) + 1
                         LineInfo(Count, 0) = LineInfo(N1, 0)
                         LineInfo(Count, 1) = XMean
                         LineInfo(Count, 2) = YMean

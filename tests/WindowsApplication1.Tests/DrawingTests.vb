@@ -359,4 +359,30 @@ Public Class DrawingTests
             Assert.All(Enumerable.Range(0, 45), Sub(j) Assert.True(LineInfo(j, 3) = 30 And Math.Abs(LineInfo(j, 4) - 12.2) < 0.01))
         Next
     End Sub
+
+    ' A line crossing the window with no end in it is split at the mean, and its second half is
+    ' the next row, even when that row is the last LineInfo has.
+    <Fact>
+    Public Sub ConnectAndMidpointSplitACrossingLineIntoTheNextRow()
+        For Each midpoint In {False, True}
+            OpenMainWindow()
+            For j = 0 To 299
+                For i = 0 To 4 : LineInfo(j, i) = If(j = 0, New Single() {1, 20, 100, 40, 100}, If(j = 1, New Single() {1, 41, 90, 41, 110}, New Single() {1, 60, j / 10, 70, j / 10}))(i) : Next
+            Next
+            Control(11) = 300
+            Arrange()
+            LineType = 25 : NewSelection = True
+            Mouse("PanelP_MouseDown", MouseButtons.Left, 39, 99)
+            Mouse("PanelP_MouseUp", MouseButtons.Left, 43, 102)
+            If midpoint Then
+                ActiveOn = 6 : LineActions()
+            Else
+                ActiveOn = 3 : ProjectFileTests.AnswerDialogs("", AddressOf GroupSelectPro)
+            End If
+            Dim rows = Enumerable.Range(0, Control(11)).Select(Function(i) String.Join(",", Enumerable.Range(1, 4).Select(Function(j) LineInfo(i, j))))
+            Assert.Equal(301, Control(11))
+            Assert.Contains("40,100,41,90", rows)
+            Assert.Contains("40,100,41,110", rows)
+        Next
+    End Sub
 End Class
