@@ -286,6 +286,8 @@ gd:
                             LineInfo(N, 2) = YM1
                             LineInfo(N, 3) = X1
                             LineInfo(N, 4) = Y1
+                            LineInfo(N, 5) = LineInfo(Tag1, 5)
+                            LineInfo(N, 6) = LineInfo(Tag1, 6)
 
 
                         End If
@@ -591,6 +593,8 @@ gd:
                         LineInfo(Count, 2) = YMean
                         LineInfo(Count, 3) = X1
                         LineInfo(Count, 4) = Y1
+                        LineInfo(Count, 5) = LineInfo(N1, 5)
+                        LineInfo(Count, 6) = LineInfo(N1, 6)
                     End If
                 Next I
                 '----------------------------------------------------------------

@@ -385,4 +385,28 @@ Public Class DrawingTests
             Assert.Contains("40,100,41,110", rows)
         Next
     End Sub
+
+    ' Both halves of a split line keep its row's other columns: a load's number and an inactive
+    ' line's saved type.
+    <Fact>
+    Public Sub ConnectAndMidpointSplitHalvesKeepTheLoadAndSavedType()
+        For Each midpoint In {False, True}
+            OpenMainWindow()
+            For Each row In {New Single() {1, 20, 100, 40, 100, 0, 0}, New Single() {4, 30, 101, 50, 101, 1, 0}, New Single() {30, 41, 90, 41, 110, 0, 1}}
+                For i = 0 To 6 : LineInfo(Control(11), i) = row(i) : Next
+                Control(11) += 1
+            Next
+            Arrange()
+            LineType = 25 : NewSelection = True
+            Mouse("PanelP_MouseDown", MouseButtons.Left, 39, 99)
+            Mouse("PanelP_MouseUp", MouseButtons.Left, 43, 102)
+            If midpoint Then
+                ActiveOn = 6 : LineActions()
+            Else
+                ActiveOn = 3 : ProjectFileTests.AnswerDialogs("", AddressOf GroupSelectPro)
+            End If
+            Dim kept = Enumerable.Range(0, Control(11)).Where(Function(i) LineInfo(i, 0) <> 1).Select(Function(i) LineInfo(i, 0) & "," & LineInfo(i, 5) & "," & LineInfo(i, 6))
+            Assert.Equal({"30,0,1", "30,0,1", "4,1,0", "4,1,0"}, kept.OrderBy(Function(r) r))
+        Next
+    End Sub
 End Class
