@@ -8,7 +8,7 @@ Partial Module Shoring
 
     ''' <summary>
     ''' Repeats until both ratios exceed their PartialF1 limits. Each pass raises column 33 by 10%
-    ''' for every row, and the four sums are not cleared between passes. There is no other exit.
+    ''' for every row and works the four sums out afresh. There is no other exit.
     ''' </summary>
     Public Sub SafetyFactor1()
         MaxF = 0 : MaxB = 0
@@ -20,6 +20,7 @@ Partial Module Shoring
         Dim dX As Single
         FSembm = 0 : FSembx = 0
         Do Until FSembm > PartialF1(7) And FSembx > PartialF1(6)
+            MaxF = 0 : MaxB = 0 : Sum1 = 0 : Sum2 = 0
             ' Starts at row 1 because each strip also reads row I - 1, so row 0 must be filled.
             For I = 1 To mRow
                 InternalData(I, 33) = InternalData(I, 33) + InternalData(I, 33) * 0.1

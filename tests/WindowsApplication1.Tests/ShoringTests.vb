@@ -179,4 +179,17 @@ Public Class ShoringTests
         Assert.Equal(18.0!, SRWModule.Gamai, 3)
         Assert.Empty(Messages)
     End Sub
+
+    ' The dig to 13 with the upper strut (case 1) is short of the embedment factors at first: the
+    ' strut's load on the wall is raised a tenth at a time and each raise is judged on its own
+    ' sums, so the ninth (66.1 × 1.1^9 = 155.9) is the first to lift the force factor over 1.5.
+    <Fact>
+    Public Sub EmbedmentFactorsComeFromTheLastRaiseOfTheStrutLoad()
+        ReadProject()
+        RunStage(1)
+        Dim strutRow = Enumerable.Range(0, 121).Single(Function(r) InternalData(r, 33) <> 0)
+        Assert.Equal(-Shoring.Bracing(0, 1) * 1.1 ^ 9, InternalData(strutRow, 33), 1)
+        Assert.Equal(1.53, Shoring.FSembx, 2)
+        Assert.Equal(1.78, Shoring.FSembm, 2)
+    End Sub
 End Class
