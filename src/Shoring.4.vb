@@ -265,6 +265,13 @@ Partial Module Shoring
             Qrow.Item(44) = Format(WallLine(0, 1) + InterDepth * r, "#.#0")
             dsTemp.Tables(dbName2).Rows.Add(Qrow)
         Next
+        ' The slope's forces at the pile, as FindPress works them out: downslope driving and
+        ' resisting, upslope force the pile needs, and with iCase 1 the downslope support.
+        Sd = SUMBS(Index1) - PILFOR(Index1, 0)
+        Beton = SUMBS(Index1) * FSs(Index1) - PILFOR(Index1, 1)
+        DredgeLevel = UpslopeFS * PILFOR(Index1, 0) / PartialF(11) - PILFOR(Index1, 1)
+        If iCase = 1 Then Qd = Beton / DownslopeFS * PartialF(11) - Sd
+        If Qd < 0 Then Qd = 0
         frmAnalysis.Label20.Text = Format(Sd, "##")
         frmAnalysis.Label21.Text = Format(Beton, "##")
         frmAnalysis.Label22.Text = Format(PILFOR(Index1, 0), "##")

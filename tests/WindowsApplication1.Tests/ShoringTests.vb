@@ -192,4 +192,20 @@ Public Class ShoringTests
         Assert.Equal(1.53, Shoring.FSembx, 2)
         Assert.Equal(1.78, Shoring.FSembm, 2)
     End Sub
+
+    ' The pile run on the wall line shows the slope's forces at the pile in the analysis panel, as
+    ' the pile design does: downslope 500 × 1.2 against 400 and 450, downslope FS 1.25, upslope 1.5.
+    <Fact>
+    Public Sub WallPileRunShowsTheSlopeForces()
+        ReadProject()
+        NModule(2) = 1
+        SysFileName = VSPath & "VS5PF.dll"
+        DataConnection()
+        DataConnection2()
+        Shoring.Index1 = 0 : SUMBS(0) = 500 : FSs(0) = 1.2 : PILFOR(0, 0) = 400 : PILFOR(0, 1) = 450
+        Shoring.UpslopeFS = 1.5 : Shoring.DownslopeFS = 1.25 : PartialF(11) = 1 : Shoring.HForce = 130
+        Shoring.FindPress3(1)
+        Dim panel = Global.WindowsApplication1.My.MyProject.Forms.frmAnalysis
+        Assert.Equal({"100", "150", "20", "600", "1.5"}, {panel.Label20.Text, panel.Label21.Text, panel.Label26.Text, panel.Label25.Text, panel.Label24.Text})
+    End Sub
 End Class
