@@ -3,7 +3,7 @@ Partial Module SlopeStability
     Sub Block()
         IBLK = 1 : NIPT = 1 : M = 0
         FRTYFV = 45.0 * RD
-        ISEARC = 1 : ISURF = 0 : MB = 0
+        ISEARC = 1 : ISURF = 0 : MB = 0 : IEXIT = 0
         Dim S1 As String
         If NTrial < 10 Then
             S1 = "MINIMUM OF FAILURE SURFACES MUST BE GREATER THAN 10"
@@ -100,6 +100,8 @@ Partial Module SlopeStability
             ' takes each new candidate.
             If M2 < 11 Then M2 = M2 + 1
             Call BLKSUF()
+            ' BLKSUF gives up with IEXIT = 1 and its message when no surface reaches the ground.
+            If IEXIT = 1 Then Exit Sub
             '-----Compute the factor of safety for the current surface
             Call EXECUT()
             '-----Save critical data in the location of least safe surfaces

@@ -134,6 +134,25 @@ Public Class SlopeStabilityTests
         Assert.Equal(3.0049, FSs(0), 3)
     End Sub
 
+    ' A limit line at x = 2 stands between a block at x = 3 and the ground on its left, so no left
+    ' extension reaches the ground: the search stops at the first trial with the message and keeps
+    ' no unfinished surface. With the limit line moved out of the way the next run searches again.
+    <Fact>
+    Public Sub BlockThatCannotReachTheGroundStopsWithTheMessage()
+        OpenWindow(2, 1)
+        Window.TextBox8.Text = "20"
+        Window.DataGridView1.Rows.Add("3", "7.2", "3.2", "7.2", "0.2")
+        LineInfo(12, 0) = 5 : LineInfo(12, 1) = 2 : LineInfo(12, 2) = 0 : LineInfo(12, 3) = 2 : LineInfo(12, 4) = 10 : LineInfo(12, 5) = 1
+        Control(11) = 13
+        LineNumber = 13
+        Run()
+        Assert.Equal(1, Messages.Where(Function(m) m = "THE LAST POINT IS ON GROUND SURFACE").Count)
+        Assert.Equal(0, Nsurface)
+        LineInfo(12, 1) = 75 : LineInfo(12, 3) = 75
+        Run()
+        Assert.Equal(20, Nsurface)
+    End Sub
+
     <Fact>
     Public Sub EmptySearchRangeGivesTheProgramsMessage()
         OpenWindow(0)
