@@ -328,9 +328,9 @@ eHandler:
                 InputString4 = objReader.ReadLine()
                 InputString = objReader.ReadLine() : LineInfo(K, 2) = Val(InputString)
                 ' Each further code 10 is a new vertex. It closes the current row and seeds the
-                ' next row's start with this row's columns 3 and 4. The first line that is not
-                ' code 10 ends the polyline, and the seeded start after the last vertex stays
-                ' uncounted.
+                ' next row's start with this vertex, before the row's ends are put left to right.
+                ' The first line that is not code 10 ends the polyline, and the seeded start after
+                ' the last vertex stays uncounted.
                 While True
 10:                 InputString2 = objReader.ReadLine() : InputString2 = Trim(InputString2)
                     If InputString2 = "10" Then
@@ -338,14 +338,14 @@ eHandler:
                         InputString4 = objReader.ReadLine()
                         InputString = objReader.ReadLine() : LineInfo(K, 4) = Val(InputString)
                         LineInfo(K, 0) = 1
+                        LineInfo(K + 1, 1) = LineInfo(K, 3)
+                        LineInfo(K + 1, 2) = LineInfo(K, 4)
                         If LineInfo(K, 1) > LineInfo(K, 3) Then
                             A = LineInfo(K, 1) : B = LineInfo(K, 2)
                             LineInfo(K, 1) = LineInfo(K, 3) : LineInfo(K, 2) = LineInfo(K, 4)
                             LineInfo(K, 3) = A : LineInfo(K, 4) = B
                         End If
                         Control(11) = Control(11) + 1
-                        LineInfo(K + 1, 1) = LineInfo(K, 3)
-                        LineInfo(K + 1, 2) = LineInfo(K, 4)
                         K = Control(11)
                         InputString2 = ""
                         GoTo 10

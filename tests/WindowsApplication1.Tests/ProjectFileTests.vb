@@ -137,6 +137,18 @@ Public Class ProjectFileTests
         Assert.Equal("lb", Units(1))
     End Sub
 
+    ' A polyline drawn from right to left comes in as the segments between its own vertices.
+    <Fact>
+    Public Sub DxfPolylineDrawnRightToLeftKeepsItsSegments()
+        Dim dxf = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".DXF")
+        File.WriteAllLines(dxf, {"0", "SECTION", "2", "ENTITIES", "0", "LWPOLYLINE", "8", "0", "90", "4",
+                                 "10", "30", "20", "10", "10", "20", "20", "10", "10", "10", "20", "5", "10", "0", "20", "5",
+                                 "0", "ENDSEC", "0", "EOF"})
+        ReadAs(dxf, AddressOf STABL.DXFFileReadPro)
+        Assert.Equal(3, Control(11))
+        Assert.Equal({"1,0,5,10,5", "1,10,5,20,10", "1,20,10,30,10"}, Rows(3))
+    End Sub
+
     <Fact>
     Public Sub StablExportReadsBackTheSameModel()
         Initialization()
