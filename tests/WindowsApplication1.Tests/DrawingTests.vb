@@ -336,6 +336,22 @@ Public Class DrawingTests
         Assert.Equal(250, NSelected)
     End Sub
 
+    ''' <summary>
+    ''' Selects the lines in the window from (x1, y1) to (x2, y2) and runs midpoint (LineActions) or
+    ''' connect (GroupSelectPro, answered Yes) on them.
+    ''' </summary>
+    Private Shared Sub ConnectOrMidpoint(ByVal midpoint As Boolean, ByVal x1 As Single, ByVal y1 As Single, ByVal x2 As Single, ByVal y2 As Single)
+        Arrange()
+        LineType = 25 : NewSelection = True
+        Mouse("PanelP_MouseDown", MouseButtons.Left, x1, y1)
+        Mouse("PanelP_MouseUp", MouseButtons.Left, x2, y2)
+        If midpoint Then
+            ActiveOn = 6 : LineActions()
+        Else
+            ActiveOn = 3 : ProjectFileTests.AnswerDialogs("", AddressOf GroupSelectPro)
+        End If
+    End Sub
+
     ' A window over more than 41 line ends: connect and midpoint move every one of them to the mean.
     <Fact>
     Public Sub ConnectAndMidpointTakeMoreThan41Lines()
@@ -345,16 +361,8 @@ Public Class DrawingTests
                 For i = 0 To 4 : LineInfo(j, i) = {1, 10, 10 + j / 10, 30, 10 + j / 10}(i) : Next
             Next
             Control(11) = 45
-            Arrange()
-            LineType = 25 : NewSelection = True
-            Mouse("PanelP_MouseDown", MouseButtons.Left, 25, 5)
-            Mouse("PanelP_MouseUp", MouseButtons.Left, 35, 20)
+            ConnectOrMidpoint(midpoint, 25, 5, 35, 20)
             Assert.Equal(45, NSelected)
-            If midpoint Then
-                ActiveOn = 6 : LineActions()
-            Else
-                ActiveOn = 3 : ProjectFileTests.AnswerDialogs("", AddressOf GroupSelectPro)
-            End If
             Assert.Equal(45, Control(11))
             Assert.All(Enumerable.Range(0, 45), Sub(j) Assert.True(LineInfo(j, 3) = 30 And Math.Abs(LineInfo(j, 4) - 12.2) < 0.01))
         Next
@@ -370,15 +378,7 @@ Public Class DrawingTests
                 For i = 0 To 4 : LineInfo(j, i) = If(j = 0, New Single() {1, 20, 100, 40, 100}, If(j = 1, New Single() {1, 41, 90, 41, 110}, New Single() {1, 60, j / 10, 70, j / 10}))(i) : Next
             Next
             Control(11) = 300
-            Arrange()
-            LineType = 25 : NewSelection = True
-            Mouse("PanelP_MouseDown", MouseButtons.Left, 39, 99)
-            Mouse("PanelP_MouseUp", MouseButtons.Left, 43, 102)
-            If midpoint Then
-                ActiveOn = 6 : LineActions()
-            Else
-                ActiveOn = 3 : ProjectFileTests.AnswerDialogs("", AddressOf GroupSelectPro)
-            End If
+            ConnectOrMidpoint(midpoint, 39, 99, 43, 102)
             Dim rows = Enumerable.Range(0, Control(11)).Select(Function(i) String.Join(",", Enumerable.Range(1, 4).Select(Function(j) LineInfo(i, j))))
             Assert.Equal(301, Control(11))
             Assert.Contains("40,100,41,90", rows)
@@ -396,15 +396,7 @@ Public Class DrawingTests
                 For i = 0 To 6 : LineInfo(Control(11), i) = row(i) : Next
                 Control(11) += 1
             Next
-            Arrange()
-            LineType = 25 : NewSelection = True
-            Mouse("PanelP_MouseDown", MouseButtons.Left, 39, 99)
-            Mouse("PanelP_MouseUp", MouseButtons.Left, 43, 102)
-            If midpoint Then
-                ActiveOn = 6 : LineActions()
-            Else
-                ActiveOn = 3 : ProjectFileTests.AnswerDialogs("", AddressOf GroupSelectPro)
-            End If
+            ConnectOrMidpoint(midpoint, 39, 99, 43, 102)
             Dim kept = Enumerable.Range(0, Control(11)).Where(Function(i) LineInfo(i, 0) <> 1).Select(Function(i) LineInfo(i, 0) & "," & LineInfo(i, 5) & "," & LineInfo(i, 6))
             Assert.Equal({"30,0,1", "30,0,1", "4,1,0", "4,1,0"}, kept.OrderBy(Function(r) r))
         Next

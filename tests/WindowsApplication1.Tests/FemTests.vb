@@ -305,13 +305,8 @@ Public Class FemTests
         Assert.Contains("No room for another stage.", Messages)
     End Sub
 
-    ' Pile-top force of the arching method: σs = 72.21 kPa on the soil between caps (triangular
-    ' layout, spacing 2.5 m, arch span 5 m, Kp = 3), the rest of (γH + q) = 120 kPa on the tributary
-    ' area 7.8125 m² goes to the 1 m² cap: (120 - 72.21) × 7.8125 + 72.21 = 445.59 kN.
-    <Fact>
-    Public Sub EmbankmentGivesThePileTopForceOfTheArchingMethod()
-        ProjectFileTests.ReadSample("embankment.slp")
-        ScaleFinder()
+    ''' <summary>Runs the embankment with 16 piles and returns the pile-top force its window shows.</summary>
+    Private Function RunEmbankment() As String
         Dim force As String = Nothing
         OnForm = Function(f)
                      If Not TypeOf f Is frmEmb Then Return False
@@ -321,7 +316,17 @@ Public Class FemTests
                  End Function
         Control(20) = 16
         Embankment.Pile_Supported_Embankment()
-        Assert.Equal("445.59", force)
+        Return force
+    End Function
+
+    ' Pile-top force of the arching method: σs = 72.21 kPa on the soil between caps (triangular
+    ' layout, spacing 2.5 m, arch span 5 m, Kp = 3), the rest of (γH + q) = 120 kPa on the tributary
+    ' area 7.8125 m² goes to the 1 m² cap: (120 - 72.21) × 7.8125 + 72.21 = 445.59 kN.
+    <Fact>
+    Public Sub EmbankmentGivesThePileTopForceOfTheArchingMethod()
+        ProjectFileTests.ReadSample("embankment.slp")
+        ScaleFinder()
+        Assert.Equal("445.59", RunEmbankment())
         Assert.Equal(2, Messages.Count)
     End Sub
 
@@ -347,17 +352,8 @@ Public Class FemTests
             LineInfo(Control(11), 3) = 40 : LineInfo(Control(11), 4) = level : LineInfo(Control(11), 5) = 1
             Control(11) += 1
         Next
-        Dim force As String = Nothing
-        OnForm = Function(f)
-                     If Not TypeOf f Is frmEmb Then Return False
-                     force = CStr(Forms.frmEmb.DataGridView1.Rows(4).Cells(2).Value)
-                     f.Close()
-                     Return True
-                 End Function
-        Control(20) = 16
-        Embankment.Pile_Supported_Embankment()
+        Assert.Equal("445.59", RunEmbankment())
         Assert.Equal(1000.0!, Embankment.Strength_Grid, 2)
-        Assert.Equal("445.59", force)
     End Sub
 
     ' A 200 kPa strip on the block's top from x = 25 to 35 settles it the same however the load
