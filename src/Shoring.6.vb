@@ -214,8 +214,9 @@ Partial Module Shoring
             If MaxF > 0 And FSembm > PartialF1(5) Then nRow = j : Exit For
         Next j
         ' The difference of the totals at the stop row becomes a point load at the first row at or
-        ' below the brace. Bracing(0, 1) holds it with the sign reversed.
-        For j As Integer = 0 To 120
+        ' below the brace, and below the top row, which the factors and the shear and moment do not
+        ' read (a brace at the wall top). Bracing(0, 1) holds it with the sign reversed.
+        For j As Integer = 1 To 120
             If InternalData(j, 0) <= Bracing(0, 0) Then
                 InternalData(j, 33) = MaxF - MaxB
                 Bracing(0, 1) = -InternalData(j, 33)
@@ -268,7 +269,7 @@ Partial Module Shoring
             If Multi > 1 And j >= mRow Then Exit For
             If MaxF > 0 And FSembm > PartialF1(5) Then nRow = j : Exit For
         Next j
-        For j As Integer = 0 To 120
+        For j As Integer = 1 To 120
             If InternalData(j, 0) <= Bracing(0, 0) Then
                 InternalData(j, 33) = MaxF - MaxB
                 Bracing(0, 1) = -InternalData(j, 33)

@@ -193,7 +193,9 @@ Partial Module Shoring
 
         '***********************************************************
         '***  find moment at place where is y:=-M/Fy
-        t = 0
+        ' From row 1: the factors and the shear and moment do not read the top row, so a brace at
+        ' the wall top is loaded on the row below it.
+        t = 1
         For k = 0 To NBracing - 1
             While InternalData(t, 0) > Bracing(k, 0)
                 t = t + 1

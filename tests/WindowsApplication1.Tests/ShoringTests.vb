@@ -47,9 +47,10 @@ Public Class ShoringTests
     End Sub
 
     ''' <summary>
-    ''' The shoring window as the analysis panel's button opens it, then its Run for one stage.
+    ''' The shoring window as the analysis panel's button opens it, then its Run for one stage (the
+    ''' whole dig when the stages are off).
     ''' </summary>
-    Private Function RunStage(ByVal stage As Integer, Optional ByVal tieBack As Boolean = False) As Shore
+    Private Function RunStage(ByVal stage As Integer, Optional ByVal tieBack As Boolean = False, Optional ByVal deadMan As Boolean = False) As Shore
         VSPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "\"
         SysFileName = VSPath & "VS5PF.dll"
         dsLRFD.Clear() : dsTemp.Clear()
@@ -57,8 +58,9 @@ Public Class ShoringTests
         DataConnection2()
         GetType(VSMain).GetMethod("Button11_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Global.WindowsApplication1.My.MyProject.Forms.VSMain, {Nothing, EventArgs.Empty})
         Dim window = Global.WindowsApplication1.My.MyProject.Forms.Shore
-        window.ComboBox3.SelectedIndex = stage
+        If Shoring.StageON Then window.ComboBox3.SelectedIndex = stage
         If tieBack Then window.RadioButton6.Checked = True
+        window.CheckBox1.Checked = deadMan
         window.Button2.PerformClick()
         Return window
     End Function
@@ -191,6 +193,24 @@ Public Class ShoringTests
         Assert.Equal(-Shoring.Bracing(0, 1) * 1.1 ^ 9, InternalData(strutRow, 33), 1)
         Assert.Equal(1.53, Shoring.FSembx, 2)
         Assert.Equal(1.78, Shoring.FSembm, 2)
+    End Sub
+
+    ' A support at the wall top, the dead man's or a strut drawn there, is loaded on the first row
+    ' below the top, the row the embedment factors and the shear and moment read: the dead man's
+    ' raises of the load end, and the top strut of two counts.
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub SupportAtTheWallTopIsLoadedBelowTheTopRow(ByVal deadMan As Boolean)
+        ReadProject()
+        Shoring.StageON = False
+        If Not deadMan Then LineInfo(4, 2) = 20 : LineInfo(4, 4) = 20
+        RunStage(0, deadMan:=deadMan)
+        Assert.Equal(20.0!, Shoring.Bracing(0, 0))
+        Assert.Equal(0.0, InternalData(0, 33))
+        Assert.True(InternalData(1, 33) < 0)
+        Assert.True(Shoring.FSembx > PartialF1(6))
+        Assert.Empty(Messages)
     End Sub
 
     ' The pile run on the wall line shows the slope's forces at the pile in the analysis panel, as
