@@ -214,8 +214,9 @@ Partial Module Shoring
             If MaxF > 0 And FSembm > PartialF1(5) Then nRow = j : Exit For
         Next j
         ' The difference of the totals at the stop row becomes a point load at the first row at or
-        ' below the brace, and below the top row, which the factors and the shear and moment do not
-        ' read (a brace at the wall top). Bracing(0, 1) holds it with the sign reversed.
+        ' below the brace. The search starts at row 1, as the factors and the shear and moment read
+        ' from there, so a brace at the wall top is loaded on the row below it. Bracing(0, 1) holds
+        ' the load with the sign reversed.
         For j As Integer = 1 To 120
             If InternalData(j, 0) <= Bracing(0, 0) Then
                 InternalData(j, 33) = MaxF - MaxB
